@@ -1,0 +1,2 @@
+Partial Class DBPalificate
+End Class

@@ -1,0 +1,13 @@
+Imports MideVan
+
+Partial Public Class DlgOpzioniCalcolo
+    Inherits System.Windows.Forms.Form
+
+    Private Sub c_bt_canc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' Cancel copies the saved parameters back over the global ones before closing.
+        g_dp.ParGlo.Copia(m_p1)
+
+        Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Me.Close()
+    End Sub
+End Class

@@ -1,0 +1,63 @@
+Partial Class FormTipoPalo
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripContainer1 As System.Windows.Forms.ToolStripContainer
+    Friend WithEvents c_splcon0 As System.Windows.Forms.SplitContainer
+    Friend WithEvents c_splcon2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents c_lsttpa As System.Windows.Forms.ListBox
+    Friend WithEvents c_destpa As System.Windows.Forms.TextBox
+    Friend WithEvents c_splcon1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents c_cad As OmniaIS.CtrMiniCad
+    Friend WithEvents c_bt_dup As System.Windows.Forms.Button
+    Friend WithEvents c_bt_eli As System.Windows.Forms.Button
+    Friend WithEvents c_cb_tipo As System.Windows.Forms.ComboBox
+    Friend WithEvents c_bt_agg As System.Windows.Forms.Button
+    Friend WithEvents c_tab As System.Windows.Forms.TabControl
+    Friend WithEvents c_tab_tc As System.Windows.Forms.TabPage
+    Friend WithEvents c_tab_tm As System.Windows.Forms.TabPage
+    Friend WithEvents c_tab_tg As System.Windows.Forms.TabPage
+    Friend WithEvents c_img_circ As OmniaIS.CtrPanMappaImmagine
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents c_circ_l As OmniaIS.CtrNumero
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents c_circ_di As OmniaIS.CtrNumero
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents c_circ_ds As OmniaIS.CtrNumero
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents c_micr_l As OmniaIS.CtrNumero
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents c_micr_de As OmniaIS.CtrNumero
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents c_micr_di As OmniaIS.CtrNumero
+    Friend WithEvents c_img_micr As OmniaIS.CtrPanMappaImmagine
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents c_micr_dp As OmniaIS.CtrNumero
+    Friend WithEvents c_img_gene As OmniaIS.CtrPanMappaImmagine
+    Friend WithEvents c_cmd_coda As OmniaIS.AppCodaComandi
+    Friend WithEvents c_cmcad As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents c_cmcad_ott As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_cmcad_rid As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents c_cmcad_zoomin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_cmcad_zoomout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents c_cmcad_tra As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents c_cmcad_gri As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_cmcad_grix As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents c_cmcad_griy As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents c_cmcad_grix0 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents c_cmcad_griy0 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents c_tool_inp As System.Windows.Forms.ToolStrip
+    Friend WithEvents c_tool_inp_lab As System.Windows.Forms.ToolStripLabel
+
+End Class
