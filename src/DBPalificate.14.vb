@@ -526,7 +526,7 @@ Partial Friend Class DBPalificate
   ''' Uses the first 2D polygon; failing that, the first polyline; failing that, the segments. These
   ''' fields are set before any check, so a False return still leaves psez as a one-contour polygon.
   ''' </summary>
-  Friend Function se3_imposta_sezione_dxf_(ByVal psez As Integer, ByVal dxfl As DXFLettoreGeometria) As Boolean
+  Friend Function se3_imposta_sezione_dxf_(ByVal psez As Integer, ByVal dxfl As OmniaIS.DXFLettoreGeometria) As Boolean
     se2_tipo(psez) = FormaSezione.Poligonale
     se2_desc(psez) = "Sezione " & psez + 1
     se2_ncon(psez) = 1

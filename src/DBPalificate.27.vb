@@ -425,43 +425,6 @@ Partial Friend Class DBPalificate
         no2_n08_acc_nro = 0
     End Sub
 
-    Friend Sub no3_ntc08_leggi_coef(ByVal tab As NorNTC14gen08.TabellaCap6p2pI)
-        ' The Favorevole and Sfavorevole factors are read for G1, G2 and Q under each of SLU_EQU,
-        ' SLU_STR and SLU_GEO; the field suffixes f and s follow that pairing.
-        no2_n08_tab6p2pi_equ_gg1f = tab.GammaG1(NorNTC14gen08.TipoEffetto.Favorevole, NorNTC14gen08.TipoSLU.SLU_EQU)
-        no2_n08_tab6p2pi_equ_gg1s = tab.GammaG1(NorNTC14gen08.TipoEffetto.Sfavorevole, NorNTC14gen08.TipoSLU.SLU_EQU)
-        no2_n08_tab6p2pi_equ_gg2f = tab.GammaG2(NorNTC14gen08.TipoEffetto.Favorevole, NorNTC14gen08.TipoSLU.SLU_EQU)
-        no2_n08_tab6p2pi_equ_gg2s = tab.GammaG2(NorNTC14gen08.TipoEffetto.Sfavorevole, NorNTC14gen08.TipoSLU.SLU_EQU)
-        no2_n08_tab6p2pi_equ_gqif = tab.GammaQ(NorNTC14gen08.TipoEffetto.Favorevole, NorNTC14gen08.TipoSLU.SLU_EQU)
-        no2_n08_tab6p2pi_equ_gqis = tab.GammaQ(NorNTC14gen08.TipoEffetto.Sfavorevole, NorNTC14gen08.TipoSLU.SLU_EQU)
-        no2_n08_tab6p2pi_str_gg1f = tab.GammaG1(NorNTC14gen08.TipoEffetto.Favorevole, NorNTC14gen08.TipoSLU.SLU_STR)
-        no2_n08_tab6p2pi_str_gg1s = tab.GammaG1(NorNTC14gen08.TipoEffetto.Sfavorevole, NorNTC14gen08.TipoSLU.SLU_STR)
-        no2_n08_tab6p2pi_str_gg2f = tab.GammaG2(NorNTC14gen08.TipoEffetto.Favorevole, NorNTC14gen08.TipoSLU.SLU_STR)
-        no2_n08_tab6p2pi_str_gg2s = tab.GammaG2(NorNTC14gen08.TipoEffetto.Sfavorevole, NorNTC14gen08.TipoSLU.SLU_STR)
-        no2_n08_tab6p2pi_str_gqif = tab.GammaQ(NorNTC14gen08.TipoEffetto.Favorevole, NorNTC14gen08.TipoSLU.SLU_STR)
-        no2_n08_tab6p2pi_str_gqis = tab.GammaQ(NorNTC14gen08.TipoEffetto.Sfavorevole, NorNTC14gen08.TipoSLU.SLU_STR)
-        no2_n08_tab6p2pi_geo_gg1f = tab.GammaG1(NorNTC14gen08.TipoEffetto.Favorevole, NorNTC14gen08.TipoSLU.SLU_GEO)
-        no2_n08_tab6p2pi_geo_gg1s = tab.GammaG1(NorNTC14gen08.TipoEffetto.Sfavorevole, NorNTC14gen08.TipoSLU.SLU_GEO)
-        no2_n08_tab6p2pi_geo_gg2f = tab.GammaG2(NorNTC14gen08.TipoEffetto.Favorevole, NorNTC14gen08.TipoSLU.SLU_GEO)
-        no2_n08_tab6p2pi_geo_gg2s = tab.GammaG2(NorNTC14gen08.TipoEffetto.Sfavorevole, NorNTC14gen08.TipoSLU.SLU_GEO)
-        no2_n08_tab6p2pi_geo_gqif = tab.GammaQ(NorNTC14gen08.TipoEffetto.Favorevole, NorNTC14gen08.TipoSLU.SLU_GEO)
-        no2_n08_tab6p2pi_geo_gqis = tab.GammaQ(NorNTC14gen08.TipoEffetto.Sfavorevole, NorNTC14gen08.TipoSLU.SLU_GEO)
-    End Sub
-
-    Friend Sub no3_ntc08_leggi_coef(ByVal tab As NorNTC14gen08.TabellaCap6p2pII)
-        ' Five material factors are read for column M1 and the same five for column M2, into the
-        ' _m1_ and _m2_ fields.
-        no2_n08_tab6p2pii_m1_gcoe = tab.GammaCoe(NorNTC14gen08.ColonnaMateriale.M1)
-        no2_n08_tab6p2pii_m1_gfi = tab.GammaFi(NorNTC14gen08.ColonnaMateriale.M1)
-        no2_n08_tab6p2pii_m1_gsu = tab.GammaSu(NorNTC14gen08.ColonnaMateriale.M1)
-        no2_n08_tab6p2pii_m1_gqu = tab.GammaQu(NorNTC14gen08.ColonnaMateriale.M1)
-        no2_n08_tab6p2pii_m1_ggt = tab.GammaGt(NorNTC14gen08.ColonnaMateriale.M1)
-        no2_n08_tab6p2pii_m2_gcoe = tab.GammaCoe(NorNTC14gen08.ColonnaMateriale.M2)
-        no2_n08_tab6p2pii_m2_gfi = tab.GammaFi(NorNTC14gen08.ColonnaMateriale.M2)
-        no2_n08_tab6p2pii_m2_gsu = tab.GammaSu(NorNTC14gen08.ColonnaMateriale.M2)
-        no2_n08_tab6p2pii_m2_gqu = tab.GammaQu(NorNTC14gen08.ColonnaMateriale.M2)
-        no2_n08_tab6p2pii_m2_ggt = tab.GammaGt(NorNTC14gen08.ColonnaMateriale.M2)
-    End Sub
 #End Region
 
 End Class

@@ -229,7 +229,7 @@ Friend Class PrxPuntoSollPianoXY
     ''' <summary>
     ''' Always centred. Assignments are ignored.
     ''' </summary>
-    Overrides Property Allineamento() As Allineamento
+    Overrides Property Allineamento() As G2d.Allineamento
         Get
             Return G2d.Allineamento.Centrato
         End Get
