@@ -53,7 +53,7 @@ Namespace OmniaIS
             Return p.x = x AndAlso p.y = y
         End Function
         Public Overrides Function GetHashCode() As Integer
-            Return x.GetHashCode() Xor (y.GetHashCode() * 397)
+            Return x.GetHashCode() Xor (y.GetHashCode() << 13)
         End Function
         Public Overrides Function ToString() As String
             Return String.Format("({0}; {1})", x, y)
