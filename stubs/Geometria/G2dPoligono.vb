@@ -264,10 +264,10 @@ Namespace OmniaIS
             Return pol
         End Function
         ''' <summary>
-        ''' Convex hull of the points, counter-clockwise (monotone chain). conAllineati keeps the
-        ''' points lying on the hull sides.
+        ''' Convex hull of the points (monotone chain), running counter-clockwise when antiorario is
+        ''' True and clockwise otherwise; points lying on the hull sides are left out.
         ''' </summary>
-        Public Shared Function ConvessoCircoscritto(ByVal punti As IEnumerable(Of G2dPunto), ByVal conAllineati As Boolean) As G2dPoligono
+        Public Shared Function ConvessoCircoscritto(ByVal punti As IEnumerable(Of G2dPunto), ByVal antiorario As Boolean) As G2dPoligono
             Dim pol As New G2dPoligono
             If punti Is Nothing Then Return pol
             Dim pts As List(Of G2dPunto) = punti.Distinct().OrderBy(Function(q) q.x).ThenBy(Function(q) q.y).ToList()
@@ -278,7 +278,7 @@ Namespace OmniaIS
             Dim scarta = Function(o As G2dPunto, a As G2dPunto, b As G2dPunto) As Boolean
                              Dim cr As Double = (a.x - o.x) * (b.y - o.y) - (a.y - o.y) * (b.x - o.x)
                              Dim tol As Double = EPS * G2d.DistanzaPuntoPunto(o, a) * G2d.DistanzaPuntoPunto(o, b)
-                             Return If(conAllineati, cr < -tol, cr <= tol)
+                             Return cr <= tol
                          End Function
             Dim h As New List(Of G2dPunto)
             For Each p As G2dPunto In pts
@@ -296,6 +296,7 @@ Namespace OmniaIS
                 h.Add(p)
             Next
             h.RemoveAt(h.Count - 1)
+            If Not antiorario Then h.Reverse()
             pol.m_v.AddRange(h)
             Return pol
         End Function
