@@ -24,27 +24,10 @@ Namespace OmniaIS
     End Class
     Public Partial Class AppComandoTestoSegmentoMinicad
     End Class
-    Public Partial Class AppMsgMessageBox
-    End Class
-    Public Partial Class EstDatiProgramma
-    End Class
     Public Partial Interface IAppCmdInformazioni
     End Interface
     Public Partial Interface IAppInfoComandi
     End Interface
-    Public Partial Interface IErrAscoltatore
-    End Interface
-    Public Partial Interface IErrAscoltatoreEsteso
-    End Interface
-    Public Partial Interface IMsgEsecuzione
-    End Interface
-    Public Partial Class PrmParametri
-    End Class
-    Public Partial Class Risorse
-        Public Enum NomeImmagine
-            Nessuna
-        End Enum
-    End Class
     Public Partial Class UMis
         Public Partial Class OpzTestoNumero
         End Class
