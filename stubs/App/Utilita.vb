@@ -214,23 +214,11 @@ Namespace OmniaIS
         End Sub
 
         ''' <summary>
-        ''' Reads the object kept in file nf (XML of its public fields and properties) into obj,
-        ''' which gives the type and gets the values.
+        ''' Reads the object kept in file nf (XML of its fields, see ObjFile) into obj, which gives
+        ''' the type and gets the values.
         ''' </summary>
-        Public Shared Sub XmlFileApriOggetto(Of T)(ByVal nf As String, ByRef obj As T)
-            Dim tipo As Type = If(obj IsNot Nothing, obj.GetType(), GetType(T))
-            Dim xs As New System.Xml.Serialization.XmlSerializer(tipo)
-            Using fs As New IO.FileStream(nf, IO.FileMode.Open, IO.FileAccess.Read)
-                obj = CType(xs.Deserialize(fs), T)
-            End Using
-        End Sub
-
-        ''' <summary>Writes obj to file nf as XML (read back by XmlFileApriOggetto).</summary>
-        Public Shared Sub XmlFileSalvaOggetto(Of T)(ByVal nf As String, ByVal obj As T)
-            Dim xs As New System.Xml.Serialization.XmlSerializer(obj.GetType())
-            Using fs As New IO.FileStream(nf, IO.FileMode.Create, IO.FileAccess.Write)
-                xs.Serialize(fs, obj)
-            End Using
+        Public Shared Sub XmlFileApriOggetto(ByVal nf As String, ByVal obj As Object)
+            ObjFile.LeggiIn(nf, obj)
         End Sub
     End Class
 
