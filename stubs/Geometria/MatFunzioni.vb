@@ -1,15 +1,6 @@
 ' Stand-in for the maker's library (OmniaIS): piecewise-linear function through points (value and
-' inverse), Gaussian random numbers, a numeric vector and a generic pair.
+' inverse), Gaussian random numbers and a numeric vector.
 Namespace OmniaIS
-    ''' <summary>A pair of values.</summary>
-    Public Structure GenCoppiaStr(Of T1, T2)
-        Public Primo As T1
-        Public Secondo As T2
-        Public Sub New(ByVal primo As T1, ByVal secondo As T2)
-            Me.Primo = primo : Me.Secondo = secondo
-        End Sub
-    End Structure
-
     ''' <summary>y(x) through the points (x, y) in the order given, linear between them.</summary>
     Public Class MatFunLineaSpezzata
         ''' <summary>Value beyond the first or last point: none (NaN), the end value, or the end side extended.</summary>
