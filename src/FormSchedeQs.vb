@@ -38,7 +38,7 @@ Public Class FormSchedeQs
 
         ' m_DisattivaEvento starts True, so change events raised while CtrImposta fills the
         ' toolbars are ignored until it is cleared below.
-        If g_dp.get_ParGlo(0).get_ParBoolean(3) = True Then
+        If g_dp.ParGlo(0).ParBoolean(3) = True Then
             'Stato finestra=Massimizzata
             WindowState = FormWindowState.Maximized
         End If
@@ -54,7 +54,7 @@ Public Class FormSchedeQs
         'Reset flag
         m_DisattivaEvento = False
         'Scalatura automatica dei font
-        If g_dp.get_ParGlo(0).get_ParBoolean(4) = True Then
+        If g_dp.ParGlo(0).ParBoolean(4) = True Then
             ' AutoScaleMode is None, so fonts are scaled here against the 96 DPI baseline when
             ' ParBoolean(4) is set.
             WGui.ScalaFontDpi(Me, 96)

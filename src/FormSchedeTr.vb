@@ -20,7 +20,7 @@ Public Class FormSchedeTr
         ' Add any initialization after the InitializeComponent() call.
 
         'Imposta lo stato della finestra
-        If g_dp.get_ParGlo(0).ParBoolean(3) Then
+        If g_dp.ParGlo(0).ParBoolean(3) Then
             Me.WindowState = Windows.Forms.FormWindowState.Maximized
         End If
 
@@ -40,7 +40,7 @@ Public Class FormSchedeTr
         m_DisattivaEvento = False
 
         'Scala font dpi
-        If g_dp.get_ParGlo(0).ParBoolean(4) Then
+        If g_dp.ParGlo(0).ParBoolean(4) Then
             ' Scaling is applied after all controls are filled, so resized fonts also cover the
             ' populated items.
             OmniaIS.WGui.ScalaFontDpi(Me, 96)

@@ -234,7 +234,7 @@ Friend Class PrxEntitaOscura
             st.DimensioniStile = Cad.DimensioniStile.Assolute
             ' Text height is global parameter 24 scaled by m_cst. A parameter of 2.5 with m_cst
             ' 0.4 gives 1.0.
-            st.Testo.Altezza = g_dp.get_ParGlo(0).get_ParDouble(24) * m_cst
+            st.Testo.Altezza = g_dp.ParGlo(0).ParDouble(24) * m_cst
             st.UsaRiempimentoTesto = False
             st.UsaBordo = False
             st.UsaSfondo = False
@@ -313,24 +313,24 @@ Friend Class PrxEntitaOscura
     Protected Overrides Sub DisegnaElemento(ByVal dis As WGdiDisegnatore, ByVal tr_rf As G2dTrasf, ByVal tr_fd As G2dTrasf, ByVal ist As CadInsStili, ByVal opzd As Cad.OpzDisegno)
 
         Dim sf As Single
-        sf = g_dp.get_ParGlo(0).get_ParDouble(5)
+        sf = g_dp.ParGlo(0).ParDouble(5)
 
         Dim st1 As New CadStileTratto : st1.DimensioniStile = Cad.DimensioniStile.Assolute : st1.Tratto.Spessore = sf
         Dim st2 As New CadStileRetino : st2.DimensioniStile = Cad.DimensioniStile.Assolute : st2.UsaRiempimento = True : st2.Riempimento.Tipo = CadDatiTinta.TipoRetino.Continuo
 
         If m_psf IsNot Nothing Then
 
-            st2.Riempimento.Colore = g_dp.get_ParGlo(0).get_ParColor(42)
-            Cad.DisegnaPoligono(dis, m_psf, tr_rf, tr_fd, g_dp.get_ParGlo(0).get_ParColor(8), st1, st2, opzd)
+            st2.Riempimento.Colore = g_dp.ParGlo(0).ParColor(42)
+            Cad.DisegnaPoligono(dis, m_psf, tr_rf, tr_fd, g_dp.ParGlo(0).ParColor(8), st1, st2, opzd)
 
         End If
 
-        st2.Riempimento.Colore = g_dp.get_ParGlo(0).get_ParColor(9)
-        Cad.DisegnaPoligono(dis, m_pst, tr_rf, tr_fd, g_dp.get_ParGlo(0).get_ParColor(8), st1, st2, opzd)
+        st2.Riempimento.Colore = g_dp.ParGlo(0).ParColor(9)
+        Cad.DisegnaPoligono(dis, m_pst, tr_rf, tr_fd, g_dp.ParGlo(0).ParColor(8), st1, st2, opzd)
 
         If m_dver Then
             Dim st As New CadStileTesto : st.DimensioniStile = Cad.DimensioniStile.Assolute
-            st.Testo.Altezza = g_dp.get_ParGlo(0).get_ParDouble(24) * m_cst
+            st.Testo.Altezza = g_dp.ParGlo(0).ParDouble(24) * m_cst
             st.UsaRiempimentoTesto = False
             st.UsaBordo = False
             st.UsaSfondo = False
@@ -352,26 +352,26 @@ Friend Class PrxEntitaOscura
         MyBase.Esporta(sc, opz, tr_rf, ist)
 
         Dim sf As Single
-        sf = g_dp.get_ParGlo(0).get_ParDouble(5)
+        sf = g_dp.ParGlo(0).ParDouble(5)
 
         Dim st1 As New CadStileTratto : st1.DimensioniStile = Cad.DimensioniStile.Assolute : st1.Tratto.Spessore = sf
         Dim st2 As New CadStileRetino : st2.DimensioniStile = Cad.DimensioniStile.Assolute : st2.UsaRiempimento = True : st2.Riempimento.Tipo = CadDatiTinta.TipoRetino.Continuo
 
         If m_psf IsNot Nothing Then
 
-            st2.Riempimento.Colore = g_dp.get_ParGlo(0).get_ParColor(42)
+            st2.Riempimento.Colore = g_dp.ParGlo(0).ParColor(42)
             st2.Visibile = opz.EsportaRetini
-            Cad.EsportaPoligono(sc, m_psf, tr_rf, g_dp.get_ParGlo(0).get_ParColor(8), st1, st2)
+            Cad.EsportaPoligono(sc, m_psf, tr_rf, g_dp.ParGlo(0).ParColor(8), st1, st2)
 
         End If
 
-        st2.Riempimento.Colore = g_dp.get_ParGlo(0).get_ParColor(9)
+        st2.Riempimento.Colore = g_dp.ParGlo(0).ParColor(9)
         st2.Visibile = opz.EsportaRetini
-        Cad.EsportaPoligono(sc, m_pst, tr_rf, g_dp.get_ParGlo(0).get_ParColor(8), st1, st2)
+        Cad.EsportaPoligono(sc, m_pst, tr_rf, g_dp.ParGlo(0).ParColor(8), st1, st2)
 
         If m_dver Then
             Dim st As New CadStileTesto : st.DimensioniStile = Cad.DimensioniStile.Assolute
-            st.Testo.Altezza = g_dp.get_ParGlo(0).get_ParDouble(24) * m_cst
+            st.Testo.Altezza = g_dp.ParGlo(0).ParDouble(24) * m_cst
             st.UsaRiempimentoTesto = False
             st.UsaBordo = False
             st.UsaSfondo = False

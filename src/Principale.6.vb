@@ -29,11 +29,11 @@ Partial Public Class Principale
         ' name, so changes to ParColor(10) or ParDouble(5) after the first call do not reach it.
         If Not c_cad.CadStili.ContieneStileTratto("SelezioneTemporaneaEntitaOscura") Then
             Dim st As CadStileTratto
-            st = c_cad.CadStili.AggiungiStileTratto("SelezioneTemporaneaEntitaOscura", CSng(g_dp.get_ParGlo(0).get_ParDouble(5)), True)
+            st = c_cad.CadStili.AggiungiStileTratto("SelezioneTemporaneaEntitaOscura", CSng(g_dp.ParGlo(0).ParDouble(5)), True)
             st.DimensioniStile = DimensioniStile.Ingombro
             st.UsaRiempimento = True
             st.Riempimento.Tipo = CadDatiTinta.TipoRetino.Solido
-            st.Riempimento.Colore = g_dp.get_ParGlo(0).get_ParColor(10)
+            st.Riempimento.Colore = g_dp.ParGlo(0).ParColor(10)
         Else
             c_cad.CadStili.AttivaStileTratto("SelezioneTemporaneaEntitaOscura")
         End If
@@ -51,12 +51,12 @@ Partial Public Class Principale
             st.DimensioniStile = DimensioniStile.Ingombro
             st.UsaRiempimento = True
             st.Riempimento.Tipo = CadDatiTinta.TipoRetino.Solido
-            st.Riempimento.Colore = g_dp.get_ParGlo(0).get_ParColor(10)
+            st.Riempimento.Colore = g_dp.ParGlo(0).ParColor(10)
         Else
             c_cad.CadStili.AttivaStileRetino("SelezioneTemporaneaEntitaOscura")
         End If
         ' The circle radius is ParDouble(6), in drawing units, independent of the zoom level.
-        c_cad.CadAggiungiCerchio(g_db.eo3_punto2d_(iver, False), g_dp.get_ParGlo(0).get_ParDouble(6), String.Empty, Color.Black)
+        c_cad.CadAggiungiCerchio(g_db.eo3_punto2d_(iver, False), g_dp.ParGlo(0).ParDouble(6), String.Empty, Color.Black)
 
         If sd Then c_cad.CadSospendiDisegno = False
     End Sub
@@ -83,16 +83,16 @@ Partial Public Class Principale
             Dim st As CadStileTratto
             st = c_cad.CadStili.AggiungiStileTratto("SelezioneTemporaneaPuntiSoll", 0, True)
             st.DimensioniStile = DimensioniStile.Ingombro
-            st.Tratto.Spessore = g_dp.get_ParGlo(0).get_ParDouble(21)
+            st.Tratto.Spessore = g_dp.ParGlo(0).ParDouble(21)
             st.UsaRiempimento = True
             st.Riempimento.Tipo = CadDatiTinta.TipoRetino.Solido
-            st.Riempimento.Colore = g_dp.get_ParGlo(0).get_ParColor(10)
+            st.Riempimento.Colore = g_dp.ParGlo(0).ParColor(10)
         Else
             c_cad.CadStili.AttivaStileTratto("SelezioneTemporaneaPuntiSoll")
         End If
         ' d is half the marker size, so each diagonal spans 2d on both axes. For example, with
         ' ParDouble(7) = 1 the first diagonal runs from (x-0.5, y+0.5) to (x+0.5, y-0.5).
-        Dim d As Double = 0.5 * g_dp.get_ParGlo(0).get_ParDouble(7)
+        Dim d As Double = 0.5 * g_dp.ParGlo(0).ParDouble(7)
         Dim p As G2dPunto
         Dim s1, s2 As G2dSegmento
         p = g_db.eo3_punto2d_puntosoll_(ipas)
@@ -150,13 +150,13 @@ Partial Public Class Principale
                         ' it is half of tr, the pile width plus 2 * ParDouble(28). For example,
                         ' xt1 = -0.4, xt0 = 0.4 and ParDouble(28) = 1 give tr = 2.8 and add 1.4.
                         ' Soil takes precedence over pile when both are checked.
-                        p.u += 2.5 * g_dp.get_ParGlo(0).get_ParDouble(30) * iopz.CoefficienteScalaTesti
+                        p.u += 2.5 * g_dp.ParGlo(0).ParDouble(30) * iopz.CoefficienteScalaTesti
                         g_db.tp3_estremi_x(g_db.pm2_tpa(ipm), g_db.pm2_ipa(ipm), 0.0#, g_db.pm2_teta(ipm), xt1, xt0)
                         Dim ft As Double = 0.5 * (xt1 + xt0)
-                        tr = 2 * g_dp.get_ParGlo(0).get_ParDouble(28) + (xt0 - xt1)
+                        tr = 2 * g_dp.ParGlo(0).ParDouble(28) + (xt0 - xt1)
                         p.u += 0.5 * tr
                     ElseIf iopz.PuntiMagliaPalo Then
-                        p.u += 2.5 * g_dp.get_ParGlo(0).get_ParDouble(30) * iopz.CoefficienteScalaTesti
+                        p.u += 2.5 * g_dp.ParGlo(0).ParDouble(30) * iopz.CoefficienteScalaTesti
                         g_db.tp3_estremi_x(g_db.pm2_tpa(ipm), g_db.pm2_ipa(ipm), 0.0#, g_db.pm2_teta(ipm), xt1, xt0)
                         Dim fp As Double = 0.5 * (xt1 + xt0)
                         lp = xt0 - xt1
@@ -191,9 +191,9 @@ Partial Public Class Principale
                         ' averages it with the length l. For example, l = 10 and ParDouble(83) =
                         ' 0.05 give trpl = 1 and rtrpl = 5.5. With ParDouble(88) = 1 the gap is 2
                         ' * 5.5 * 1 * 1.5 = 16.5.
-                        trpl = Math.Max(l * g_dp.get_ParGlo(0).get_ParDouble(83), 1.0#)
+                        trpl = Math.Max(l * g_dp.ParGlo(0).ParDouble(83), 1.0#)
                         rtrpl = 0.5 * (l + trpl)
-                        p += d * 2 * rtrpl * g_dp.get_ParGlo(0).get_ParDouble(88) * 1.5
+                        p += d * 2 * rtrpl * g_dp.ParGlo(0).ParDouble(88) * 1.5
                     End If
                     If dis_prop_diag_geot_pm_(g_db, g_ri, ipm, iopz.IndiceCaso, c_cad_det, p, iopz.GeotecnicaSigvt, iopz.GeotecnicaPn, iopz.GeotecnicaSigv1, iopz.GeotecnicaFsc, iopz.GeotecnicaFst, iopz.GeotecnicaPlc, iopz.GeotecnicaKso, iopz.GeotecnicaLiqRap, iopz.GeotecnicaLiqFs, iopz.CoefficienteScalaTesti, iopz.CoefficienteScalaLineeDg) Then
                         ' p advances by the pile length only when the diagram reports that it drew
@@ -209,9 +209,9 @@ Partial Public Class Principale
                         Dim trpl, rtrpl As Double
                         ' Same spacing rule as the geotechnical diagram, using the stress-diagram
                         ' parameters 73 and 82.
-                        trpl = Math.Max(l * g_dp.get_ParGlo(0).get_ParDouble(73), 1.0#)
+                        trpl = Math.Max(l * g_dp.ParGlo(0).ParDouble(73), 1.0#)
                         rtrpl = 0.5 * (l + trpl)
-                        p += d * 2 * rtrpl * g_dp.get_ParGlo(0).get_ParDouble(82) * 1.5
+                        p += d * 2 * rtrpl * g_dp.ParGlo(0).ParDouble(82) * 1.5
                     End If
                     If dis_prop_diag_soll_pm_(g_db, g_ri, ipm, iopz.IndiceCaso, iopz.IndiceSestetto, c_cad_det, p, iopz.SollecitazioniNorX, iopz.SollecitazioniNorY, iopz.SollecitazioniNorZ, iopz.SollecitazioniMomX, iopz.SollecitazioniMomY, False, iopz.CoefficienteScalaTesti, iopz.CoefficienteScalaLineeDg) Then
                         p += d * l
@@ -225,9 +225,9 @@ Partial Public Class Principale
                         dtrpl = False
                     Else
                         Dim trpl, rtrpl As Double
-                        trpl = Math.Max(l * g_dp.get_ParGlo(0).get_ParDouble(110), 1.0#)
+                        trpl = Math.Max(l * g_dp.ParGlo(0).ParDouble(110), 1.0#)
                         rtrpl = 0.5 * (l + trpl)
-                        p += d * 2 * rtrpl * g_dp.get_ParGlo(0).get_ParDouble(115) * 1.5
+                        p += d * 2 * rtrpl * g_dp.ParGlo(0).ParDouble(115) * 1.5
                     End If
                     If dis_prop_diag_veri_pm_(g_db, g_ri, ipm, iopz.IndiceCaso, iopz.IndiceSestetto, c_cad_det, p, iopz.VerificheStrFs, iopz.VerificheStrSd, iopz.VerificheStrRd, iopz.CoefficienteScalaTesti, iopz.CoefficienteScalaLineeDg) Then
                         p += d * l
