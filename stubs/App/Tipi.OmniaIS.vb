@@ -45,12 +45,4 @@ Namespace OmniaIS
             Nessuna
         End Enum
     End Class
-    Public Partial Class UMis
-        Public Partial Class OpzTestoNumero
-        End Class
-    End Class
-    Public Partial Class UMisConvenzioni
-    End Class
-    Public Partial Class UMisGrandezza
-    End Class
 End Namespace
