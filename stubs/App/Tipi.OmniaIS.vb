@@ -1,24 +1,12 @@
 ' Stand-in for the maker's library (OmniaIS): type declarations written from the program's callers.
 Namespace OmniaIS
-    Public Partial Class AppCodaComandi
-        Public Partial Class AppComandoEventArgs
-            Inherits EventArgs
-        End Class
-        Public Partial Class AppRichiestaEventArgs
-            Inherits EventArgs
-        End Class
-    End Class
     Public Partial Class AppComandoFinestraMinicad
     End Class
     Public Partial Class AppComandoFinestraSegmentoMinicad
     End Class
-    Public Partial Class AppComandoImmediato
-    End Class
     Public Partial Class AppComandoPuntoMinicad
     End Class
     Public Partial Class AppComandoSegmentoMinicad
-    End Class
-    Public Partial Class AppComandoTesto
     End Class
     Public Partial Class AppComandoTestoPuntoMinicad
     End Class
@@ -28,10 +16,6 @@ Namespace OmniaIS
     End Class
     Public Partial Class EstDatiProgramma
     End Class
-    Public Partial Interface IAppCmdInformazioni
-    End Interface
-    Public Partial Interface IAppInfoComandi
-    End Interface
     Public Partial Interface IErrAscoltatore
     End Interface
     Public Partial Interface IErrAscoltatoreEsteso
