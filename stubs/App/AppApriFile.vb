@@ -55,6 +55,8 @@ Namespace OmniaIS
                         Case "N" : Return 0
                         Case "B" : Return If(m_testo = "1", 1.0, 0.0)
                     End Select
+                    ' An empty text (an empty string saved) reads as zero.
+                    If m_testo.Trim() = String.Empty Then Return 0
                     Dim d As Double
                     If Double.TryParse(m_testo, NumberStyles.Float, CultureInfo.InvariantCulture, d) Then Return d
                     Throw New FormatException(String.Format("Il dato '{0}' non è un numero: '{1}'.", m_nome, m_testo))

@@ -158,14 +158,14 @@ Namespace OmniaIS
             Return s
         End Function
 
-        ''' <summary>Reads a typed number: the user's culture first, then a point or a comma as decimal separator.</summary>
+        ''' <summary>Reads a typed number, with a point or a comma as decimal separator.</summary>
         Public Shared Function LeggiNumero(ByVal testo As String, ByRef valore As Double) As Boolean
             If testo Is Nothing Then Return False
             Dim t As String = testo.Trim()
             If t = String.Empty Then Return False
-            If Double.TryParse(t, NumberStyles.Float, CultureInfo.InvariantCulture, valore) Then Return True
-            If Double.TryParse(t, NumberStyles.Float Or NumberStyles.AllowThousands, CultureInfo.CurrentCulture, valore) Then Return True
-            Return Double.TryParse(t.Replace(","c, "."c), NumberStyles.Float, CultureInfo.InvariantCulture, valore)
+            ' A comma with no point is a decimal comma (Italian input), never a thousands separator.
+            If t.IndexOf("."c) < 0 Then t = t.Replace(","c, "."c)
+            Return Double.TryParse(t, NumberStyles.Float, CultureInfo.InvariantCulture, valore)
         End Function
 
         ''' <summary>Options for writing a number: rounding method, decimals, significant digits, base order, symbol.</summary>
