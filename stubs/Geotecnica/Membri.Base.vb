@@ -24,20 +24,3 @@ Function QaatDe(ByVal i As Integer) As Double
 Function Peso() As Double
 End Interface
 End Namespace
-Namespace OmniaIS
-Public Partial Interface IGeoStratigrafia
-Function FluidoPunto(ByVal x As Double, ByVal y As Double, ByVal z As Double) As GeoFluido
-Function SondaggioVerticale(ByVal x As Double, ByVal y As Double) As IGeoSondaggioVerticale
-Function TensPressNeut(ByVal x As Double, ByVal y As Double, ByVal z As Double) As Double
-Function TensPressNeut(ByVal x As Double, ByVal y As Double, ByVal z As Double, ByVal cgt As Double, ByVal cgf As Double) As Double
-Function TensSigma1h0(ByVal x As Double, ByVal y As Double, ByVal z As Double) As Double
-Function TensSigma1h0(ByVal x As Double, ByVal y As Double, ByVal z As Double, ByVal cgt As Double, ByVal cgf As Double) As Double
-Function TensSigma1v0(ByVal x As Double, ByVal y As Double, ByVal z As Double) As Double
-Function TensSigma1v0(ByVal x As Double, ByVal y As Double, ByVal z As Double, ByVal cgt As Double, ByVal cgf As Double) As Double
-Function TensSigmah0(ByVal x As Double, ByVal y As Double, ByVal z As Double) As Double
-Function TensSigmah0(ByVal x As Double, ByVal y As Double, ByVal z As Double, ByVal cgt As Double, ByVal cgf As Double) As Double
-Function TensSigmav0(ByVal x As Double, ByVal y As Double, ByVal z As Double) As Double
-Function TensSigmav0(ByVal x As Double, ByVal y As Double, ByVal z As Double, ByVal cgt As Double, ByVal cgf As Double) As Double
-Function TerrenoPunto(ByVal x As Double, ByVal y As Double, ByVal z As Double) As GeoTerreno
-End Interface
-End Namespace
