@@ -2,16 +2,6 @@
 Namespace OmniaIS
     Public Partial Class Fs3Modello
     End Class
-    Public Partial Class GeoDatiPalo
-    End Class
-    Public Partial Class GeoPalo
-        Public Partial Class OpzCalcolo
-        End Class
-        Public Partial Class OpzRelazione
-        End Class
-        Public Partial Class OpzSisma
-        End Class
-    End Class
     Public Partial Class LegCas
     End Class
     Public Partial Class LegStr
