@@ -125,8 +125,8 @@ Namespace OmniaIS
         End Sub
 
         Friend Overrides Sub Locale(ByVal k As Double(,), ByVal f As Double())
-            Dim l As Double = L
-            Dim ea As Double = m_e * m_a / l, gj As Double = m_g * m_jx / l
+            Dim lu As Double = L
+            Dim ea As Double = m_e * m_a / lu, gj As Double = m_g * m_jx / lu
             Dim s = Sub(i As Integer, j As Integer, v As Double)
                         k(i, j) += v : If i <> j Then k(j, i) += v
                     End Sub
