@@ -570,6 +570,8 @@ Namespace OmniaIS
             If dp Is Nothing OrElse dp.P.Count = 0 Then Return
             If ocal Is Nothing Then ocal = New OpzCalcolo
             Dim po As GeoPortate = dp.Portate
+            ' Each case starts from zero: the same pile data serve every load case.
+            po.Azzera(If(dp.Sond Is Nothing, 0, dp.Sond.StrNumero), dp.P.Count)
             Dim nst As Integer = po.StNumero
             Dim modo As Geo.ModEsecPalo = dp.Palo.Tipo
             Dim fp As Geo.FsPalo = If(ocal.UsaFsPalo AndAlso ocal.FsPalo IsNot Nothing, ocal.FsPalo, Geo.FsPalo.Unitari())
