@@ -37,11 +37,6 @@ Namespace OmniaIS
                     End If
                 End Set
             End Property
-            Public ReadOnly Property Ecm As Double
-                Get
-                    Return ClsEcm(Fck)
-                End Get
-            End Property
             Public Overrides Function NomiClassi() As String()
                 Return [Enum].GetValues(GetType(ClasseCLS)).Cast(Of ClasseCLS)().Select(Function(c) ClsNome(c)).ToArray()
             End Function

@@ -100,16 +100,18 @@ Namespace OmniaIS
                 If s Is Nothing Then
                     Sb.Append(Escape(p.TestoReso))
                 Else
-                    Sb.Append("{")
-                    If s.Grassetto Then Sb.Append("\b")
-                    If s.InCorsivo Then Sb.Append("\i")
-                    If Not s.Colore.IsEmpty Then Sb.Append("\cf").Append(IndiceColore(s.Colore))
+                    Dim cw As New StringBuilder
+                    If s.Grassetto Then cw.Append("\b")
+                    If s.InCorsivo Then cw.Append("\i")
+                    If Not s.Colore.IsEmpty Then cw.Append("\cf").Append(IndiceColore(s.Colore))
                     If s.Posizione = RelStileTes.RelPosTesto.Apice Then
-                        Sb.Append("\super")
+                        cw.Append("\super")
                     ElseIf s.InPedice Then
-                        Sb.Append("\sub")
+                        cw.Append("\sub")
                     End If
-                    Sb.Append(" ").Append(Escape(p.TestoReso)).Append("}")
+                    ' a space ends the last control word; without control words it would be text
+                    If cw.Length > 0 Then cw.Append(" ")
+                    Sb.Append("{").Append(cw.ToString()).Append(Escape(p.TestoReso)).Append("}")
                 End If
             Next
         End Sub

@@ -49,14 +49,6 @@ Namespace OmniaIS
         Public Sub ACapo()
             Pezzi.Add(RelPezzo.NuovaRiga())
         End Sub
-        ''' <summary>Plain text of the runs (line breaks as spaces).</summary>
-        Public Function TestoSemplice() As String
-            Dim sb As New System.Text.StringBuilder
-            For Each p As RelPezzo In Pezzi
-                If p.ACapo Then sb.Append(" "c) Else sb.Append(p.TestoReso)
-            Next
-            Return sb.ToString()
-        End Function
     End Class
 
     ''' <summary>One run of text with its style, or a line break.</summary>
@@ -105,11 +97,6 @@ Namespace OmniaIS
         Public Sub EleInserisci(ByVal ele As RelElemento) Implements IRelInsElementi.EleInserisci
             Aggiungi(ele)
         End Sub
-        Public ReadOnly Property NumeroElementi As Integer
-            Get
-                Return Elementi.Count
-            End Get
-        End Property
     End Class
 
     ''' <summary>A nested list of elements; its titles are moved down by Livello levels.</summary>
@@ -237,11 +224,6 @@ Namespace OmniaIS
         Public Sub New(ByVal cont As IRelInsElementi)
             MyBase.New(cont)
         End Sub
-        Public ReadOnly Property NumeroRighe As Integer
-            Get
-                Return Righe.Count
-            End Get
-        End Property
         ''' <summary>Number of columns: the widest row, counting spans.</summary>
         Friend Function NumeroColonne() As Integer
             Dim n As Integer = 1
