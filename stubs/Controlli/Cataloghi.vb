@@ -331,6 +331,35 @@ Namespace OmniaIS
         Public Property PassoElica As Double
         Public Property SpessoreInternoElica As Double
         Public Property SpessoreEsternoElica As Double
+
+        ''' <summary>Area of the tube's ring section, pi/4 (de^2 - di^2).</summary>
+        Public ReadOnly Property AreaFusto As Double
+            Get
+                Return Math.PI / 4 * (DiametroEsternoFusto ^ 2 - DiametroInternoFusto ^ 2)
+            End Get
+        End Property
+
+        ''' <summary>Second moment of area of the ring, pi/64 (de^4 - di^4).</summary>
+        Public ReadOnly Property MomJFusto As Double
+            Get
+                Return Math.PI / 64 * (DiametroEsternoFusto ^ 4 - DiametroInternoFusto ^ 4)
+            End Get
+        End Property
+
+        ''' <summary>Elastic section modulus of the ring, J / (de/2).</summary>
+        Public ReadOnly Property ModWelFusto As Double
+            Get
+                If DiametroEsternoFusto <= 0 Then Return 0
+                Return MomJFusto / (DiametroEsternoFusto / 2)
+            End Get
+        End Property
+
+        ''' <summary>Gross area of the shaft, pi/4 de^2 (the hollow counted as full).</summary>
+        Public ReadOnly Property AreaLorda As Double
+            Get
+                Return Math.PI / 4 * DiametroEsternoFusto ^ 2
+            End Get
+        End Property
     End Class
 
     ''' <summary>Catalogue of helix tubes.</summary>

@@ -504,9 +504,10 @@ Namespace OmniaIS
             End Get
         End Property
 
-        Public ReadOnly Property GriTitoloRighe(ByVal irig As Integer) As TabRiga
+        ''' <summary>The row headers, one a row (follows GriNumRig).</summary>
+        Public ReadOnly Property GriTitoloRighe As ReadOnlyCollection(Of TabRiga)
             Get
-                Return m_righe(irig)
+                Return m_righe.AsReadOnly()
             End Get
         End Property
 

@@ -168,6 +168,7 @@ Namespace OmniaIS
         End Sub
 
         Protected Overrides Sub OnLayout(ByVal levent As LayoutEventArgs)
+            MyBase.OnLayout(levent)
             Dim y As Integer = 3 + AutoScrollPosition.Y
             Dim w As Integer = Math.Max(10, ClientSize.Width - 6)
             For i As Integer = 0 To Controls.Count - 1
@@ -176,7 +177,6 @@ Namespace OmniaIS
                 c.SetBounds(3, y, w, c.Height, BoundsSpecified.Location Or BoundsSpecified.Width)
                 y += c.Height + 3
             Next
-            MyBase.OnLayout(levent)
         End Sub
 
         Protected Overrides Sub OnControlAdded(ByVal e As ControlEventArgs)
