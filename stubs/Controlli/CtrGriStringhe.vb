@@ -666,6 +666,7 @@ Namespace OmniaIS
             col.Width = Math.Max(5, c.Larghezza)
             col.ReadOnly = m_solaLettura OrElse c.SolaLettura
             If c.ColTesto <> Color.Empty Then col.HeaderCell.Style.ForeColor = c.ColTesto
+            If c.ColSfondo <> Color.Empty Then col.HeaderCell.Style.BackColor = c.ColSfondo
             If Categoria(c.TipoDato) = TabTipoDato.Numero OrElse Categoria(c.TipoDato) = TabTipoDato.Intero Then
                 col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             End If
