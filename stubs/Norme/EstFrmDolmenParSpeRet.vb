@@ -186,13 +186,5 @@ Namespace OmniaIS
         End Property
     End Class
 
-    Partial Public Class EstDolmen
-        ''' <summary>A set of NTC 2018 materials (concrete, bars, hollow-section steel), e.g. read from a file.</summary>
-        Public Class PropMaterialiNTC18
-            Public CaCls As New NorNTC17gen18.DatiCls
-            Public CaAcciaio As New NorNTC17gen18.DatiBar
-            Public AcciaioSezCava As New NorNTC17gen18.DatiAcc
-        End Class
-    End Class
 
 End Namespace
