@@ -160,7 +160,7 @@ Partial Public Class DlgOpzioniCalcolo
     ''' Accepts 1..50 inclusive; a value such as 0.5 or 50.1 is refused and the text does not
     ''' change.
     ''' </summary>
-    Private Sub c_dzmax_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_dzmax_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs) Handles c_dzmax_por.ISNumTextChanging
         If e.ValoreNuovo < 1 OrElse e.ValoreNuovo > 50 Then
             e.ConsentiModifica = False
         Else
@@ -171,7 +171,7 @@ Partial Public Class DlgOpzioniCalcolo
     ''' <summary>
     ''' Range 5..50 inclusive, narrower at the low end than c_dzmax_por's 1..50.
     ''' </summary>
-    Private Sub c_dzmax_solnot_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_dzmax_solnot_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs) Handles c_dzmax_solnot.ISNumTextChanging
         If e.ValoreNuovo < 5 OrElse e.ValoreNuovo > 50 Then
             e.ConsentiModifica = False
         Else
@@ -203,7 +203,7 @@ Partial Public Class DlgOpzioniCalcolo
     ''' <summary>
     ''' Range 0..25 inclusive; zero is allowed here, unlike the other fields.
     ''' </summary>
-    Private Sub c_ver_cadt_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_ver_cadt_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs) Handles c_ver_cadt.ISNumTextChanging
         If e.ValoreNuovo < 0 OrElse e.ValoreNuovo > 25 Then
             e.ConsentiModifica = False
         Else
@@ -216,11 +216,11 @@ Partial Public Class DlgOpzioniCalcolo
     ''' reset values stay in memory even if the dialog is closed another way. ParLeggi then runs
     ''' with m_DisattivaEvento already False, unlike the load in the constructor.
     ''' </summary>
-    Private Sub c_bt_re_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub c_bt_re_Click(ByVal sender As Object, ByVal e As EventArgs) Handles c_bt_re.Click
         g_dp.ParGlo(2).Reimposta()
         ParLeggi()
     End Sub
-    Private Sub c_bt_ok_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub c_bt_ok_Click(ByVal sender As Object, ByVal e As EventArgs) Handles c_bt_ok.Click
         ' ParScrivi catches its own save errors, so this always goes on to set OK and close.
         ParScrivi()
         Me.DialogResult = Windows.Forms.DialogResult.OK

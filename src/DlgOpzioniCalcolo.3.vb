@@ -3,7 +3,7 @@ Imports MideVan
 Partial Public Class DlgOpzioniCalcolo
     Inherits System.Windows.Forms.Form
 
-    Private Sub c_bt_canc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_bt_canc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_bt_canc.Click
         ' Cancel copies the saved parameters back over the global ones before closing.
         g_dp.ParGlo.Copia(m_p1)
 

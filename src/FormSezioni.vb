@@ -563,7 +563,7 @@ Partial Public Class FormSezioni
     ''' Enter commits the description, and so does leaving the box. Both paths store the text and
     ''' then refresh the controls and the preview under the guard.
     ''' </summary>
-    Private Sub c_dessez_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub c_dessez_KeyDown(sender As Object, e As KeyEventArgs) Handles c_dessez.KeyDown
         '
         If m_DisattivaEvento Then Exit Sub
         '
@@ -581,7 +581,7 @@ Partial Public Class FormSezioni
         '
     End Sub
 
-    Private Sub c_dessez_Leave(sender As Object, e As EventArgs)
+    Private Sub c_dessez_Leave(sender As Object, e As EventArgs) Handles c_dessez.Leave
         '
         If m_DisattivaEvento Then Exit Sub
         '
@@ -601,7 +601,7 @@ Partial Public Class FormSezioni
     ''' Clicking a labelled dimension in the picture focuses the matching input. The click names
     ''' match the letters of the fields.
     ''' </summary>
-    Private Sub c_img_circ_ISPanMouseClick(ByVal sender As System.Object, ByVal e As OmniaIS.CtrPanMappaImmagine.ISPanMouseClickEventArgs)
+    Private Sub c_img_circ_ISPanMouseClick(ByVal sender As System.Object, ByVal e As OmniaIS.CtrPanMappaImmagine.ISPanMouseClickEventArgs) Handles c_img_circ.ISPanMouseClick
         '
         ' segnale: 
         '   ISPanMouseClick
@@ -620,7 +620,7 @@ Partial Public Class FormSezioni
         '
     End Sub
 
-    Private Sub c_circ_d_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_circ_d_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs) Handles c_circ_d.ISNumTextChanging
         ' viene generato quando il valore e' in corso di modifica
         ' manipolando questo valore si puo' controllare il comportamento del programma
         '   e.ValoreNuovo  valore numerico che si vuole attribuire al controllo
@@ -634,7 +634,7 @@ Partial Public Class FormSezioni
         End If
     End Sub
 
-    Private Sub c_circ_d_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_circ_d_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_circ_d.ISNumTextChanged
         '
         ' viene generato quando il utente effettua delle modifiche
         ' associa il valore modificato alla sezione
@@ -657,7 +657,7 @@ Partial Public Class FormSezioni
         '
     End Sub
 
-    Private Sub c_img_rett_ISPanMouseClick(ByVal sender As System.Object, ByVal e As OmniaIS.CtrPanMappaImmagine.ISPanMouseClickEventArgs)
+    Private Sub c_img_rett_ISPanMouseClick(ByVal sender As System.Object, ByVal e As OmniaIS.CtrPanMappaImmagine.ISPanMouseClickEventArgs) Handles c_img_rett.ISPanMouseClick
         '
         ' segnale: 
         '   ISPanMouseClick
@@ -680,7 +680,7 @@ Partial Public Class FormSezioni
         '
     End Sub
 
-    Private Sub c_rett_a_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_rett_a_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs) Handles c_rett_a.ISNumTextChanging
         ' viene generato quando il valore e' in corso di modifica
         ' manipolando questo valore si puo' controllare il comportamento del programma
         '   e.ValoreNuovo  valore numerico che si vuole attribuire al controllo
@@ -693,7 +693,7 @@ Partial Public Class FormSezioni
         End If
     End Sub
 
-    Private Sub c_rett_a_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_rett_a_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_rett_a.ISNumTextChanged
         '
         ' viene generato quando il utente effettua delle modifiche
         ' associa il valore modificato alla sezione
@@ -716,7 +716,7 @@ Partial Public Class FormSezioni
         '
     End Sub
 
-    Private Sub c_rett_b_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_rett_b_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs) Handles c_rett_b.ISNumTextChanging
         ' viene generato quando il valore e' in corso di modifica
         ' manipolando questo valore si puo' controllare il comportamento del programma
         '   e.ValoreNuovo  valore numerico che si vuole attribuire al controllo
@@ -728,7 +728,7 @@ Partial Public Class FormSezioni
         End If
     End Sub
 
-    Private Sub c_rett_b_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_rett_b_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_rett_b.ISNumTextChanged
         '
         ' viene generato quando il utente effettua delle modifiche
         ' associa il valore modificato alla sezione
@@ -749,7 +749,7 @@ Partial Public Class FormSezioni
         '
     End Sub
 
-    Private Sub c_img_tsi_ISPanMouseClick(ByVal sender As System.Object, ByVal e As OmniaIS.CtrPanMappaImmagine.ISPanMouseClickEventArgs)
+    Private Sub c_img_tsi_ISPanMouseClick(ByVal sender As System.Object, ByVal e As OmniaIS.CtrPanMappaImmagine.ISPanMouseClickEventArgs) Handles c_img_tsi.ISPanMouseClick
         '
         ' segnale: 
         '   ISPanMouseClick
@@ -784,7 +784,7 @@ Partial Public Class FormSezioni
         '
     End Sub
 
-    Private Sub c_tsi_a_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_tsi_a_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs) Handles c_tsi_a.ISNumTextChanging
         ' viene generato quando il valore e' in corso di modifica
         ' manipolando questo valore si puo' controllare il comportamento del programma
         '   e.ValoreNuovo  valore numerico che si vuole attribuire al controllo
@@ -796,7 +796,7 @@ Partial Public Class FormSezioni
         End If
     End Sub
 
-    Private Sub c_tsi_a_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tsi_a_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tsi_a.ISNumTextChanged
         '
         ' viene generato quando il utente effettua delle modifiche
         ' associa il valore modificato alla sezione
@@ -817,7 +817,7 @@ Partial Public Class FormSezioni
         '
     End Sub
 
-    Private Sub c_tsi_b_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_tsi_b_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs) Handles c_tsi_b.ISNumTextChanging
         ' viene generato quando il valore e' in corso di modifica
         ' manipolando questo valore si puo' controllare il comportamento del programma
         '   e.ValoreNuovo  valore numerico che si vuole attribuire al controllo
@@ -829,7 +829,7 @@ Partial Public Class FormSezioni
         End If
     End Sub
 
-    Private Sub c_tsi_b_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tsi_b_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tsi_b.ISNumTextChanged
         '
         ' viene generato quando il utente effettua delle modifiche
         ' associa il valore modificato alla sezione
@@ -850,7 +850,7 @@ Partial Public Class FormSezioni
         '
     End Sub
 
-    Private Sub c_tsi_c_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_tsi_c_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs) Handles c_tsi_c.ISNumTextChanging
         ' viene generato quando il valore e' in corso di modifica
         ' manipolando questo valore si puo' controllare il comportamento del programma
         '   e.ValoreNuovo  valore numerico che si vuole attribuire al controllo
@@ -862,7 +862,7 @@ Partial Public Class FormSezioni
         End If
     End Sub
 
-    Private Sub c_tsi_c_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tsi_c_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tsi_c.ISNumTextChanged
         '
         ' viene generato quando il utente effettua delle modifiche
         ' associa il valore modificato alla sezione
@@ -883,7 +883,7 @@ Partial Public Class FormSezioni
         '
     End Sub
 
-    Private Sub c_tsi_d_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_tsi_d_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs) Handles c_tsi_d.ISNumTextChanging
         ' viene generato quando il valore e' in corso di modifica
         ' manipolando questo valore si puo' controllare il comportamento del programma
         '   e.ValoreNuovo  valore numerico che si vuole attribuire al controllo
@@ -895,7 +895,7 @@ Partial Public Class FormSezioni
         End If
     End Sub
 
-    Private Sub c_tsi_d_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tsi_d_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tsi_d.ISNumTextChanged
         '
         ' viene generato quando il utente effettua delle modifiche
         ' associa il valore modificato alla sezione
@@ -916,7 +916,7 @@ Partial Public Class FormSezioni
         '
     End Sub
 
-    Private Sub c_tsi_e_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_tsi_e_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs) Handles c_tsi_e.ISNumTextChanging
         ' viene generato quando il valore e' in corso di modifica
         ' manipolando questo valore si puo' controllare il comportamento del programma
         '   e.ValoreNuovo  valore numerico che si vuole attribuire al controllo
@@ -928,7 +928,7 @@ Partial Public Class FormSezioni
         End If
     End Sub
 
-    Private Sub c_tsi_e_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tsi_e_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tsi_e.ISNumTextChanged
         '
         ' viene generato quando il utente effettua delle modifiche
         ' associa il valore modificato alla sezione

@@ -59,5 +59,6 @@ Partial Class FormTipoPalo
     Friend WithEvents c_cmcad_griy0 As System.Windows.Forms.ToolStripTextBox
     Friend WithEvents c_tool_inp As System.Windows.Forms.ToolStrip
     Friend WithEvents c_tool_inp_lab As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents c_vite_syrarel As System.Windows.Forms.Label
 
 End Class

@@ -613,7 +613,7 @@ Partial Public Class FormTipoPalo
 
     End Sub
 
-    Private Sub c_circ_tp_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_circ_tp_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_circ_tp.SelectedIndexChanged
 
         ' Verifica coerenza
         If m_DisattivaEvento Then Exit Sub
@@ -634,7 +634,7 @@ Partial Public Class FormTipoPalo
 
     End Sub
 
-    Private Sub c_circ_cls_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_circ_cls_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_circ_cls.SelectedIndexChanged
 
         ' Verifica coerenza
         If m_DisattivaEvento Then Exit Sub
@@ -655,7 +655,7 @@ Partial Public Class FormTipoPalo
 
     End Sub
 
-    Private Sub c_circ_bar_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_circ_bar_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_circ_bar.SelectedIndexChanged
 
         ' Verifica coerenza
         If m_DisattivaEvento Then Exit Sub
@@ -676,7 +676,7 @@ Partial Public Class FormTipoPalo
 
     End Sub
 
-    Private Sub c_circ_al_cf_ISNumTextChanging(ByVal sender As Object, ByVal e As CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_circ_al_cf_ISNumTextChanging(ByVal sender As Object, ByVal e As CtrNumero.ISNumTextChangingEventArgs) Handles c_circ_al_cf.ISNumTextChanging
 
         ' Verifica coerenza
         If m_DisattivaEvento Then Exit Sub
@@ -687,7 +687,7 @@ Partial Public Class FormTipoPalo
 
     End Sub
 
-    Private Sub c_circ_al_cf_ISNumTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_circ_al_cf_ISNumTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_circ_al_cf.ISNumTextChanged
 
         ' Verifica coerenza
         If m_DisattivaEvento Then Exit Sub
@@ -708,7 +708,7 @@ Partial Public Class FormTipoPalo
 
     End Sub
 
-    Private Sub c_circ_al_frt_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_circ_al_frt_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_circ_al_frt.SelectedIndexChanged
 
         ' Verifica coerenza
         If m_DisattivaEvento Then Exit Sub
@@ -732,7 +732,7 @@ Partial Public Class FormTipoPalo
 
     End Sub
 
-    Private Sub c_circ_al_frcm_ISNumTextChanging(ByVal sender As Object, ByVal e As CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_circ_al_frcm_ISNumTextChanging(ByVal sender As Object, ByVal e As CtrNumero.ISNumTextChangingEventArgs) Handles c_circ_al_frcm.ISNumTextChanging
 
         ' Verifica coerenza
         If m_DisattivaEvento Then Exit Sub
@@ -743,7 +743,7 @@ Partial Public Class FormTipoPalo
 
     End Sub
 
-    Private Sub c_circ_al_frcm_ISNumTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_circ_al_frcm_ISNumTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_circ_al_frcm.ISNumTextChanged
 
         ' Verifica coerenza
         If m_DisattivaEvento Then Exit Sub
@@ -762,7 +762,7 @@ Partial Public Class FormTipoPalo
 
     End Sub
 
-    Private Sub c_circ_al_frnd_ISNumTextChanging(ByVal sender As Object, ByVal e As CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_circ_al_frnd_ISNumTextChanging(ByVal sender As Object, ByVal e As CtrNumero.ISNumTextChangingEventArgs) Handles c_circ_al_frnd.ISNumTextChanging
 
         ' Verifica coerenza
         If m_DisattivaEvento Then Exit Sub
@@ -773,7 +773,7 @@ Partial Public Class FormTipoPalo
 
     End Sub
 
-    Private Sub c_circ_al_frnd_ISNumTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_circ_al_frnd_ISNumTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_circ_al_frnd.ISNumTextChanged
 
         ' Verifica coerenza
         If m_DisattivaEvento Then Exit Sub
@@ -793,7 +793,7 @@ Partial Public Class FormTipoPalo
     End Sub
 
 
-    Private Sub c_circ_al_ac_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_circ_al_ac_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_circ_al_ac.CheckedChanged
 
         ' Verifica coerenza
         If m_DisattivaEvento Then Exit Sub
@@ -816,7 +816,7 @@ Partial Public Class FormTipoPalo
 
     End Sub
 
-    Private Sub c_circ_al_cam_ISGriTextChanging(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriTextChangingEventArgs)
+    Private Sub c_circ_al_cam_ISGriTextChanging(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriTextChangingEventArgs) Handles c_circ_al_cam.ISGriTextChanging
 
         ' Verifica coerenza
         If m_DisattivaEvento Then Exit Sub
@@ -852,7 +852,7 @@ Partial Public Class FormTipoPalo
 
     End Sub
 
-    Private Sub c_circ_al_cam_ISGriTextChanged(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriIndexEventArgs)
+    Private Sub c_circ_al_cam_ISGriTextChanged(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriIndexEventArgs) Handles c_circ_al_cam.ISGriTextChanged
 
         ' Verifica coerenza
         If m_DisattivaEvento Then Exit Sub
@@ -876,7 +876,7 @@ Partial Public Class FormTipoPalo
 
     End Sub
 
-    Private Sub c_circ_al_camagg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_circ_al_camagg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_circ_al_camagg.Click
 
         ' Verifica coerenza
         If m_tpa <> TipoPalo.PaloCircolareCA Then Exit Sub

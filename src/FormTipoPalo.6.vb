@@ -4,7 +4,7 @@ Partial Public Class FormTipoPalo
     Inherits Form
 
 #Region "Palo circolare CA"
-    Private Sub c_circ_al_cameli_Click(sender As Object, e As EventArgs)
+    Private Sub c_circ_al_cameli_Click(sender As Object, e As EventArgs) Handles c_circ_al_cameli.Click
         If (m_tpa <> TipoPalo.PaloCircolareCA) Then Exit Sub
 
         ' A round RC pile here keeps at least one reinforcement field. Deleting stops at 1.
@@ -33,7 +33,7 @@ Partial Public Class FormTipoPalo
 #End Region
 
 #Region "Palo circolare CA asta profonda"
-    Private Sub c_circ_at_ts_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub c_circ_at_ts_SelectedIndexChanged(sender As Object, e As EventArgs) Handles c_circ_at_ts.SelectedIndexChanged
         If (Me.m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.PaloCircolareCA) Then Exit Sub
 
@@ -52,7 +52,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_circ_at_ac_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub c_circ_at_ac_CheckedChanged(sender As Object, e As EventArgs) Handles c_circ_at_ac.CheckedChanged
         If (Me.m_DisattivaEvento = True) Then Exit Sub
 
         If (c_circ_at_ac.Checked = True) Then
@@ -70,7 +70,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_circ_at_lpcm_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_circ_at_lpcm_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs) Handles c_circ_at_lpcm.ISNumTextChanging
         If (Me.m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.PaloCircolareCA) Then Exit Sub
 
@@ -81,7 +81,7 @@ Partial Public Class FormTipoPalo
         End If
     End Sub
 
-    Private Sub c_circ_at_lpcm_ISNumTextChanged(sender As Object, e As EventArgs)
+    Private Sub c_circ_at_lpcm_ISNumTextChanged(sender As Object, e As EventArgs) Handles c_circ_at_lpcm.ISNumTextChanged
         If (Me.m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.PaloCircolareCA) Then Exit Sub
 
@@ -94,7 +94,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_circ_at_lpnd_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_circ_at_lpnd_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs) Handles c_circ_at_lpnd.ISNumTextChanging
         If (Me.m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.PaloCircolareCA) Then Exit Sub
 
@@ -104,7 +104,7 @@ Partial Public Class FormTipoPalo
         End If
     End Sub
 
-    Private Sub c_circ_at_lpnd_ISNumTextChanged(sender As Object, e As EventArgs)
+    Private Sub c_circ_at_lpnd_ISNumTextChanged(sender As Object, e As EventArgs) Handles c_circ_at_lpnd.ISNumTextChanged
         If (Me.m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.PaloCircolareCA) Then Exit Sub
 
@@ -117,7 +117,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_circ_at_cam_ISGriTextChanging(sender As Object, e As CtrGriStringhe.ISGriTextChangingEventArgs)
+    Private Sub c_circ_at_cam_ISGriTextChanging(sender As Object, e As CtrGriStringhe.ISGriTextChangingEventArgs) Handles c_circ_at_cam.ISGriTextChanging
         If (m_DisattivaEvento = True) Then Exit Sub
 
         Dim ig As CtrGriStringhe.ISGriIndexEventArgs = e
@@ -149,7 +149,7 @@ Partial Public Class FormTipoPalo
         End Select
     End Sub
 
-    Private Sub c_circ_at_cam_ISGriTextChanged(sender As Object, e As CtrGriStringhe.ISGriIndexEventArgs)
+    Private Sub c_circ_at_cam_ISGriTextChanged(sender As Object, e As CtrGriStringhe.ISGriIndexEventArgs) Handles c_circ_at_cam.ISGriTextChanged
         If (m_DisattivaEvento = True) Then Exit Sub
 
         Select Case (e.ICol)
@@ -171,7 +171,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_circ_at_camagg_Click(sender As Object, e As EventArgs)
+    Private Sub c_circ_at_camagg_Click(sender As Object, e As EventArgs) Handles c_circ_at_camagg.Click
         If (m_tpa <> TipoPalo.PaloCircolareCA) Then Exit Sub
 
         ' At most 10 deep-bar fields.
@@ -193,7 +193,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_circ_at_cameli_Click(sender As Object, e As EventArgs)
+    Private Sub c_circ_at_cameli_Click(sender As Object, e As EventArgs) Handles c_circ_at_cameli.Click
         If (m_tpa <> TipoPalo.PaloCircolareCA) Then Exit Sub
 
         ' The removal button keeps at least one deep-bar field. The check box is the only path to
@@ -337,7 +337,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_micr_acc_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub c_micr_acc_SelectedIndexChanged(sender As Object, e As EventArgs) Handles c_micr_acc.SelectedIndexChanged
         If (m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.Micropalo) Then Exit Sub
 
@@ -352,7 +352,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_micr_cls_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub c_micr_cls_SelectedIndexChanged(sender As Object, e As EventArgs) Handles c_micr_cls.SelectedIndexChanged
         If (m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.Micropalo) Then Exit Sub
 
@@ -367,7 +367,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_micr_tinr_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub c_micr_tinr_SelectedIndexChanged(sender As Object, e As EventArgs) Handles c_micr_tinr.SelectedIndexChanged
         If (m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.Micropalo) Then Exit Sub
 
@@ -387,7 +387,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_micr_tri_ISGriTextChanging(sender As Object, e As CtrGriStringhe.ISGriTextChangingEventArgs)
+    Private Sub c_micr_tri_ISGriTextChanging(sender As Object, e As CtrGriStringhe.ISGriTextChangingEventArgs) Handles c_micr_tri.ISGriTextChanging
         If (m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.Micropalo) Then Exit Sub
 
@@ -403,7 +403,7 @@ Partial Public Class FormTipoPalo
         End Select
     End Sub
 
-    Private Sub c_micr_tri_ISGriTextChanged(sender As Object, e As CtrGriStringhe.ISGriIndexEventArgs)
+    Private Sub c_micr_tri_ISGriTextChanged(sender As Object, e As CtrGriStringhe.ISGriIndexEventArgs) Handles c_micr_tri.ISGriTextChanged
         If (m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.Micropalo) Then Exit Sub
 
@@ -434,7 +434,7 @@ Partial Public Class FormTipoPalo
     ''' Only highlights the selected stretch in the drawing. No data changes, so OFAggiorna is not
     ''' called.
     ''' </summary>
-    Private Sub c_micr_tri_ISGriSelectedIndexChanged(sender As Object, e As CtrGriStringhe.ISGriSelectedIndexChangedEventArgs)
+    Private Sub c_micr_tri_ISGriSelectedIndexChanged(sender As Object, e As CtrGriStringhe.ISGriSelectedIndexChangedEventArgs) Handles c_micr_tri.ISGriSelectedIndexChanged
         If (m_DisattivaEvento = True) Then Exit Sub
 
         Me.m_DisattivaEvento = True
@@ -442,7 +442,7 @@ Partial Public Class FormTipoPalo
         Me.m_DisattivaEvento = False
     End Sub
 
-    Private Sub c_micr_tri_agg_Click(sender As Object, e As EventArgs)
+    Private Sub c_micr_tri_agg_Click(sender As Object, e As EventArgs) Handles c_micr_tri_agg.Click
         If (m_tpa <> TipoPalo.Micropalo) Then Exit Sub
 
         ' At most 10 injected stretches per micropile.
@@ -464,7 +464,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_micr_tri_eli_Click(sender As Object, e As EventArgs)
+    Private Sub c_micr_tri_eli_Click(sender As Object, e As EventArgs) Handles c_micr_tri_eli.Click
         If (m_tpa <> TipoPalo.Micropalo) Then Exit Sub
 
         ' Unlike reinforcement fields, injected stretches may drop to zero. Only an empty list
@@ -490,7 +490,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_micr_la_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_micr_la_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs) Handles c_micr_la.ISNumTextChanging
         If (m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.Micropalo) Then Exit Sub
 
@@ -502,7 +502,7 @@ Partial Public Class FormTipoPalo
         End If
     End Sub
 
-    Private Sub c_micr_la_ISNumTextChanged(sender As Object, e As EventArgs)
+    Private Sub c_micr_la_ISNumTextChanged(sender As Object, e As EventArgs) Handles c_micr_la.ISNumTextChanged
         If (m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.Micropalo) Then Exit Sub
 
@@ -517,7 +517,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_micr_taf_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub c_micr_taf_SelectedIndexChanged(sender As Object, e As EventArgs) Handles c_micr_taf.SelectedIndexChanged
         If (m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.Micropalo) Then Exit Sub
 
@@ -538,7 +538,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_micr_prmi_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub c_micr_prmi_ValueChanged(sender As Object, e As EventArgs) Handles c_micr_prmi.ValueChanged
         If (m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.Micropalo) Then Exit Sub
 
@@ -556,7 +556,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_micr_prme_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub c_micr_prme_ValueChanged(sender As Object, e As EventArgs) Handles c_micr_prme.ValueChanged
         If (m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.Micropalo) Then Exit Sub
 
@@ -578,7 +578,7 @@ Partial Public Class FormTipoPalo
     ''' Changing the selected segment only refreshes the boxes and the highlight. g_db is not
     ''' changed.
     ''' </summary>
-    Private Sub c_vite_con_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub c_vite_con_SelectedIndexChanged(sender As Object, e As EventArgs) Handles c_vite_con.SelectedIndexChanged
         If (Me.m_DisattivaEvento = True) Then Exit Sub
 
         Me.m_DisattivaEvento = True
@@ -587,7 +587,7 @@ Partial Public Class FormTipoPalo
         Me.m_DisattivaEvento = False
     End Sub
 
-    Private Sub c_vite_con_agg_Click(sender As Object, e As EventArgs)
+    Private Sub c_vite_con_agg_Click(sender As Object, e As EventArgs) Handles c_vite_con_agg.Click
         If (m_tpa <> TipoPalo.PaloViteAcciaio) Then Exit Sub
 
         ' At most 20 segments per screw pile.
@@ -610,7 +610,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_vite_con_eli_Click(sender As Object, e As EventArgs)
+    Private Sub c_vite_con_eli_Click(sender As Object, e As EventArgs) Handles c_vite_con_eli.Click
         If (m_tpa <> TipoPalo.PaloViteAcciaio) Then Exit Sub
 
         ' A screw pile keeps at least one segment.
@@ -635,7 +635,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_vite_con_su_Click(sender As Object, e As EventArgs)
+    Private Sub c_vite_con_su_Click(sender As Object, e As EventArgs) Handles c_vite_con_su.Click
         If (m_tpa <> TipoPalo.PaloViteAcciaio) Then Exit Sub
         If (g_db.tv2_connro(m_ipa) <= 1) Then Exit Sub
 
@@ -657,7 +657,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_vite_con_giu_Click(sender As Object, e As EventArgs)
+    Private Sub c_vite_con_giu_Click(sender As Object, e As EventArgs) Handles c_vite_con_giu.Click
         If (m_tpa <> TipoPalo.PaloViteAcciaio) Then Exit Sub
         If (g_db.tv2_connro(m_ipa) <= 1) Then Exit Sub
 
@@ -679,7 +679,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_vite_conh_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_vite_conh_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs) Handles c_vite_conh.ISNumTextChanging
         If (Me.m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.PaloViteAcciaio) Then Exit Sub
 
@@ -694,7 +694,7 @@ Partial Public Class FormTipoPalo
         End If
     End Sub
 
-    Private Sub c_vite_conh_ISNumTextChanged(sender As Object, e As EventArgs)
+    Private Sub c_vite_conh_ISNumTextChanged(sender As Object, e As EventArgs) Handles c_vite_conh.ISNumTextChanged
         If (Me.m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.PaloViteAcciaio) Then Exit Sub
 
@@ -712,7 +712,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_vite_condi_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_vite_condi_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs) Handles c_vite_condi.ISNumTextChanging
         If (Me.m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.PaloViteAcciaio) Then Exit Sub
 
@@ -726,7 +726,7 @@ Partial Public Class FormTipoPalo
         End If
     End Sub
 
-    Private Sub c_vite_condi_ISNumTextChanged(sender As Object, e As EventArgs)
+    Private Sub c_vite_condi_ISNumTextChanged(sender As Object, e As EventArgs) Handles c_vite_condi.ISNumTextChanged
         If (Me.m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.PaloViteAcciaio) Then Exit Sub
 
@@ -744,7 +744,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_vite_conde_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_vite_conde_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs) Handles c_vite_conde.ISNumTextChanging
         If (Me.m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.PaloViteAcciaio) Then Exit Sub
 
@@ -759,7 +759,7 @@ Partial Public Class FormTipoPalo
         End If
     End Sub
 
-    Private Sub c_vite_conde_ISNumTextChanged(sender As Object, e As EventArgs)
+    Private Sub c_vite_conde_ISNumTextChanged(sender As Object, e As EventArgs) Handles c_vite_conde.ISNumTextChanged
         If (Me.m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.PaloViteAcciaio) Then Exit Sub
 
@@ -777,7 +777,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_vite_conds_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_vite_conds_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs) Handles c_vite_conds.ISNumTextChanging
         If (Me.m_DisattivaEvento = True) Then Exit Sub
         If (m_tpa <> TipoPalo.PaloViteAcciaio) Then Exit Sub
 

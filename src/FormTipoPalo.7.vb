@@ -282,7 +282,7 @@ Partial Public Class FormTipoPalo
         End If
     End Sub
 
-    Private Sub c_vite_syrarel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_vite_syrarel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_vite_syrarel.Click
         If m_DisattivaEvento Then Exit Sub
         ' Any failure to open the page is swallowed so the dialog stays usable.
         Try
@@ -290,11 +290,11 @@ Partial Public Class FormTipoPalo
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub c_vite_syrarel_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_vite_syrarel_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_vite_syrarel.MouseEnter
         ' Hover highlight. MouseLeave restores a transparent background.
         c_vite_syrarel.BackColor = System.Drawing.SystemColors.HotTrack
     End Sub
-    Private Sub c_vite_syrarel_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_vite_syrarel_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_vite_syrarel.MouseLeave
         c_vite_syrarel.BackColor = System.Drawing.Color.Transparent
     End Sub
 

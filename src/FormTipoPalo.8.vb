@@ -11,7 +11,7 @@ Partial Public Class FormTipoPalo
 
 #Region "GENERICO"
 
-    Private Sub c_gene_at_lpnd_ISNumTextChanged(sender As Object, e As EventArgs)
+    Private Sub c_gene_at_lpnd_ISNumTextChanged(sender As Object, e As EventArgs) Handles c_gene_at_lpnd.ISNumTextChanged
         ' While m_DisattivaEvento is True the form is refilling its own controls, so handlers exit
         ' at once; otherwise each refresh would write the shown values back into g_db and fire
         ' further refreshes.
@@ -35,7 +35,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_lpcm_at_lpcm_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_lpcm_at_lpcm_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs) Handles c_gene_at_lpcm.ISNumTextChanging
         If m_DisattivaEvento = True Then Exit Sub
         If m_tpa <> TipoPalo.PaloGenerico Then Exit Sub
         Dim indre As Integer                                                            'indice del risultato
@@ -46,7 +46,7 @@ Partial Public Class FormTipoPalo
         If e.ValoreNuovo < 0 Then e.ConsentiModifica = False
     End Sub
 
-    Private Sub c_lpcm_at_lpcm_ISNumTextChanged(sender As Object, e As EventArgs)
+    Private Sub c_lpcm_at_lpcm_ISNumTextChanged(sender As Object, e As EventArgs) Handles c_gene_at_lpcm.ISNumTextChanged
         If m_DisattivaEvento = True Then Exit Sub
         If m_tpa <> TipoPalo.PaloGenerico Then Exit Sub
         Dim indre As Integer                                                            'indice del risultato
@@ -59,7 +59,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_lpcm_at_ps_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_lpcm_at_ps_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs) Handles c_gene_at_ps.ISNumTextChanging
         If m_DisattivaEvento = True Then Exit Sub
         If m_tpa <> TipoPalo.PaloGenerico Then Exit Sub
         Dim indre As Integer                                                            'indice del risultato
@@ -68,7 +68,7 @@ Partial Public Class FormTipoPalo
         If e.ValoreNuovo < 0 Then e.ConsentiModifica = False
     End Sub
 
-    Private Sub c_lpcm_at_ps_ISNumTextChanged(sender As Object, e As EventArgs)
+    Private Sub c_lpcm_at_ps_ISNumTextChanged(sender As Object, e As EventArgs) Handles c_gene_at_ps.ISNumTextChanged
         If m_DisattivaEvento = True Then Exit Sub
         If m_tpa <> TipoPalo.PaloGenerico Then Exit Sub
         Dim indre As Integer                                                            'indice del risultato
@@ -81,7 +81,7 @@ Partial Public Class FormTipoPalo
         m_prc.OFAggiorna(Me)
     End Sub
 
-    Private Sub c_lpcm_at_fi_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_lpcm_at_fi_ISNumTextChanging(sender As Object, e As CtrNumero.ISNumTextChangingEventArgs) Handles c_gene_at_fi.ISNumTextChanging
         If m_DisattivaEvento = True Then Exit Sub
         If m_tpa <> TipoPalo.PaloGenerico Then Exit Sub
         Dim indre As Integer                                                            'indice del risultato
@@ -90,7 +90,7 @@ Partial Public Class FormTipoPalo
         If e.ValoreNuovo < 0 Then e.ConsentiModifica = False
     End Sub
 
-    Private Sub c_lpcm_at_fi_ISNumTextChanged(sender As Object, e As EventArgs)
+    Private Sub c_lpcm_at_fi_ISNumTextChanged(sender As Object, e As EventArgs) Handles c_gene_at_fi.ISNumTextChanged
         If m_DisattivaEvento = True Then Exit Sub
         If m_tpa <> TipoPalo.PaloGenerico Then Exit Sub
         Dim indre As Integer                                                            'indice del risultato
@@ -313,7 +313,7 @@ Partial Public Class FormTipoPalo
     End Sub
 
     'gestione svuotamento lista
-    Private Sub c_bt_svu_Click(sender As Object, ByVal e As EventArgs)
+    Private Sub c_bt_svu_Click(sender As Object, ByVal e As EventArgs) Handles c_bt_svu.Click
         If g_dp.DemoAttiva = True Then                                                  'versione demo
             MessageBox.Show("Operazione non eseguibile in modalità DEMO.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
@@ -337,7 +337,7 @@ Partial Public Class FormTipoPalo
 #Region "EVENTI MENU STRUMENTI"
 
     'gestione apertura menu
-    Private Sub m_stru_DropDownOpening(sender As Object, e As EventArgs)
+    Private Sub m_stru_DropDownOpening(sender As Object, e As EventArgs) Handles m_stru.DropDownOpening
         ' Cancel and cancel-all are enabled only while at least one command is queued.
         If c_cmd_coda.Numero > 0 Then
             m_stru_cmdannult.Enabled = True
@@ -349,42 +349,42 @@ Partial Public Class FormTipoPalo
     End Sub
 
     'gestione esegui calcolo pali
-    Private Sub m_stru_calcola_Click(sender As Object, e As EventArgs)
+    Private Sub m_stru_calcola_Click(sender As Object, e As EventArgs) Handles m_stru_calcola.Click
         c_tool_calcola_Click(sender, e)
     End Sub
 
-    Private Sub c_tool_calcola_Click(sender As Object, e As EventArgs)
+    Private Sub c_tool_calcola_Click(sender As Object, e As EventArgs) Handles c_tool_calcola.Click
         m_prc.ProgEseguiCalcolo(False)
     End Sub
 
     'gestione esegui chiusura
-    Private Sub m_stru_esci_Click(sender As Object, e As EventArgs)
+    Private Sub m_stru_esci_Click(sender As Object, e As EventArgs) Handles m_stru_esci.Click
         c_tool_esci_Click(sender, e)
     End Sub
 
-    Private Sub c_tool_esci_Click(sender As Object, e As EventArgs)
+    Private Sub c_tool_esci_Click(sender As Object, e As EventArgs) Handles c_tool_esci.Click
         Me.Close()
     End Sub
 
     'gestione comando annulla
-    Private Sub m_stru_cmdannult_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub m_stru_cmdannult_Click(sender As System.Object, e As System.EventArgs) Handles m_stru_cmdannult.Click
         ' With an empty queue there is nothing to close or cancel.
         If c_cmd_coda.Numero <= 0 Then Exit Sub
         c_cmd_coda.ChiudiOAnnulla(True)
     End Sub
 
     'gestione comando annulla tutto
-    Private Sub m_stru_cmdanntut_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub m_stru_cmdanntut_Click(sender As System.Object, e As System.EventArgs) Handles m_stru_cmdanntut.Click
         If c_cmd_coda.Numero <= 0 Then Exit Sub
         c_cmd_coda.AnnullaTutto(True)
     End Sub
 
     'gestione comando elimina duplicati
-    Private Sub m_pal_elidop_Click(sender As Object, e As EventArgs)
+    Private Sub m_pal_elidop_Click(sender As Object, e As EventArgs) Handles m_pal_elidop.Click
         c_tool_elidop_Click(sender, e)
     End Sub
 
-    Private Sub c_tool_elidop_Click(sender As Object, e As EventArgs)
+    Private Sub c_tool_elidop_Click(sender As Object, e As EventArgs) Handles c_tool_elidop.Click
         If m_DisattivaEvento = True Then Exit Sub
         g_db.db3_elimina_tipipalo_duplicati()
         ' Bulk removal can shrink the list below the current index. For example, with m_ipa 5 and
@@ -403,11 +403,11 @@ Partial Public Class FormTipoPalo
     End Sub
 
     'gestione comando elimina inutilizzati
-    Private Sub m_pal_elinut_Click(sender As Object, e As EventArgs)
+    Private Sub m_pal_elinut_Click(sender As Object, e As EventArgs) Handles m_pal_elinut.Click
         c_tool_elinut_Click(sender, e)
     End Sub
 
-    Private Sub c_tool_elinut_Click(sender As Object, e As EventArgs)
+    Private Sub c_tool_elinut_Click(sender As Object, e As EventArgs) Handles c_tool_elinut.Click
         If m_DisattivaEvento = True Then Exit Sub
         g_db.db3_elimina_tipipalo_inutilizzati()
         If m_ipa >= g_db.tp3_nro_(m_tpa) Then m_ipa = g_db.tp3_nro_(m_tpa) - 1
@@ -424,7 +424,7 @@ Partial Public Class FormTipoPalo
     End Sub
 
     'gestione comando assegna tutto
-    Private Sub m_pal_asstut_Click(sender As Object, e As EventArgs)
+    Private Sub m_pal_asstut_Click(sender As Object, e As EventArgs) Handles m_pal_asstut.Click
         Dim i As Integer                                                                'contatore punti
         ' Assignment needs a real type and a valid index inside it.
         If m_tpa = TipoPalo.Nessuno Then Exit Sub                                       'esce se tipo non valido
@@ -444,7 +444,7 @@ Partial Public Class FormTipoPalo
     End Sub
 
     'gestione comando assegna selezionate
-    Private Sub m_pal_asssel_Click(sender As Object, e As EventArgs)
+    Private Sub m_pal_asssel_Click(sender As Object, e As EventArgs) Handles m_pal_asssel.Click
         Dim i As Integer                                                                'contatore punti
         Dim lis() As Integer                                                            'lista dei punti
 
@@ -472,7 +472,7 @@ Partial Public Class FormTipoPalo
 #Region "BARRA IMPUT"
 
     'gestione bottoni tastiera inserimento coordinate
-    Private Sub c_tool_inp_txt_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub c_tool_inp_txt_KeyDown(sender As Object, e As KeyEventArgs) Handles c_tool_inp_txt.KeyDown
         If m_DisattivaEvento = True Then Exit Sub                                       'esce se disabilitato
         ' Keys and the current text go to the queue, which reads typed coordinates for the active
         ' command.
@@ -480,7 +480,7 @@ Partial Public Class FormTipoPalo
     End Sub
 
     'gestione bottone escape input x annullamento
-    Private Sub c_tool_inp_txt_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub c_tool_inp_txt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles c_tool_inp_txt.KeyPress
         If m_DisattivaEvento = True Then Exit Sub                                       'esce se disabilitato
         ' Character code 27 is Escape; it cancels the current command just like the menu item.
         If Asc(e.KeyChar) = 27 Then m_stru_cmdannult_Click(sender, e)

@@ -15,7 +15,7 @@ Partial Public Class Principale
 
 #Region "Programmi da manubrio"
 
-    Private Sub m_file_nuovo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub m_file_nuovo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_file_nuovo.Click
         '---------------------------------------------------------------
         'Modulo       : P_Principale.m_file_nuovo_Click
         'Descrizione  : Eventi relativi ai programmi da manubrio.
@@ -25,7 +25,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub m_file_apri_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub m_file_apri_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_file_apri.Click
         '---------------------------------------------------------------
         'Modulo       : P_Principale.m_file_apri_Click
         'Descrizione  : Eventi relativi ai programmi da manubrio.
@@ -35,7 +35,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub m_file_salva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub m_file_salva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_file_salva.Click
         '---------------------------------------------------------------
         'Modulo       : P_Principale.m_file_salva_Click
         'Descrizione  : Eventi relativi ai programmi da manubrio.
@@ -45,7 +45,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub m_file_salvacn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub m_file_salvacn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_file_salvacn.Click
         '---------------------------------------------------------------
         'Modulo       : P_Principale.m_file_salvacn_Click
         'Descrizione  : Eventi relativi ai programmi da manubrio.
@@ -66,7 +66,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub m_file_esci_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub m_file_esci_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_file_esci.Click
         '---------------------------------------------------------------
         'Modulo       : P_Principale.m_file_esci_Click
         'Descrizione  : Eventi relativi ai programmi da manubrio.
@@ -76,7 +76,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub m_stru_opz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub m_stru_opz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_stru_opz.Click
         '---------------------------------------------------------------
         'Modulo       : P_Principale.m_stru_opz_Click
         'Descrizione  : ProgOpzioni.
@@ -86,7 +86,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub m_stru_opzrel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub m_stru_opzrel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_stru_opzrel.Click
         '---------------------------------------------------------------
         'Modulo       : P_Principale.m_stru_opzrel_Click
         'Descrizione  : ProgOpzioniRelazione.
@@ -96,7 +96,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub m_stru_opzcal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub m_stru_opzcal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_stru_opzcal.Click
         '---------------------------------------------------------------
         'Modulo       : P_Principale.m_stru_opzcal_Click
         'Descrizione  : ProgOpzioniCalcolo.
@@ -106,7 +106,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub m_info_manu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub m_info_manu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_info_manu.Click
         '---------------------------------------------------------------
         'Modulo       : P_Principale.m_info_manu_Click
         'Descrizione  : ApriManuale.
@@ -132,7 +132,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub m_info_cont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub m_info_cont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_info_cont.Click
         '---------------------------------------------------------------
         'Modulo       : P_Principale.m_info_cont_Click
         'Descrizione  : ApriInformazioni.
@@ -143,7 +143,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub m_info_ifas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub m_info_ifas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_info_ifas.Click
         '---------------------------------------------------------------
         'Modulo       : P_Principale.m_info_ifas_Click
         'Descrizione  : Apre la fornestra di invio email per assistenza.
@@ -157,7 +157,7 @@ Partial Public Class Principale
 
 #Region "Menu contestuali"
 
-    Private Sub c_cmcad_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub c_cmcad_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles c_cmcad.Opening
         '---------------------------------------------------------------
         'Modulo       : Principale.c_cmcad_Opening
         'Descrizione  : Gestisce apertura menù contestuale per la CAD.
@@ -273,7 +273,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_cmcad_ott_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_cmcad_ott_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_cmcad_ott.Click
         '---------------------------------------------------------------
         'Modulo       : Principale.c_cmcad_ott_Click
         'Descrizione  : Ottimizza la vista.
@@ -296,7 +296,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_cmcad_rid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_cmcad_rid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_cmcad_rid.Click
         '---------------------------------------------------------------
         'Modulo       : Principale.c_cmcad_rid_Click
         'Descrizione  : Ridisegna la vista.
@@ -327,7 +327,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_cmcad_zoomin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_cmcad_zoomin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_cmcad_zoomin.Click
         '---------------------------------------------------------------
         'Modulo       : Principale.c_cmcad_zoomin_Click
         'Descrizione  : Zoom in.
@@ -348,7 +348,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_cmcad_zoomout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_cmcad_zoomout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_cmcad_zoomout.Click
         '---------------------------------------------------------------
         'Modulo       : Principale.c_cmcad_zoomout_Click
         'Descrizione  : Zoom out.
@@ -369,7 +369,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_cmcad_tra_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_cmcad_tra_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_cmcad_tra.Click
         '---------------------------------------------------------------
         'Modulo       : Principale.c_cmcad_tra_Click
         'Descrizione  : Attiva la funzione Pan.
@@ -390,7 +390,7 @@ Partial Public Class Principale
 
     End Sub
     'Tastiere controllo
-    Private Sub c_cmcad_gri_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_cmcad_gri_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_cmcad_gri.CheckedChanged
         '---------------------------------------------------------------
         'Modulo       : Principale.c_cmcad_gri_CheckedChanged
         'Descrizione  : Attiva o disattiva la trappola per le coordinate.
@@ -417,7 +417,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_cmcad_grix_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_cmcad_grix_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_cmcad_grix.TextChanged
         '---------------------------------------------------------------
         'Modulo       : Principale.c_cmcad_grix_TextChanged
         'Descrizione  : Cambia le coordinate della griglia.
@@ -442,7 +442,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_cmcad_griy_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_cmcad_griy_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_cmcad_griy.TextChanged
         '---------------------------------------------------------------
         'Modulo       : Principale.c_cmcad_griy_TextChanged
         'Descrizione  : Cambia le coordinate della griglia.
@@ -467,7 +467,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_cmcad_grix0_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_cmcad_grix0_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_cmcad_grix0.TextChanged
         '---------------------------------------------------------------
         'Modulo       : Principale.c_cmcad_grix0_TextChanged
         'Descrizione  : Cambia le coordinate della griglia.
@@ -492,7 +492,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_cmcad_griy0_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_cmcad_griy0_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_cmcad_griy0.TextChanged
         '---------------------------------------------------------------
         'Modulo       : Principale.c_cmcad_griy0_TextChanged
         'Descrizione  : Cambia le coordinate della griglia.
@@ -517,7 +517,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_cmcad_espjpg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_cmcad_espjpg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_cmcad_espjpg.Click
         '---------------------------------------------------------------
         'Modulo       : Principale.c_cmcad_espjpg_Click
         'Descrizione  : Esporta la CAD in formato jpg.
@@ -538,7 +538,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_cmcad_espdxf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_cmcad_espdxf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_cmcad_espdxf.Click
         '---------------------------------------------------------------
         'Modulo       : Principale.c_cmcad_espdxf_Click
         'Descrizione  : Esporta la CAD in formato dxf.
@@ -566,7 +566,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub m_stru_cmdannult_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub m_stru_cmdannult_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_stru_cmdannult.Click
         '---------------------------------------------------------------
         'Modulo       : Principale.m_stru_cmdannult_Click
         'Descrizione  : Annullla l'ultimo comando.
@@ -577,7 +577,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub m_stru_cmdanntut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub m_stru_cmdanntut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_stru_cmdanntut.Click
         '---------------------------------------------------------------
         'Modulo       : Principale.m_stru_cmdanntut_Click
         'Descrizione  : Annullla tutti i comandi in corso.
@@ -612,7 +612,7 @@ Partial Public Class Principale
 
 #Region "Eventi"
 
-    Private Sub c_tool_dis_pma_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub c_tool_dis_pma_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles c_tool_dis_pma.SelectedIndexChanged
         '---------------------------------------------------------------
         'Modulo       : Principale.c_tool_dis_pma_SelectedIndexChanged
         'Descrizione  : Seleziona un punto maglia.
@@ -794,7 +794,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_tool_dis_cas_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub c_tool_dis_cas_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles c_tool_dis_cas.SelectedIndexChanged
         '---------------------------------------------------------------
         'Modulo       : Principale.c_tool_dis_cas_SelectedIndexChanged
         'Descrizione  : Seleziona un caso di sollecitazione.
@@ -964,7 +964,7 @@ Partial Public Class Principale
         End If
 
     End Sub
-    Private Sub c_tool_dis_ses_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub c_tool_dis_ses_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles c_tool_dis_ses.SelectedIndexChanged
         '---------------------------------------------------------------
         'Modulo       : Principale.c_tool_dis_ses_SelectedIndexChanged
         'Descrizione  : Seleziona una sollecitazione.

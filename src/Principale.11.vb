@@ -163,12 +163,12 @@ Partial Public Class Principale
 #End Region
 
 #Region "Eventi Programma.Inp"
-    Private Sub c_tool_inp_txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_tool_inp_txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_tool_inp_txt.KeyDown
         ' Keystrokes are ignored while a queue event is updating the input box.
         If m_DisattivaEvento Then Exit Sub
         c_cmd_coda.DatiKeyDown(sender, e, c_tool_inp_txt.Text)
     End Sub
-    Private Sub c_tool_inp_txt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub c_tool_inp_txt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles c_tool_inp_txt.KeyPress
         If m_DisattivaEvento Then Exit Sub
         ' Character 27 is Escape. It cancels the active command the same way as the menu entry.
         If Asc(e.KeyChar) = 27 Then m_stru_cmdannult_Click(sender, e)
@@ -176,19 +176,19 @@ Partial Public Class Principale
 #End Region
 
 #Region "Eventi Programma.File"
-    Private Sub c_tool_nuovo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_tool_nuovo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_tool_nuovo.Click
         ProgNuovoFile()
     End Sub
-    Private Sub c_tool_apri_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_tool_apri_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_tool_apri.Click
         ProgApriFile()
     End Sub
-    Private Sub c_tool_salva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_tool_salva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_tool_salva.Click
         ProgSalvaFile()
     End Sub
 #End Region
 
 #Region "Eventi Programma.Layout"
-    Private Sub c_tool_wnd_ButtonClick(sender As Object, e As System.EventArgs)
+    Private Sub c_tool_wnd_ButtonClick(sender As Object, e As System.EventArgs) Handles c_tool_wnd.ButtonClick
         ' The button always switches to the other layout. Each item sets the button image to the
         ' other item's image, so the image shows what the next click will do.
         Select Case c_splcon1.Orientation
@@ -198,7 +198,7 @@ Partial Public Class Principale
                 c_tool_wnd_or_Click(sender, e)
         End Select
     End Sub
-    Private Sub c_tool_wnd_or_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tool_wnd_or_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_wnd_or.Click
         c_splcon1.Orientation = Orientation.Vertical
         ' Vertical orientation puts the panels side by side, so the split is taken on the width.
         ' Integer division keeps two thirds rounded down: a width of 1000 gives 666.
@@ -207,7 +207,7 @@ Partial Public Class Principale
         c_cad.CadVistaOttimizza()
         c_tool_wnd.Image = c_tool_wnd_ve.Image
     End Sub
-    Private Sub c_tool_wnd_ve_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tool_wnd_ve_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_wnd_ve.Click
         c_splcon1.Orientation = Orientation.Horizontal
         ' Stacked panels split on the height: a height of 600 gives 400.
         c_splcon1.SplitterDistance = (c_splcon1.Height * 2) \ 3
@@ -217,28 +217,28 @@ Partial Public Class Principale
 #End Region
 
 #Region "Eventi Programma.Info"
-    Private Sub c_tool_info_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tool_info_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_info.Click
         g_dp.ApriManualePDF()
     End Sub
 #End Region
 
 #Region "Eventi Programma.SelTipoAna"
-    Private Sub m_dati_sez_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_sez_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_sez.Click
         c_tool_sez_Click(sender, e)
     End Sub
-    Private Sub c_tool_sez_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tool_sez_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_sez.Click
         OFApriSezioni()
     End Sub
-    Private Sub m_dati_tpa_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_tpa_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_tpa.Click
         c_tool_tpa_Click(sender, e)
     End Sub
-    Private Sub c_tool_tpa_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tool_tpa_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_tpa.Click
         OFApriTipoPalo()
     End Sub
-    Private Sub m_dati_tte_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_tte_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_tte.Click
         c_tool_tte_Click(sender, e)
     End Sub
-    Private Sub m_dati_liq_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_liq_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_liq.Click
         ProgOpzioniLiquefazione()
     End Sub
     Private Sub m_dati_ici_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_ici.Click
@@ -247,32 +247,32 @@ Partial Public Class Principale
     Private Sub m_dati_cpu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_cpu.Click
         ProgOpzioniCaricoCritico()
     End Sub
-    Private Sub c_tool_tte_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tool_tte_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_tte.Click
         OFApriTipoTerreno()
     End Sub
 
 #End Region
 
 #Region "Eventi Programma.TipoTer"
-    Private Sub m_dati_str_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_str_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_str.Click
         c_tool_str_Click(sender, e)
     End Sub
-    Private Sub c_tool_str_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tool_str_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_str.Click
         OFApriStratigrafie()
     End Sub
 #End Region
 
 #Region "Eventi Programma.Prove"
-    Private Sub m_dati_pro_spt_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_pro_spt_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_pro_spt.Click
         c_tool_spt_Click(sender, e)
     End Sub
-    Private Sub c_tool_spt_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tool_spt_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_spt.Click
         OFApriProveSPT()
     End Sub
-    Private Sub m_dati_pro_cpt_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_pro_cpt_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_pro_cpt.Click
         c_tool_cpt_Click(sender, e)
     End Sub
-    Private Sub c_tool_cpt_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tool_cpt_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_cpt.Click
         OFApriProveCPT()
     End Sub
 #End Region
@@ -283,13 +283,13 @@ Partial Public Class Principale
         ' entry. The other split buttons below behave the same way.
         c_tool_cpo.ShowDropDown()
     End Sub
-    Private Sub m_dati_cpo_qb_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_cpo_qb_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_cpo_qb.Click
         OFApriSchedeQb()
     End Sub
     Private Sub c_tool_cpo_qb_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_cpo_qb.Click
         OFApriSchedeQb()
     End Sub
-    Private Sub m_dati_cpo_qs_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_cpo_qs_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_cpo_qs.Click
         OFApriSchedeQs()
     End Sub
     Private Sub c_tool_cpo_qs_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_cpo_qs.Click
@@ -301,7 +301,7 @@ Partial Public Class Principale
     Private Sub c_tool_cpo_ra_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_cpo_ra.Click
         OFApriSchedeRa()
     End Sub
-    Private Sub m_dati_cpo_scpr_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_cpo_scpr_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_cpo_scpr.Click
         ProgOpzioniSchedePredefiniteVe()
     End Sub
     Private Sub c_tool_cpo_scpr_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_cpo_scpr.Click
@@ -313,19 +313,19 @@ Partial Public Class Principale
     Private Sub c_tool_rtr_ButtonClick(sender As System.Object, e As System.EventArgs) Handles c_tool_rtr.ButtonClick
         c_tool_rtr.ShowDropDown()
     End Sub
-    Private Sub m_dati_rtr_tr_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_rtr_tr_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_rtr_tr.Click
         OFApriSchedeTr()
     End Sub
     Private Sub c_tool_rtr_tr_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_rtr_tr.Click
         OFApriSchedeTr()
     End Sub
-    Private Sub m_dati_rtr_ks_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_rtr_ks_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_rtr_ks.Click
         OFApriSchedeKs()
     End Sub
     Private Sub c_tool_rtr_ks_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_rtr_ks.Click
         OFApriSchedeKs()
     End Sub
-    Private Sub m_dati_rtr_scpr_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_rtr_scpr_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_rtr_scpr.Click
         ProgOpzioniSchedePredefiniteOr()
     End Sub
     Private Sub c_tool_rtr_scpr_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_rtr_scpr.Click
@@ -337,19 +337,19 @@ Partial Public Class Principale
     Private Sub c_tool_ass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_tool_ass.Click
         c_tool_ass.ShowDropDown()
     End Sub
-    Private Sub m_dati_ass_pes_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_ass_pes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_ass_pes.Click
         ProgAssegnaPalStr()
     End Sub
     Private Sub c_tool_ass_pes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_ass_pes.Click
         ProgAssegnaPalStr()
     End Sub
-    Private Sub m_dati_ass_scc_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_ass_scc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_ass_scc.Click
         ProgAssegnaSchede(-1)
     End Sub
     Private Sub c_tool_ass_scc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_ass_scc.Click
         ProgAssegnaSchede(-1)
     End Sub
-    Private Sub m_dati_ass_pro_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_ass_pro_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_ass_pro.Click
         ProgAssegnaProve()
     End Sub
     Private Sub c_tool_ass_pro_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_ass_pro.Click
@@ -364,43 +364,43 @@ Partial Public Class Principale
 #End Region
 
 #Region "Eventi Programma.Norm"
-    Private Sub m_dati_norm_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_norm_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_norm.Click
         c_tool_norm_Click(sender, e)
     End Sub
-    Private Sub c_tool_norm_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tool_norm_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_norm.Click
         ProgOpzioniNormativa()
     End Sub
 #End Region
 
 #Region "Eventi Programma.Mat"
-    Private Sub m_dati_mat_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_mat_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_mat.Click
         c_tool_mat_Click(sender, e)
     End Sub
-    Private Sub c_tool_mat_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tool_mat_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_mat.Click
         ProgOpzioniMateriali()
     End Sub
 #End Region
 
 #Region "Eventi Programma.Casi"
-    Private Sub m_dati_cas_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_dati_cas_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_dati_cas.Click
         c_tool_cas_Click(sender, e)
     End Sub
-    Private Sub c_tool_cas_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tool_cas_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_cas.Click
         OFApriCasi()
     End Sub
 #End Region
 
 #Region "Eventi Programma.Calc"
-    Private Sub m_calc_calcola_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_calc_calcola_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_calc_calcola.Click
         c_tool_calcola_Click(sender, e)
     End Sub
-    Private Sub m_calc_calcolageo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_calc_calcolageo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_calc_calcolageo.Click
         ProgEseguiCalcolo(True)
     End Sub
-    Private Sub c_tool_calcola_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_tool_calcola_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_calcola.Click
         ProgEseguiCalcolo(False)
     End Sub
-    Private Sub m_calc_porsin_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_calc_porsin_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_calc_porsin.Click
         ProgCalcoloPortataSingoloPalo()
     End Sub
 #End Region
@@ -415,16 +415,16 @@ Partial Public Class Principale
 #End Region
 
 #Region "Eventi Programma.Relaz"
-    Private Sub m_file_crearel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub m_file_crearel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_file_crearel.Click
         ProgSalvaRelazione(False)
     End Sub
-    Private Sub m_file_crearelcal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub m_file_crearelcal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_file_crearelcal.Click
         ProgSalvaRelazione(True)
     End Sub
 #End Region
 
 #Region "Evento Programma.Coda"
-    Private Sub c_cmd_coda_IsCmdRichiesta(ByVal sender As Object, ByVal e As OmniaIS.AppCodaComandi.AppRichiestaEventArgs)
+    Private Sub c_cmd_coda_IsCmdRichiesta(ByVal sender As Object, ByVal e As OmniaIS.AppCodaComandi.AppRichiestaEventArgs) Handles c_cmd_coda.IsCmdRichiesta
         'can-exit
         If m_DisattivaEvento Then Exit Sub
         ' The flag is shared with the input box handlers and with IsCmdEseguito. While it is set,
@@ -471,7 +471,7 @@ Partial Public Class Principale
         'can-exit
         m_DisattivaEvento = False
     End Sub
-    Private Sub c_cmd_coda_IsCmdEseguito(ByVal sender As Object, ByVal e As OmniaIS.AppCodaComandi.AppComandoEventArgs)
+    Private Sub c_cmd_coda_IsCmdEseguito(ByVal sender As Object, ByVal e As OmniaIS.AppCodaComandi.AppComandoEventArgs) Handles c_cmd_coda.IsCmdEseguito
         'can-exit
         If m_DisattivaEvento Then Exit Sub
         ' Same guard as in IsCmdRichiesta: a queue event raised while the views are being redrawn

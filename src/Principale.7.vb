@@ -689,7 +689,7 @@ Partial Public Class Principale
     ''' <summary>
     ''' Switching tabs only redraws the views. The data are not refreshed.
     ''' </summary>
-    Private Sub c_tab1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_tab1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_tab1.SelectedIndexChanged
         If (m_DisattivaEvento) Then Return
         CtrDisegnaCad(False)
         CtrDisegnaCadDet(False)

@@ -13,7 +13,7 @@ Partial Public Class Principale
     ' ----------------------------------------------------------------
 
     ' ----------------------------------------------------------------
-    Private Sub c_cad_ISCadMouseClick(ByVal sender As Object, ByVal e As OmniaIS.CtrMiniCad.ISCadMouseEventArgs)
+    Private Sub c_cad_ISCadMouseClick(ByVal sender As Object, ByVal e As OmniaIS.CtrMiniCad.ISCadMouseEventArgs) Handles c_cad.ISCadMouseClick
         ' Shared guard for every handler in this form. While it is True, the events raised by the
         ' form's own updates (checking tree nodes, setting the combo index, redrawing) return at
         ' once. Each handler that sets it clears it again at its end.
@@ -101,21 +101,21 @@ Partial Public Class Principale
     ''' A double click is only forwarded to a running command, through the same entry as a single
     ''' click. With an empty queue it does nothing.
     ''' </summary>
-    Private Sub c_cad_ISCadMouseDoubleClick(ByVal sender As Object, ByVal e As OmniaIS.CtrMiniCad.ISCadMouseEventArgs)
+    Private Sub c_cad_ISCadMouseDoubleClick(ByVal sender As Object, ByVal e As OmniaIS.CtrMiniCad.ISCadMouseEventArgs) Handles c_cad.ISCadMouseDoubleClick
         If m_DisattivaEvento Then Return
         If c_cmd_coda.Numero > 0 Then
             c_cmd_coda.DatiCadMouseClick(sender, e)
         End If
     End Sub
 
-    Private Sub c_cad_ISCadMouseMove(ByVal sender As Object, ByVal e As OmniaIS.CtrMiniCad.ISCadMouseEventArgs)
+    Private Sub c_cad_ISCadMouseMove(ByVal sender As Object, ByVal e As OmniaIS.CtrMiniCad.ISCadMouseEventArgs) Handles c_cad.ISCadMouseMove
         If m_DisattivaEvento Then Return
         c_status_xy.Text = WinCtr.info_mouse_pian_(e.TrappolaPuntoReale)
         ' The command queue receives every move, including when no command is queued.
         c_cmd_coda.DatiCadMouseMove(sender, e)
     End Sub
 
-    Private Sub c_cad_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_cad_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_cad.MouseLeave
         If m_DisattivaEvento Then Return
         c_status_xy.Text = String.Empty
     End Sub
@@ -125,7 +125,7 @@ Partial Public Class Principale
     ''' first, so a drop cannot land in the middle of a command. The effect stays None here;
     ''' DragOver sets it from the cursor position.
     ''' </summary>
-    Private Sub c_cad_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub c_cad_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles c_cad.DragEnter
         If m_DisattivaEvento Then Return
         If Not e.Data.GetDataPresent(GetType(PrxLstPalo)) AndAlso _
             Not e.Data.GetDataPresent(GetType(PrxLstStratigrafia)) AndAlso _
@@ -139,7 +139,7 @@ Partial Public Class Principale
         e.Effect = DragDropEffects.None
     End Sub
 
-    Private Sub c_cad_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub c_cad_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles c_cad.DragOver
         If m_DisattivaEvento Then Return
         If Not e.Data.GetDataPresent(GetType(PrxLstPalo)) AndAlso _
             Not e.Data.GetDataPresent(GetType(PrxLstStratigrafia)) AndAlso _
@@ -167,7 +167,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub c_cad_QueryContinueDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.QueryContinueDragEventArgs)
+    Private Sub c_cad_QueryContinueDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.QueryContinueDragEventArgs) Handles c_cad.QueryContinueDrag
         If m_DisattivaEvento Then Return
         ' Escape aborts the drag without dropping.
         If e.EscapePressed Then e.Action = DragAction.Cancel
@@ -178,7 +178,7 @@ Partial Public Class Principale
     ''' here. This tolerance test must stay the exact complement of the one in DragOver (&gt; here,
     ''' &lt;= there). Otherwise a point accepted while hovering could be refused on release.
     ''' </summary>
-    Private Sub c_cad_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub c_cad_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles c_cad.DragDrop
         If m_DisattivaEvento Then Return
         If Not e.Data.GetDataPresent(GetType(PrxLstPalo)) AndAlso _
             Not e.Data.GetDataPresent(GetType(PrxLstStratigrafia)) AndAlso _
@@ -283,7 +283,7 @@ Partial Public Class Principale
     End Sub
 
     ' ----------------------------------------------------------------
-    Private Sub c_od_alb_AfterCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub c_od_alb_AfterCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles c_od_alb.AfterCheck
         ' Any check change in the tree redraws. The presets set many nodes under the guard, so
         ' this runs only for a user's own click.
         If m_DisattivaEvento Then Return
@@ -318,7 +318,7 @@ Partial Public Class Principale
     End Sub
 
     ' ----------------------------------------------------------------
-    Private Sub c_od_alb_pal_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_od_alb_pal_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_od_alb_pal.Click
         If m_DisattivaEvento Then Return
         '
         m_DisattivaEvento = True
@@ -432,7 +432,7 @@ Partial Public Class Principale
         m_DisattivaEvento = False
     End Sub
 
-    Private Sub c_od_alb_mob_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_od_alb_mob_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_od_alb_mob.Click
         If m_DisattivaEvento Then Return
         '
         m_DisattivaEvento = True
@@ -466,7 +466,7 @@ Partial Public Class Principale
         m_DisattivaEvento = False
     End Sub
 
-    Private Sub c_od_alb_sol_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_od_alb_sol_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_od_alb_sol.Click
         If m_DisattivaEvento Then Return
         '
         m_DisattivaEvento = True

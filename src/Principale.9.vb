@@ -65,7 +65,7 @@ Partial Public Class Principale
     '
     ' quote dei piani sezione
     '
-    Private Sub c_od_cst_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_od_cst_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_od_cst.ValueChanged
 
         If m_DisattivaEvento Then Exit Sub
         m_DisattivaEvento = True
@@ -156,7 +156,7 @@ Partial Public Class Principale
     '
     ' gestione click mouse su cad
     '
-    Private Sub c_cad_det_ISCadMouseClick(ByVal sender As System.Object, ByVal e As CtrMiniCad.ISCadMouseEventArgs)
+    Private Sub c_cad_det_ISCadMouseClick(ByVal sender As System.Object, ByVal e As CtrMiniCad.ISCadMouseEventArgs) Handles c_cad_det.ISCadMouseClick
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -167,7 +167,7 @@ Partial Public Class Principale
         End If
 
     End Sub
-    Private Sub c_cad_det_ISCadMouseDoubleClick(ByVal sender As System.Object, ByVal e As CtrMiniCad.ISCadMouseEventArgs)
+    Private Sub c_cad_det_ISCadMouseDoubleClick(ByVal sender As System.Object, ByVal e As CtrMiniCad.ISCadMouseEventArgs) Handles c_cad_det.ISCadMouseDoubleClick
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -180,7 +180,7 @@ Partial Public Class Principale
 
 
     End Sub
-    Private Sub c_cad_det_ISCadMouseMove(ByVal sender As System.Object, ByVal e As CtrMiniCad.ISCadMouseEventArgs)
+    Private Sub c_cad_det_ISCadMouseMove(ByVal sender As System.Object, ByVal e As CtrMiniCad.ISCadMouseEventArgs) Handles c_cad_det.ISCadMouseMove
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -190,7 +190,7 @@ Partial Public Class Principale
         c_cmd_coda.DatiCadMouseMove(sender, e)
 
     End Sub
-    Private Sub c_cad_det_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_cad_det_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_cad_det.MouseLeave
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -201,7 +201,7 @@ Partial Public Class Principale
     '
     ' gestione web
     '
-    Private Sub c_web_det_DocumentCompleted(ByVal sender As System.Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs)
+    Private Sub c_web_det_DocumentCompleted(ByVal sender As System.Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles c_web_det.DocumentCompleted
 
         Try
             ' Once the first document has loaded, navigation and drag-drop are turned off, so
@@ -217,7 +217,7 @@ Partial Public Class Principale
     '
     ' gestione punti maglia: tipo, sestetto, nome e nodo modello
     '
-    Private Sub c_pma_ISGriTextChanging(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriTextChangingEventArgs)
+    Private Sub c_pma_ISGriTextChanging(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriTextChangingEventArgs) Handles c_pma.ISGriTextChanging
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -261,7 +261,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_pma_ISGriTextChanged(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriIndexEventArgs)
+    Private Sub c_pma_ISGriTextChanged(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriIndexEventArgs) Handles c_pma.ISGriTextChanged
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -337,7 +337,7 @@ Partial Public Class Principale
     '
     ' selezione del punto maglia
     '
-    Private Sub c_pma_ISGriSelectedIndexChanged(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriSelectedIndexChangedEventArgs)
+    Private Sub c_pma_ISGriSelectedIndexChanged(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriSelectedIndexChangedEventArgs) Handles c_pma.ISGriSelectedIndexChanged
 
         If m_DisattivaEvento Then Exit Sub
         m_DisattivaEvento = True
@@ -358,7 +358,7 @@ Partial Public Class Principale
     '
     ' aggiungi punto maglia
     '
-    Private Sub c_pma_agg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_pma_agg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_pma_agg.Click
 
         Dim iRig As Integer
         Dim iErr As Integer
@@ -407,7 +407,7 @@ Partial Public Class Principale
     '
     ' eliminazione del punto di maglia
     '
-    Private Sub c_pma_eli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_pma_eli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_pma_eli.Click
 
         Dim iRig As Integer
 
@@ -431,7 +431,7 @@ Partial Public Class Principale
     '
     ' svuota punti maglia
     '
-    Private Sub c_pma_svu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_pma_svu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_pma_svu.Click
 
         ' Only an explicit No cancels. Closing the box any other way goes on to empty the list.
         If MessageBox.Show("Eliminare tutti i punti maglia?", g_dp.TitoloProg, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.No Then Exit Sub
@@ -449,13 +449,13 @@ Partial Public Class Principale
     '
     ' gestione vertici
     '
-    Private Sub c_eosver_ISGriTextChanging(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriTextChangingEventArgs)
+    Private Sub c_eosver_ISGriTextChanging(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriTextChangingEventArgs) Handles c_eosver.ISGriTextChanging
 
         If m_DisattivaEvento Then Exit Sub
 
     End Sub
 
-    Private Sub c_eosver_ISGriTextChanged(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriIndexEventArgs)
+    Private Sub c_eosver_ISGriTextChanged(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriIndexEventArgs) Handles c_eosver.ISGriTextChanged
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -477,7 +477,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_eosver_ISGriSelectedIndexChanged(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriSelectedIndexChangedEventArgs)
+    Private Sub c_eosver_ISGriSelectedIndexChanged(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriSelectedIndexChangedEventArgs) Handles c_eosver.ISGriSelectedIndexChanged
 
         If m_DisattivaEvento Then Exit Sub
         m_DisattivaEvento = True
@@ -500,7 +500,7 @@ Partial Public Class Principale
     '
     ' aggiungi vertice
     '
-    Private Sub c_eosver_agg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_eosver_agg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_eosver_agg.Click
 
         '
         ' numero massimo di vertici
@@ -546,7 +546,7 @@ Partial Public Class Principale
     '
     ' sottrai vertice
     '
-    Private Sub c_eosver_eli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_eosver_eli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_eosver_eli.Click
 
         Dim iRig As Integer
 
@@ -570,7 +570,7 @@ Partial Public Class Principale
     '
     ' svuota vertici
     '
-    Private Sub c_eosver_svu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_eosver_svu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_eosver_svu.Click
 
         ' Only No cancels. The whole outline is then cleared at once.
         If MessageBox.Show("Eliminare tutti i vertici?", g_dp.TitoloProg, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.No Then Exit Sub
@@ -588,13 +588,13 @@ Partial Public Class Principale
     '
     ' spessore oltre la testa del palo
     '
-    Private Sub c_eos_zppo_ISNumTextChanging(ByVal sender As Object, ByVal e As CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_eos_zppo_ISNumTextChanging(ByVal sender As Object, ByVal e As CtrNumero.ISNumTextChangingEventArgs) Handles c_eos_zppo.ISNumTextChanging
 
         If m_DisattivaEvento Then Exit Sub
 
     End Sub
 
-    Private Sub c_eos_zppo_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_eos_zppo_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_eos_zppo.ISNumTextChanged
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -612,7 +612,7 @@ Partial Public Class Principale
     '
     ' altezza struttura
     '
-    Private Sub c_eos_hstr_ISNumTextChanging(ByVal sender As Object, ByVal e As CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_eos_hstr_ISNumTextChanging(ByVal sender As Object, ByVal e As CtrNumero.ISNumTextChangingEventArgs) Handles c_eos_hstr.ISNumTextChanging
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -621,7 +621,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_eos_hstr_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_eos_hstr_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_eos_hstr.ISNumTextChanged
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -638,7 +638,7 @@ Partial Public Class Principale
     '
     ' peso del magrone
     '
-    Private Sub c_eos_hmag_ISNumTextChanging(ByVal sender As Object, ByVal e As CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_eos_hmag_ISNumTextChanging(ByVal sender As Object, ByVal e As CtrNumero.ISNumTextChangingEventArgs) Handles c_eos_hmag.ISNumTextChanging
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -646,7 +646,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_eos_hmag_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_eos_hmag_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_eos_hmag.ISNumTextChanged
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -663,7 +663,7 @@ Partial Public Class Principale
     '
     ' peso specifico del magrone
     '
-    Private Sub c_eos_fmag_ISNumTextChanging(ByVal sender As Object, ByVal e As CtrNumero.ISNumTextChangingEventArgs)
+    Private Sub c_eos_fmag_ISNumTextChanging(ByVal sender As Object, ByVal e As CtrNumero.ISNumTextChangingEventArgs) Handles c_eos_fmag.ISNumTextChanging
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -671,7 +671,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_eos_fmag_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_eos_fmag_ISNumTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_eos_fmag.ISNumTextChanged
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -688,7 +688,7 @@ Partial Public Class Principale
     '
     ' gestione punti soll
     '
-    Private Sub c_eospas_ISGriTextChanging(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriTextChangingEventArgs)
+    Private Sub c_eospas_ISGriTextChanging(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriTextChangingEventArgs) Handles c_eospas.ISGriTextChanging
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -710,7 +710,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_eospas_ISGriTextChanged(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriIndexEventArgs)
+    Private Sub c_eospas_ISGriTextChanged(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriIndexEventArgs) Handles c_eospas.ISGriTextChanged
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -746,7 +746,7 @@ Partial Public Class Principale
     '
     ' selezione del punto soll
     '
-    Private Sub c_eospas_ISGriSelectedIndexChanged(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriSelectedIndexChangedEventArgs)
+    Private Sub c_eospas_ISGriSelectedIndexChanged(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriSelectedIndexChangedEventArgs) Handles c_eospas.ISGriSelectedIndexChanged
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -762,7 +762,7 @@ Partial Public Class Principale
     '
     ' aggiungi punto soll
     '
-    Private Sub c_eospas_agg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_eospas_agg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_eospas_agg.Click
 
         Dim iRig As Integer
         Dim iErr As Integer
@@ -808,7 +808,7 @@ Partial Public Class Principale
     '
     ' eliminazione del punto soll
     '
-    Private Sub c_eospas_eli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_eospas_eli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_eospas_eli.Click
 
         Dim iRig As Integer
 
@@ -832,7 +832,7 @@ Partial Public Class Principale
     '
     ' svuota punti soll
     '
-    Private Sub c_eospas_svu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_eospas_svu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_eospas_svu.Click
 
         If MessageBox.Show("Eliminare tutti i punti?", g_dp.TitoloProg, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.No Then Exit Sub
 
@@ -849,7 +849,7 @@ Partial Public Class Principale
     ' 
     ' origine sollecitazioni: al punto maglia
     '
-    Private Sub c_orso_pm_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_orso_pm_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_orso_pm.CheckedChanged
 
         If m_DisattivaEvento Then Exit Sub
         m_DisattivaEvento = True
@@ -871,7 +871,7 @@ Partial Public Class Principale
     ' 
     ' origine sollecitazioni: alle entita oscure
     '
-    Private Sub c_orso_eo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_orso_eo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_orso_eo.CheckedChanged
 
         If m_DisattivaEvento Then Exit Sub
         m_DisattivaEvento = True
@@ -891,7 +891,7 @@ Partial Public Class Principale
     '
     ' gestione condizioni di carico
     '
-    Private Sub c_car_appl_ISGriTextChanging(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriTextChangingEventArgs)
+    Private Sub c_car_appl_ISGriTextChanging(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriTextChangingEventArgs) Handles c_car_appl.ISGriTextChanging
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -907,7 +907,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub c_car_appl_ISGriTextChanged(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriIndexEventArgs)
+    Private Sub c_car_appl_ISGriTextChanged(ByVal sender As Object, ByVal e As CtrGriStringhe.ISGriIndexEventArgs) Handles c_car_appl.ISGriTextChanged
 
         If m_DisattivaEvento Then Exit Sub
 
@@ -978,7 +978,7 @@ Partial Public Class Principale
     '
     ' gestione menu' struttura
     '
-    Private Sub m_stru_DropDownOpening(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_stru_DropDownOpening(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_stru.DropDownOpening
         ' Both undo entries are enabled only while the command queue is not empty.
         If c_cmd_coda.Numero > 0 Then
             m_stru_cmdannult.Enabled = True
