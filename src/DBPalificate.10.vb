@@ -32,9 +32,9 @@ Partial Friend Class DBPalificate
             Case TipoPalo.Micropalo : Return CategoriaPalo.MicroPalo
             Case TipoPalo.PaloViteAcciaio : Return CategoriaPalo.Avvitato
             Case TipoPalo.PaloGenerico
-                ' Generic piles read their execution code from the concrete-pile array tc2_tip.
+                ' Generic piles read their execution code from their own array tg2_tip.
                 ' Codes 3 and 4 are valid only in this branch.
-                Select Case tc2_tip(ppal)
+                Select Case tg2_tip(ppal)
                     Case 0 : Return CategoriaPalo.Infisso
                     Case 1 : Return CategoriaPalo.Trivellato
                     Case 2 : Return CategoriaPalo.ElicaContinua
@@ -58,7 +58,7 @@ Partial Friend Class DBPalificate
             Case TipoPalo.PaloViteAcciaio : Return OmniaIS.Geo.ModEsecPalo.Avvitato
             Case TipoPalo.PaloGenerico
                 ' Unlike tp3_categoria_, code 4 has no case here, so it falls through to Infisso.
-                Select Case tc2_tip(ppal)
+                Select Case tg2_tip(ppal)
                     Case 0 : Return OmniaIS.Geo.ModEsecPalo.Infisso
                     Case 1 : Return OmniaIS.Geo.ModEsecPalo.Trivellato
                     Case 2 : Return OmniaIS.Geo.ModEsecPalo.ElicaContinua

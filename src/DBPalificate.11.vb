@@ -556,6 +556,15 @@ Partial Friend Class DBPalificate
         Return True
     End Function
 
+    ''' <summary>
+    ''' A screw pile has a spiral when at least one of its segments has one.
+    ''' </summary>
+    Friend Function tv3_ha_spira_(ByVal ptpa As Integer) As Boolean
+        For i As Integer = 0 To tv2_connro(ptpa) - 1
+            If tv3_concio_ha_spira_(ptpa, i) Then Return True
+        Next
+        Return False
+    End Function
     Friend Function tv3_concio_ha_spira_(ByVal ptpa As Integer, ByVal pconc As Integer) As Boolean
         ' A spiral exists only when its diameter exceeds the core diameter, the pitch and inner
         ' thickness are positive, and the thicknesses satisfy inner >= outer >= 0.

@@ -86,8 +86,8 @@ Public Class DlgOpzioniInterazioneCinematica
         c_ici_mcal_1_fri1_delta.NumValore = g_db.vv2_ici_1_fri1_delta
         ' Recomputed from the magnitude on every refresh; these two boxes are read-only and are
         ' never written to g_db.
-        c_ici_mcal_1_fri2_delta.NumValore = Calcoli.interazione_delta_(g_db.no2_n08_sism_mw, PalificateSCK.FondazionePalificate.nicMetodoFri.A108)
-        c_ici_mcal_1_fri3_delta.NumValore = Calcoli.interazione_delta_(g_db.no2_n08_sism_mw, PalificateSCK.FondazionePalificate.nicMetodoFri.faNc)
+        c_ici_mcal_1_fri2_delta.NumValore = Calcoli.interazione_delta_(g_db.no2_n08_sism_mw, 0)
+        c_ici_mcal_1_fri3_delta.NumValore = Calcoli.interazione_delta_(g_db.no2_n08_sism_mw, 1)
         c_ici_ndmom.NumValore = g_db.vv2_ici_ndmom
     End Sub
 

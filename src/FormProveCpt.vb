@@ -10,6 +10,9 @@ Public Class FormProveCpt
     '--- Struttura dati
 
     Private m_DisattivaEvento As Boolean = True
+    ' CAD layers: the test drawing and the hidden temporary layer.
+    Private Const LIV_PAL_STD As String = "Disegno"
+    Private Const LIV_PAL_TEMP As String = "TemporaneoPunto"
     ''' <summary>
     ''' Read at field initialisation, before the constructor may maximise the window. The first
     ''' change to Maximized is then seen as a state change in OnResize.

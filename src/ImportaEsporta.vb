@@ -2079,7 +2079,7 @@ Module ImportaEsporta
             Next
             db.se2_bwz(plf(k1)) = 0
             db.se2_bwy(plf(k1)) = 0
-            db.se2_nrofer(plf(k1)) = 0 : Call db.se3_ferro_reset(plf(k1))
+            db.se2_nrofer(plf(k1)) = 0 : Call db.se3_fer_svuota(plf(k1))
             db.se2_desc(plf(k1)) = String.Format("Da IS Plinti, forma libera {0}", k1 + 1)
             db.se3_sezione_limiti(plf(k1), String.Empty, Nothing, Nothing)
             penz = -db.se2_zbaG(plf(k1))

@@ -697,6 +697,28 @@ Module Module1
         SLUeSLEaiSoliPali = 0
         SoloSLEaiSoliPali
     End Enum
+
+    ''' <summary>
+    ''' Categories of g_dp.ParGlo, in the order of categorieParametri in Main: 0 "ObteRo" (interface,
+    ''' drawing and colours), 2 "ObteRo_Calcolo" (calculation and checks).
+    ''' </summary>
+    Friend Enum TipoParGlo
+        Disegno = 0
+        Colori = 0
+        NormeGenerali = 2
+    End Enum
+
+    Friend Enum NumParGlo
+        CaratteristichegeneraliPali = 2
+    End Enum
+
+    ''' <summary>
+    ''' Booleans of category 2: 2 "Verifica cedimenti a SLU", 5 "Verifica cedimenti a SLE Rara".
+    ''' </summary>
+    Friend Enum ParGloPali
+        Palificate_EseguiVerificheArmondineSLU = 2
+        Palificate_EseguiVerificheArmondineSLE = 5
+    End Enum
 #End Region
 
 #Region "Geometria e Materiali dei Pali"
@@ -709,6 +731,25 @@ Module Module1
         Micropalo = 2
         PaloViteAcciaio = 3
         PaloGenerico = 100
+    End Enum
+
+    ''' <summary>
+    ''' Execution of a circular C.A. pile, tc2_tip: the items of c_circ_tp.
+    ''' </summary>
+    Friend Enum TipologiaPaloC
+        Infisso = 0
+        TrivellatoACorona = 1
+        EliocaContinua = 2
+    End Enum
+
+    ''' <summary>
+    ''' Execution of a generic pile, tg2_tip: the items of c_gene_tp (3 is the micropile).
+    ''' </summary>
+    Friend Enum TipologiaPaloG
+        Infissione = 0
+        Trivellazione = 1
+        Elica = 2
+        IniezioneInPressione = 3
     End Enum
 
     Friend Enum OrigineSollecitazioni    'origine delle sollecitazioni

@@ -140,7 +140,7 @@ Partial Public Class Principale
         For ipm = 0 To g_db.pm2_nro - 1
             c_pma.GriTitoloRighe(ipm).Titolo = String.Format("{0}", ipm + 1)
             c_pma.GriTitoloRighe(ipm).Descrizione = String.Format("Punto maglia {0}, {1} {2}", ipm + 1, _
-                                                                  g_db.tp3_testo_esteso_tipo(g_db.pm2_tpa(ipm)), g_db.pm2_ipa(ipm) + 1)
+                                                                  g_db.tp3_testo_esteso_tipo_(g_db.pm2_tpa(ipm)), g_db.pm2_ipa(ipm) + 1)
             c_pma.GriValoreNumero(ipm, 0) = g_db.pm2_xpm(ipm)
             c_pma.GriValoreNumero(ipm, 1) = g_db.pm2_ypm(ipm)
             ' The index written here is a position in column 2's choice list, so that list must
@@ -324,8 +324,8 @@ Partial Public Class Principale
             ' below.
             If g_dp.ParGlo(CInt(TipoParGlo.NormeGenerali)).ParBoolean(0) Then
                 Dim peso_pal As Double
-                peso_pal = g_db.tp3_peso(g_db.pm2_tpa(ipa), g_db.pm2_ipa(ipa), False)
-                frif = g_db.cc3_por_fsazioni(icas)
+                peso_pal = g_db.tp3_peso_(g_db.pm2_tpa(ipa), g_db.pm2_ipa(ipa), False)
+                frif = g_db.cc3_por_fsazioni_(icas)
                 soll_da_glob_a_palo_nz(peso_pal, g_db.pm2_teta(ipa), nz0, nz02)
             End If
             c_car_calc.GriValoreNumero(ipa - idx1, 1) = g_ri.pm3_soll_Nz(icas, ises, ipa) - nz02
@@ -592,7 +592,7 @@ Partial Public Class Principale
         End If
         ' This draws a hatched circle sized by the pile's tp3_diametro_med value, in colour 10
         ' with alpha set to 150.
-        c_cad.CadAggiungiCerchio(g_db.pm3_punto2d(ipm), g_db.tp3_diametro_med(g_db.pm2_tpa(ipm), g_db.pm2_ipa(ipm), False),
+        c_cad.CadAggiungiCerchio(g_db.pm3_punto2d_(ipm), g_db.tp3_diametro_med_(g_db.pm2_tpa(ipm), g_db.pm2_ipa(ipm), False),
                                  String.Empty,
                                  Color.Black)
         If Not c_cad.CadStili.ContieneStileRetino("SelezioneTemporaneaPuntiMaglia1") Then
@@ -606,7 +606,7 @@ Partial Public Class Principale
         End If
         ' This draws a solid marker at the same point, sized by drawing parameter 4, in full
         ' colour 10.
-        c_cad.CadAggiungiCerchio(g_db.pm3_punto2d(ipm),
+        c_cad.CadAggiungiCerchio(g_db.pm3_punto2d_(ipm),
                                  g_dp.ParGlo(CInt(TipoParGlo.Disegno)).ParDouble(4),
                                  String.Empty,
                                  Color.Black)
