@@ -91,16 +91,16 @@ Partial Module Calcoli
 
                 Dim ipac As Integer = 0   'Prime posizioni in quanto crescenti. (i pali non sono palatime)
                 For ip = 0 To ri.tp2_prn(ti) - 1
-                    ri.tp3_prg_svt(ica, ti, ip) = 0R
-                    ri.tp3_prg_pne(ica, ti, ip) = 0R
-                    ri.tp3_prg_sv1(ica, ti, ip) = 0R
-                    ri.tp3_prg_fsc(ica, ti, ip) = 0R
-                    ri.tp3_prg_fst(ica, ti, ip) = 0R
-                    ri.tp3_prg_plc(ica, ti, ip) = 0R
-                    ri.tp3_prg_kso(ica, ti, ip) = 0R
-                    ri.tp3_prg_liqcrr(ica, ti, ip) = 0R
-                    ri.tp3_prg_liqcsr(ica, ti, ip) = 0R
-                    ri.tp3_prg_liqfs(ica, ti, ip) = 0R
+                    ri.tp3_prg_svt(ica, ti, ip, 0R)
+                    ri.tp3_prg_pne(ica, ti, ip, 0R)
+                    ri.tp3_prg_sv1(ica, ti, ip, 0R)
+                    ri.tp3_prg_fsc(ica, ti, ip, 0R)
+                    ri.tp3_prg_fst(ica, ti, ip, 0R)
+                    ri.tp3_prg_plc(ica, ti, ip, 0R)
+                    ri.tp3_prg_kso(ica, ti, ip, 0R)
+                    ri.tp3_prg_liqcrr(ica, ti, ip, 0R)
+                    ri.tp3_prg_liqcsr(ica, ti, ip, 0R)
+                    ri.tp3_prg_liqfs(ica, ti, ip, 0R)
 
                     Dim cz As MatCoordLim = ri.tp2_prz(ti, ip)
 
@@ -116,16 +116,16 @@ Partial Module Calcoli
                     ' point of this case stays at zero as well.
                     While ipac < dp.QcNumero
                         If cz = dp.QcZ(ipac) Then
-                            ri.tp3_prg_svt(ica, ti, ip) = dp.QcTensSigmav(ipac)
-                            ri.tp3_prg_pne(ica, ti, ip) = dp.QcTensPressNeut(ipac)
-                            ri.tp3_prg_sv1(ica, ti, ip) = dp.QcTensSigma1v(ipac)
-                            ri.tp3_prg_fsc(ica, ti, ip) = dp.Portate.QcFsc(ipac) * dp.QcDiamPaloQsc(ipac) * Math.PI    'Qsc * Pi*D
-                            ri.tp3_prg_fst(ica, ti, ip) = dp.Portate.QcFst(ipac) * dp.QcDiamPaloQst(ipac) * Math.PI    'Qst * Pi*D
-                            ri.tp3_prg_plc(ica, ti, ip) = dp.Portate.QcPlc(ipac)
-                            ri.tp3_prg_kso(ica, ti, ip) = dp.Portate.QcKso(ipac)
-                            ri.tp3_prg_liqcrr(ica, ti, ip) = dp.QcLiqCRR(ipac)
-                            ri.tp3_prg_liqcsr(ica, ti, ip) = dp.QcLiqCSR(ipac)
-                            ri.tp3_prg_liqfs(ica, ti, ip) = dp.QcLiqFs(ipac)
+                            ri.tp3_prg_svt(ica, ti, ip, dp.QcTensSigmav(ipac))
+                            ri.tp3_prg_pne(ica, ti, ip, dp.QcTensPressNeut(ipac))
+                            ri.tp3_prg_sv1(ica, ti, ip, dp.QcTensSigma1v(ipac))
+                            ri.tp3_prg_fsc(ica, ti, ip, dp.Portate.QcFsc(ipac) * dp.QcDiamPaloQsc(ipac) * Math.PI)    'Qsc * Pi*D
+                            ri.tp3_prg_fst(ica, ti, ip, dp.Portate.QcFst(ipac) * dp.QcDiamPaloQst(ipac) * Math.PI)    'Qst * Pi*D
+                            ri.tp3_prg_plc(ica, ti, ip, dp.Portate.QcPlc(ipac))
+                            ri.tp3_prg_kso(ica, ti, ip, dp.Portate.QcKso(ipac))
+                            ri.tp3_prg_liqcrr(ica, ti, ip, dp.QcLiqCRR(ipac))
+                            ri.tp3_prg_liqcsr(ica, ti, ip, dp.QcLiqCSR(ipac))
+                            ri.tp3_prg_liqfs(ica, ti, ip, dp.QcLiqFs(ipac))
                             Exit While
                         ElseIf cz.Coordinata = dp.QcZ(ipac).Coordinata Then
                             If ipac < dp.QcNumero - 1 AndAlso cz.Coordinata = dp.QcZ(ipac + 1).Coordinata Then
@@ -136,16 +136,16 @@ Partial Module Calcoli
                                 ipac += 1
                                 Continue While
                             End If
-                            ri.tp3_prg_svt(ica, ti, ip) = dp.QcTensSigmav(ipac)
-                            ri.tp3_prg_pne(ica, ti, ip) = dp.QcTensPressNeut(ipac)
-                            ri.tp3_prg_sv1(ica, ti, ip) = dp.QcTensSigma1v(ipac)
-                            ri.tp3_prg_fsc(ica, ti, ip) = dp.Portate.QcFsc(ipac) * dp.QcDiamPaloQsc(ipac) * Math.PI    'Qsc * Pi*D
-                            ri.tp3_prg_fst(ica, ti, ip) = dp.Portate.QcFst(ipac) * dp.QcDiamPaloQst(ipac) * Math.PI    'Qst * Pi*D
-                            ri.tp3_prg_plc(ica, ti, ip) = dp.Portate.QcPlc(ipac)
-                            ri.tp3_prg_kso(ica, ti, ip) = dp.Portate.QcKso(ipac)
-                            ri.tp3_prg_liqcrr(ica, ti, ip) = dp.QcLiqCRR(ipac)
-                            ri.tp3_prg_liqcsr(ica, ti, ip) = dp.QcLiqCSR(ipac)
-                            ri.tp3_prg_liqfs(ica, ti, ip) = dp.QcLiqFs(ipac)
+                            ri.tp3_prg_svt(ica, ti, ip, dp.QcTensSigmav(ipac))
+                            ri.tp3_prg_pne(ica, ti, ip, dp.QcTensPressNeut(ipac))
+                            ri.tp3_prg_sv1(ica, ti, ip, dp.QcTensSigma1v(ipac))
+                            ri.tp3_prg_fsc(ica, ti, ip, dp.Portate.QcFsc(ipac) * dp.QcDiamPaloQsc(ipac) * Math.PI)    'Qsc * Pi*D
+                            ri.tp3_prg_fst(ica, ti, ip, dp.Portate.QcFst(ipac) * dp.QcDiamPaloQst(ipac) * Math.PI)    'Qst * Pi*D
+                            ri.tp3_prg_plc(ica, ti, ip, dp.Portate.QcPlc(ipac))
+                            ri.tp3_prg_kso(ica, ti, ip, dp.Portate.QcKso(ipac))
+                            ri.tp3_prg_liqcrr(ica, ti, ip, dp.QcLiqCRR(ipac))
+                            ri.tp3_prg_liqcsr(ica, ti, ip, dp.QcLiqCSR(ipac))
+                            ri.tp3_prg_liqfs(ica, ti, ip, dp.QcLiqFs(ipac))
                             Exit While
                         ElseIf dp.QcZ(ipac).Coordinata < cz.Coordinata AndAlso ipac > 0 Then
                             If dp.QcZ(ipac - 1).Coordinata >= cz.Coordinata Then
@@ -170,16 +170,16 @@ Partial Module Calcoli
                                 If Double.IsInfinity(dp.QcLiqFs(ipac)) = False AndAlso Double.IsInfinity(dp.QcLiqFs(ipac - 1)) = False Then
                                     DyLq = dp.QcLiqFs(ipac) - dp.QcLiqFs(ipac - 1)
                                 End If
-                                ri.tp3_prg_svt(ica, ti, ip) = dp.QcTensSigmav(ipac - 1) + DySs * DxCz / DxQc
-                                ri.tp3_prg_pne(ica, ti, ip) = dp.QcTensPressNeut(ipac - 1) + DyPn * DxCz / DxQc
-                                ri.tp3_prg_sv1(ica, ti, ip) = dp.QcTensSigma1v(ipac - 1) + DyS1 * DxCz / DxQc
-                                ri.tp3_prg_fsc(ica, ti, ip) = dp.Portate.QcFsc(ipac - 1) * dp.QcDiamPaloQsc(ipac - 1) * Math.PI + DyQc * DxCz / DxQc    'Qsc * Pi*D
-                                ri.tp3_prg_fst(ica, ti, ip) = dp.Portate.QcFst(ipac - 1) * dp.QcDiamPaloQst(ipac - 1) * Math.PI + DySc * DxCz / DxQc    'Qst * Pi*D
-                                ri.tp3_prg_plc(ica, ti, ip) = dp.Portate.QcPlc(ipac - 1) + DyQp * DxCz / DxQc
-                                ri.tp3_prg_kso(ica, ti, ip) = dp.Portate.QcKso(ipac - 1) + DyKs * DxCz / DxQc
-                                ri.tp3_prg_liqcrr(ica, ti, ip) = dp.QcLiqCRR(ipac - 1) + DyRc * DxCz / DxQc
-                                ri.tp3_prg_liqcsr(ica, ti, ip) = dp.QcLiqCSR(ipac - 1) + DyRs * DxCz / DxQc
-                                ri.tp3_prg_liqfs(ica, ti, ip) = dp.QcLiqFs(ipac - 1) + DyLq * DxCz / DxQc
+                                ri.tp3_prg_svt(ica, ti, ip, dp.QcTensSigmav(ipac - 1) + DySs * DxCz / DxQc)
+                                ri.tp3_prg_pne(ica, ti, ip, dp.QcTensPressNeut(ipac - 1) + DyPn * DxCz / DxQc)
+                                ri.tp3_prg_sv1(ica, ti, ip, dp.QcTensSigma1v(ipac - 1) + DyS1 * DxCz / DxQc)
+                                ri.tp3_prg_fsc(ica, ti, ip, dp.Portate.QcFsc(ipac - 1) * dp.QcDiamPaloQsc(ipac - 1) * Math.PI + DyQc * DxCz / DxQc)    'Qsc * Pi*D
+                                ri.tp3_prg_fst(ica, ti, ip, dp.Portate.QcFst(ipac - 1) * dp.QcDiamPaloQst(ipac - 1) * Math.PI + DySc * DxCz / DxQc)    'Qst * Pi*D
+                                ri.tp3_prg_plc(ica, ti, ip, dp.Portate.QcPlc(ipac - 1) + DyQp * DxCz / DxQc)
+                                ri.tp3_prg_kso(ica, ti, ip, dp.Portate.QcKso(ipac - 1) + DyKs * DxCz / DxQc)
+                                ri.tp3_prg_liqcrr(ica, ti, ip, dp.QcLiqCRR(ipac - 1) + DyRc * DxCz / DxQc)
+                                ri.tp3_prg_liqcsr(ica, ti, ip, dp.QcLiqCSR(ipac - 1) + DyRs * DxCz / DxQc)
+                                ri.tp3_prg_liqfs(ica, ti, ip, dp.QcLiqFs(ipac - 1) + DyLq * DxCz / DxQc)
 
                                 Exit While
                             End If
@@ -189,38 +189,38 @@ Partial Module Calcoli
                 Next
                 ' Per-layer results cover StNumero layers, as computed for this case.
                 For ist = 0 To dp.Portate.StNumero - 1
-                    ri.tp3_por_QstParz(ica, ti, ist) = dp.Portate.QstParz(ist)
-                    ri.tp3_por_SDstParz(ica, ti, ist) = dp.Portate.QsSDtParz(ist)
-                    ri.tp3_por_QscParz(ica, ti, ist) = dp.Portate.QscParz(ist)
-                    ri.tp3_por_SDscParz(ica, ti, ist) = dp.Portate.QsSDcParz(ist)
-                    ri.tp3_por_TrcParz(ica, ti, ist) = dp.Portate.TrcParz(ist)
-                    ri.tp3_por_KsoParz(ica, ti, ist) = dp.Portate.KsoMed(ist)
+                    ri.tp3_por_QstParz(ica, ti, ist, dp.Portate.QstParz(ist))
+                    ri.tp3_por_SDstParz(ica, ti, ist, dp.Portate.QsSDtParz(ist))
+                    ri.tp3_por_QscParz(ica, ti, ist, dp.Portate.QscParz(ist))
+                    ri.tp3_por_SDscParz(ica, ti, ist, dp.Portate.QsSDcParz(ist))
+                    ri.tp3_por_TrcParz(ica, ti, ist, dp.Portate.TrcParz(ist))
+                    ri.tp3_por_KsoParz(ica, ti, ist, dp.Portate.KsoMed(ist))
                 Next
-                ri.tp3_por_Qst(ica, ti) = dp.Portate.Qst
-                ri.tp3_por_Qsc(ica, ti) = dp.Portate.Qsc
-                ri.tp3_por_Qbc(ica, ti) = dp.Portate.Qbc
-                ri.tp3_por_SDbc(ica, ti) = dp.Portate.QbSDc
-                ri.tp3_por_Qtt(ica, ti) = dp.Portate.Qtt
-                ri.tp3_por_Qtc(ica, ti) = dp.Portate.Qtc
-                ri.tp3_por_Trtr(ica, ti) = dp.Portate.TrcTrasl
-                ri.tp3_por_Trro(ica, ti) = dp.Portate.TrcRotaz
-                ri.tp3_por_Kso(ica, ti) = dp.Portate.Kso
+                ri.tp3_por_Qst(ica, ti, dp.Portate.Qst)
+                ri.tp3_por_Qsc(ica, ti, dp.Portate.Qsc)
+                ri.tp3_por_Qbc(ica, ti, dp.Portate.Qbc)
+                ri.tp3_por_SDbc(ica, ti, dp.Portate.QbSDc)
+                ri.tp3_por_Qtt(ica, ti, dp.Portate.Qtt)
+                ri.tp3_por_Qtc(ica, ti, dp.Portate.Qtc)
+                ri.tp3_por_Trtr(ica, ti, dp.Portate.TrcTrasl)
+                ri.tp3_por_Trro(ica, ti, dp.Portate.TrcRotaz)
+                ri.tp3_por_Kso(ica, ti, dp.Portate.Kso)
 
                 For ist = 0 To dp.Portate.StNumero - 1
-                    ri.tp3_gru_ModE1ms(ica, ti, ist) = 0R
+                    ri.tp3_gru_ModE1ms(ica, ti, ist, 0R)
                     ' A negative index means the layer has no Qc entry, and the modulus stays
                     ' zero. The same rule applies below to the whole pile and to the base.
                     If dp.StQc0(ist) >= 0 AndAlso dp.StQc1(ist) >= 0 Then
-                        ri.tp3_gru_ModE1ms(ica, ti, ist) = dp.QcMedTerModE1(dp.StQc0(ist), dp.StQc1(ist))
+                        ri.tp3_gru_ModE1ms(ica, ti, ist, dp.QcMedTerModE1(dp.StQc0(ist), dp.StQc1(ist)))
                     End If
                 Next
-                ri.tp3_gru_ModE1msm(ica, ti) = 0R
+                ri.tp3_gru_ModE1msm(ica, ti, 0R)
                 If dp.PaQcTer0 >= 0 AndAlso dp.PaQcTer1 >= 0 Then
-                    ri.tp3_gru_ModE1msm(ica, ti) = dp.QcMedTerModE1(dp.PaQcTer0, dp.PaQcTer1)
+                    ri.tp3_gru_ModE1msm(ica, ti, dp.QcMedTerModE1(dp.PaQcTer0, dp.PaQcTer1))
                 End If
-                ri.tp3_gru_ModE1mb(ica, ti) = 0R
+                ri.tp3_gru_ModE1mb(ica, ti, 0R)
                 If dp.PaQcZInfQb0 >= 0 AndAlso dp.PaQcZInfQb1 >= 0 Then
-                    ri.tp3_gru_ModE1mb(ica, ti) = dp.QcMedTerModE1(dp.PaQcZInfQb0, dp.PaQcZInfQb1)
+                    ri.tp3_gru_ModE1mb(ica, ti, dp.QcMedTerModE1(dp.PaQcZInfQb0, dp.PaQcZInfQb1))
                 End If
                 ' A nonzero return means the curve does not fit in the available points, which is
                 ' fatal.
@@ -236,7 +236,7 @@ Partial Module Calcoli
                     If db.st2_strdic(db.pm2_ist(ri.tp2_ipm(ti)), ist) = False Then
                         Mp = interazione_nikolaou_(db, ri, ri.tp2_ipm(ti), ica, ist)
                     End If
-                    ri.tp3_ici_MmaxInt(ica, ti, ist) = Mp
+                    ri.tp3_ici_MmaxInt(ica, ti, ist, Mp)
                 Next
 
             Next

@@ -314,12 +314,12 @@ Partial Public Class Principale
         oo = WGui.ControlloDaMenuContestuale(sender)
 
         If oo Is c_cad Then
-            CtrDisegnaCad()
+            CtrDisegnaCad(False)
             ' The status text is cleared after a redraw, since it may describe objects that no
             ' longer exist.
             c_status_txt.Text = String.Empty
         ElseIf oo Is c_cad_det Then
-            CtrDisegnaCadDet()
+            CtrDisegnaCadDet(False)
             c_status_txt.Text = String.Empty
         End If
 
@@ -637,9 +637,9 @@ Partial Public Class Principale
 
         ' The order matters: the lists are refreshed first, then both views are redrawn with the
         ' new selection. The detail view also follows the c_od_vdoa check box.
-        CtrAggiorna()
+        CtrAggiorna(Nothing)
 
-        CtrDisegnaCad()
+        CtrDisegnaCad(False)
 
         CtrDisegnaCadDet(c_od_vdoa.Checked)
 
@@ -804,9 +804,9 @@ Partial Public Class Principale
         m_DisattivaEvento = True
 
         ' Same refresh-then-redraw order as the mesh point selection.
-        CtrAggiorna()
+        CtrAggiorna(Nothing)
 
-        CtrDisegnaCad()
+        CtrDisegnaCad(False)
 
         CtrDisegnaCadDet(c_od_vdoa.Checked)
 
@@ -974,9 +974,9 @@ Partial Public Class Principale
         m_DisattivaEvento = True
 
         ' Same refresh-then-redraw order as the mesh point selection.
-        CtrAggiorna()
+        CtrAggiorna(Nothing)
 
-        CtrDisegnaCad()
+        CtrDisegnaCad(False)
 
         CtrDisegnaCadDet(c_od_vdoa.Checked)
 

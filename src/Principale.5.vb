@@ -266,12 +266,12 @@ Partial Public Class Principale
                         ' Applied forces are indexed (case, sextet, point) and placed in columns 1
                         ' to 6 as Nz, Mx, My, Nx, Ny, Mz. The computed grid below uses the same
                         ' column order.
-                        c_car_appl.GriValoreNumero(ipa - idx1, 1) = g_db.cc3_soll_pm_Nz(icas, ises, ipa)
-                        c_car_appl.GriValoreNumero(ipa - idx1, 2) = g_db.cc3_soll_pm_Mx(icas, ises, ipa)
-                        c_car_appl.GriValoreNumero(ipa - idx1, 3) = g_db.cc3_soll_pm_My(icas, ises, ipa)
-                        c_car_appl.GriValoreNumero(ipa - idx1, 4) = g_db.cc3_soll_pm_Nx(icas, ises, ipa)
-                        c_car_appl.GriValoreNumero(ipa - idx1, 5) = g_db.cc3_soll_pm_Ny(icas, ises, ipa)
-                        c_car_appl.GriValoreNumero(ipa - idx1, 6) = g_db.cc3_soll_pm_Mz(icas, ises, ipa)
+                        c_car_appl.GriValoreNumero(ipa - idx1, 1) = g_db.cc3_soll_pm_Nz_(icas, ises, ipa)
+                        c_car_appl.GriValoreNumero(ipa - idx1, 2) = g_db.cc3_soll_pm_Mx_(icas, ises, ipa)
+                        c_car_appl.GriValoreNumero(ipa - idx1, 3) = g_db.cc3_soll_pm_My_(icas, ises, ipa)
+                        c_car_appl.GriValoreNumero(ipa - idx1, 4) = g_db.cc3_soll_pm_Nx_(icas, ises, ipa)
+                        c_car_appl.GriValoreNumero(ipa - idx1, 5) = g_db.cc3_soll_pm_Ny_(icas, ises, ipa)
+                        c_car_appl.GriValoreNumero(ipa - idx1, 6) = g_db.cc3_soll_pm_Mz_(icas, ises, ipa)
                     Next
                 Case OrigineSollecitazioni.EntitaOscura
                     c_ten1_car.PanTitolo = "Sollecitazioni ESTERNE applicate alla FORMA LIBERA (sis. glob.)"
@@ -284,12 +284,12 @@ Partial Public Class Principale
                         c_car_appl.GriTitoloRighe(ips).Titolo = String.Format("{0}", ips + 1)
                         c_car_appl.GriTitoloRighe(ips).Descrizione = String.Format("Punto applicazione {0}", ips + 1)
                         c_car_appl.GriValoreStringa(ips, 0) = String.Format("{0}", ips + 1)
-                        c_car_appl.GriValoreNumero(ips, 1) = g_db.cc3_soll_eo_Nz(icas, ises, ips)
-                        c_car_appl.GriValoreNumero(ips, 2) = g_db.cc3_soll_eo_Mx(icas, ises, ips)
-                        c_car_appl.GriValoreNumero(ips, 3) = g_db.cc3_soll_eo_My(icas, ises, ips)
-                        c_car_appl.GriValoreNumero(ips, 4) = g_db.cc3_soll_eo_Nx(icas, ises, ips)
-                        c_car_appl.GriValoreNumero(ips, 5) = g_db.cc3_soll_eo_Ny(icas, ises, ips)
-                        c_car_appl.GriValoreNumero(ips, 6) = g_db.cc3_soll_eo_Mz(icas, ises, ips)
+                        c_car_appl.GriValoreNumero(ips, 1) = g_db.cc3_soll_eo_Nz_(icas, ises, ips)
+                        c_car_appl.GriValoreNumero(ips, 2) = g_db.cc3_soll_eo_Mx_(icas, ises, ips)
+                        c_car_appl.GriValoreNumero(ips, 3) = g_db.cc3_soll_eo_My_(icas, ises, ips)
+                        c_car_appl.GriValoreNumero(ips, 4) = g_db.cc3_soll_eo_Nx_(icas, ises, ips)
+                        c_car_appl.GriValoreNumero(ips, 5) = g_db.cc3_soll_eo_Ny_(icas, ises, ips)
+                        c_car_appl.GriValoreNumero(ips, 6) = g_db.cc3_soll_eo_Mz_(icas, ises, ips)
                     Next
             End Select
 
@@ -328,12 +328,12 @@ Partial Public Class Principale
                 frif = g_db.cc3_por_fsazioni_(icas)
                 soll_da_glob_a_palo_nz(peso_pal, g_db.pm2_teta(ipa), nz0, nz02)
             End If
-            c_car_calc.GriValoreNumero(ipa - idx1, 1) = g_ri.pm3_soll_Nz(icas, ises, ipa) - nz02
-            c_car_calc.GriValoreNumero(ipa - idx1, 2) = g_ri.pm3_soll_Mx(icas, ises, ipa)
-            c_car_calc.GriValoreNumero(ipa - idx1, 3) = g_ri.pm3_soll_My(icas, ises, ipa)
-            c_car_calc.GriValoreNumero(ipa - idx1, 4) = g_ri.pm3_soll_Nx(icas, ises, ipa) - nz0
-            c_car_calc.GriValoreNumero(ipa - idx1, 5) = g_ri.pm3_soll_Ny(icas, ises, ipa)
-            c_car_calc.GriValoreNumero(ipa - idx1, 6) = g_ri.pm3_soll_Mz(icas, ises, ipa)
+            c_car_calc.GriValoreNumero(ipa - idx1, 1) = g_ri.pm3_soll_Nz_(icas, ises, ipa) - nz02
+            c_car_calc.GriValoreNumero(ipa - idx1, 2) = g_ri.pm3_soll_Mx_(icas, ises, ipa)
+            c_car_calc.GriValoreNumero(ipa - idx1, 3) = g_ri.pm3_soll_My_(icas, ises, ipa)
+            c_car_calc.GriValoreNumero(ipa - idx1, 4) = g_ri.pm3_soll_Nx_(icas, ises, ipa) - nz0
+            c_car_calc.GriValoreNumero(ipa - idx1, 5) = g_ri.pm3_soll_Ny_(icas, ises, ipa)
+            c_car_calc.GriValoreNumero(ipa - idx1, 6) = g_ri.pm3_soll_Mz_(icas, ises, ipa)
         Next
     End Sub
     'Aggiornamento delle FINESTRE COLLEGATE ad OGGETTI del MODELLO PALIFICATE
