@@ -140,7 +140,7 @@ Partial Public Class Principale
         For ipm = 0 To g_db.pm2_nro - 1
             c_pma.GriTitoloRighe(ipm).Titolo = String.Format("{0}", ipm + 1)
             c_pma.GriTitoloRighe(ipm).Descrizione = String.Format("Punto maglia {0}, {1} {2}", ipm + 1, _
-                                                                  g_db.tp3_testo_esteso_tipo(g_db.pm2_tpa(ipm)), g_db.pm2_ipa(ipm) + 1)
+                                                                  g_db.tp3_testo_esteso_tipo_(g_db.pm2_tpa(ipm)), g_db.pm2_ipa(ipm) + 1)
             c_pma.GriValoreNumero(ipm, 0) = g_db.pm2_xpm(ipm)
             c_pma.GriValoreNumero(ipm, 1) = g_db.pm2_ypm(ipm)
             ' The index written here is a position in column 2's choice list, so that list must
@@ -266,12 +266,12 @@ Partial Public Class Principale
                         ' Applied forces are indexed (case, sextet, point) and placed in columns 1
                         ' to 6 as Nz, Mx, My, Nx, Ny, Mz. The computed grid below uses the same
                         ' column order.
-                        c_car_appl.GriValoreNumero(ipa - idx1, 1) = g_db.cc3_soll_pm_Nz(icas, ises, ipa)
-                        c_car_appl.GriValoreNumero(ipa - idx1, 2) = g_db.cc3_soll_pm_Mx(icas, ises, ipa)
-                        c_car_appl.GriValoreNumero(ipa - idx1, 3) = g_db.cc3_soll_pm_My(icas, ises, ipa)
-                        c_car_appl.GriValoreNumero(ipa - idx1, 4) = g_db.cc3_soll_pm_Nx(icas, ises, ipa)
-                        c_car_appl.GriValoreNumero(ipa - idx1, 5) = g_db.cc3_soll_pm_Ny(icas, ises, ipa)
-                        c_car_appl.GriValoreNumero(ipa - idx1, 6) = g_db.cc3_soll_pm_Mz(icas, ises, ipa)
+                        c_car_appl.GriValoreNumero(ipa - idx1, 1) = g_db.cc3_soll_pm_Nz_(icas, ises, ipa)
+                        c_car_appl.GriValoreNumero(ipa - idx1, 2) = g_db.cc3_soll_pm_Mx_(icas, ises, ipa)
+                        c_car_appl.GriValoreNumero(ipa - idx1, 3) = g_db.cc3_soll_pm_My_(icas, ises, ipa)
+                        c_car_appl.GriValoreNumero(ipa - idx1, 4) = g_db.cc3_soll_pm_Nx_(icas, ises, ipa)
+                        c_car_appl.GriValoreNumero(ipa - idx1, 5) = g_db.cc3_soll_pm_Ny_(icas, ises, ipa)
+                        c_car_appl.GriValoreNumero(ipa - idx1, 6) = g_db.cc3_soll_pm_Mz_(icas, ises, ipa)
                     Next
                 Case OrigineSollecitazioni.EntitaOscura
                     c_ten1_car.PanTitolo = "Sollecitazioni ESTERNE applicate alla FORMA LIBERA (sis. glob.)"
@@ -284,12 +284,12 @@ Partial Public Class Principale
                         c_car_appl.GriTitoloRighe(ips).Titolo = String.Format("{0}", ips + 1)
                         c_car_appl.GriTitoloRighe(ips).Descrizione = String.Format("Punto applicazione {0}", ips + 1)
                         c_car_appl.GriValoreStringa(ips, 0) = String.Format("{0}", ips + 1)
-                        c_car_appl.GriValoreNumero(ips, 1) = g_db.cc3_soll_eo_Nz(icas, ises, ips)
-                        c_car_appl.GriValoreNumero(ips, 2) = g_db.cc3_soll_eo_Mx(icas, ises, ips)
-                        c_car_appl.GriValoreNumero(ips, 3) = g_db.cc3_soll_eo_My(icas, ises, ips)
-                        c_car_appl.GriValoreNumero(ips, 4) = g_db.cc3_soll_eo_Nx(icas, ises, ips)
-                        c_car_appl.GriValoreNumero(ips, 5) = g_db.cc3_soll_eo_Ny(icas, ises, ips)
-                        c_car_appl.GriValoreNumero(ips, 6) = g_db.cc3_soll_eo_Mz(icas, ises, ips)
+                        c_car_appl.GriValoreNumero(ips, 1) = g_db.cc3_soll_eo_Nz_(icas, ises, ips)
+                        c_car_appl.GriValoreNumero(ips, 2) = g_db.cc3_soll_eo_Mx_(icas, ises, ips)
+                        c_car_appl.GriValoreNumero(ips, 3) = g_db.cc3_soll_eo_My_(icas, ises, ips)
+                        c_car_appl.GriValoreNumero(ips, 4) = g_db.cc3_soll_eo_Nx_(icas, ises, ips)
+                        c_car_appl.GriValoreNumero(ips, 5) = g_db.cc3_soll_eo_Ny_(icas, ises, ips)
+                        c_car_appl.GriValoreNumero(ips, 6) = g_db.cc3_soll_eo_Mz_(icas, ises, ips)
                     Next
             End Select
 
@@ -324,16 +324,16 @@ Partial Public Class Principale
             ' below.
             If g_dp.ParGlo(CInt(TipoParGlo.NormeGenerali)).ParBoolean(0) Then
                 Dim peso_pal As Double
-                peso_pal = g_db.tp3_peso(g_db.pm2_tpa(ipa), g_db.pm2_ipa(ipa), False)
-                frif = g_db.cc3_por_fsazioni(icas)
+                peso_pal = g_db.tp3_peso_(g_db.pm2_tpa(ipa), g_db.pm2_ipa(ipa), False)
+                frif = g_db.cc3_por_fsazioni_(icas)
                 soll_da_glob_a_palo_nz(peso_pal, g_db.pm2_teta(ipa), nz0, nz02)
             End If
-            c_car_calc.GriValoreNumero(ipa - idx1, 1) = g_ri.pm3_soll_Nz(icas, ises, ipa) - nz02
-            c_car_calc.GriValoreNumero(ipa - idx1, 2) = g_ri.pm3_soll_Mx(icas, ises, ipa)
-            c_car_calc.GriValoreNumero(ipa - idx1, 3) = g_ri.pm3_soll_My(icas, ises, ipa)
-            c_car_calc.GriValoreNumero(ipa - idx1, 4) = g_ri.pm3_soll_Nx(icas, ises, ipa) - nz0
-            c_car_calc.GriValoreNumero(ipa - idx1, 5) = g_ri.pm3_soll_Ny(icas, ises, ipa)
-            c_car_calc.GriValoreNumero(ipa - idx1, 6) = g_ri.pm3_soll_Mz(icas, ises, ipa)
+            c_car_calc.GriValoreNumero(ipa - idx1, 1) = g_ri.pm3_soll_Nz_(icas, ises, ipa) - nz02
+            c_car_calc.GriValoreNumero(ipa - idx1, 2) = g_ri.pm3_soll_Mx_(icas, ises, ipa)
+            c_car_calc.GriValoreNumero(ipa - idx1, 3) = g_ri.pm3_soll_My_(icas, ises, ipa)
+            c_car_calc.GriValoreNumero(ipa - idx1, 4) = g_ri.pm3_soll_Nx_(icas, ises, ipa) - nz0
+            c_car_calc.GriValoreNumero(ipa - idx1, 5) = g_ri.pm3_soll_Ny_(icas, ises, ipa)
+            c_car_calc.GriValoreNumero(ipa - idx1, 6) = g_ri.pm3_soll_Mz_(icas, ises, ipa)
         Next
     End Sub
     'Aggiornamento delle FINESTRE COLLEGATE ad OGGETTI del MODELLO PALIFICATE
@@ -592,7 +592,7 @@ Partial Public Class Principale
         End If
         ' This draws a hatched circle sized by the pile's tp3_diametro_med value, in colour 10
         ' with alpha set to 150.
-        c_cad.CadAggiungiCerchio(g_db.pm3_punto2d(ipm), g_db.tp3_diametro_med(g_db.pm2_tpa(ipm), g_db.pm2_ipa(ipm), False),
+        c_cad.CadAggiungiCerchio(g_db.pm3_punto2d_(ipm), g_db.tp3_diametro_med_(g_db.pm2_tpa(ipm), g_db.pm2_ipa(ipm), False),
                                  String.Empty,
                                  Color.Black)
         If Not c_cad.CadStili.ContieneStileRetino("SelezioneTemporaneaPuntiMaglia1") Then
@@ -606,7 +606,7 @@ Partial Public Class Principale
         End If
         ' This draws a solid marker at the same point, sized by drawing parameter 4, in full
         ' colour 10.
-        c_cad.CadAggiungiCerchio(g_db.pm3_punto2d(ipm),
+        c_cad.CadAggiungiCerchio(g_db.pm3_punto2d_(ipm),
                                  g_dp.ParGlo(CInt(TipoParGlo.Disegno)).ParDouble(4),
                                  String.Empty,
                                  Color.Black)
