@@ -16,6 +16,7 @@ End Namespace
 Namespace OmniaIS
 Public Partial Class CtrMiniCad
 Public Event ISCadMouseClick(ByVal sender As Object, ByVal e As OmniaIS.CtrMiniCad.ISCadMouseEventArgs)
+Public Event ISCadMouseDoubleClick(ByVal sender As Object, ByVal e As OmniaIS.CtrMiniCad.ISCadMouseEventArgs)
 Public Event ISCadMouseMove(ByVal sender As Object, ByVal e As OmniaIS.CtrMiniCad.ISCadMouseEventArgs)
 End Class
 End Namespace

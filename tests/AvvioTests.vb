@@ -1,0 +1,44 @@
+Imports System.Windows.Forms
+Imports ObteRo
+
+''' <summary>Runs Module1.Main once, as the program starts, and keeps what the main window showed.</summary>
+Public Class ProgrammaAvviato
+    Friend ReadOnly Menu As New List(Of String)
+
+    Public Sub New()
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If TypeOf f Is Principale Then
+                                       Menu.AddRange(CType(f, Principale).c_menu.Items.Cast(Of ToolStripItem)().Select(Function(i) i.Text.Replace("&", "")))
+                                       t.Stop()
+                                       f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Module1.Main()
+    End Sub
+End Class
+
+<CollectionDefinition("Programma")>
+Public Class CollezioneProgramma
+    Implements ICollectionFixture(Of ProgrammaAvviato)
+End Class
+
+<Collection("Programma")>
+Public Class AvvioTests
+    Private ReadOnly m_prg As ProgrammaAvviato
+
+    Public Sub New(prg As ProgrammaAvviato)
+        m_prg = prg
+    End Sub
+
+    <Fact>
+    Public Sub Main_apre_la_finestra_principale_con_i_menu()
+        Assert.Equal({"File", "Dati", "Calcolo", "Macro", "Strumenti", "?"}, m_prg.Menu.ToArray())
+        Assert.NotNull(g_db)
+        Assert.NotNull(g_ri)
+        Assert.True(g_dp.DemoAttiva)
+    End Sub
+End Class

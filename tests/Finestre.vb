@@ -1,0 +1,45 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' Test helper: runs a form in a message loop under Xvfb, acts on it once it is shown, then closes it;
+''' message boxes opened meanwhile are closed and their text is kept.
+''' </summary>
+Friend Module Finestre
+    Friend MessaggiChiusi As New List(Of String)
+
+    ''' <summary>Shows f, runs azione on it inside the loop, closes it; an exception of azione is thrown again.</summary>
+    Friend Sub Esegui(ByVal f As Form, ByVal azione As Action(Of Form))
+        Dim errore As Exception = Nothing
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               Try
+                                   azione(f)
+                               Catch ex As Exception
+                                   errore = ex
+                               Finally
+                                   f.Close()
+                               End Try
+                           End Sub
+        Dim guardia As Timer = AvviaChiusuraMessaggi()
+        t.Start()
+        Application.Run(f)
+        guardia.Stop()
+        If errore IsNot Nothing Then Throw New Exception(errore.Message, errore)
+    End Sub
+
+    ''' <summary>Closes every message box that opens while the returned timer runs.</summary>
+    Friend Function AvviaChiusuraMessaggi() As Timer
+        Dim g As New Timer With {.Interval = 200}
+        AddHandler g.Tick, Sub()
+                               For Each fm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If fm.GetType().Name.Contains("MessageBox") Then
+                                       MessaggiChiusi.Add(fm.Text & ": " & String.Join(" ", fm.Controls.Cast(Of Control)().Select(Function(c) c.Text)))
+                                       fm.Close()
+                                   End If
+                               Next
+                           End Sub
+        g.Start()
+        Return g
+    End Function
+End Module
