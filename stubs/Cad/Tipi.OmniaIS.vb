@@ -11,8 +11,6 @@ Namespace OmniaIS
     Public Partial Class CadInsStili
     End Class
     Public Partial Class CadStile
-        Public Partial Class TipologiaStile
-        End Class
     End Class
     Public Partial Class CadStileQuota
     End Class
