@@ -169,7 +169,7 @@ Namespace OmniaIS
     Partial Public Class CadStileTratto
         Inherits CadStile
         Public Tratto As New CadDatiTratto
-        Public UsaRiempimento As Boolean = True
+        Public UsaRiempimento As Boolean = False
         Public Riempimento As New CadDatiTinta
         ' The line colour: the style's own fill when it is used, otherwise the element colour.
         Friend Function ColoreLinea(ByVal col As Color) As Color
