@@ -303,12 +303,6 @@ Namespace OmniaIS
     End Interface
     Public Partial Interface IGeoStratigrafia
     End Interface
-    Public Partial Class LegCas
-    End Class
-    Public Partial Class LegStr
-    End Class
-    Public Partial Class LegVin
-    End Class
     Public Partial Class ProGeo
         Public Partial Class ModCedoGran
         End Class
