@@ -89,7 +89,7 @@ Namespace p_leggi3D
     Public Class LegStr
         Public m3d_s8_localita As String = String.Empty
         Public m3d_s8_latitudine, m3d_s8_longitudine, m3d_s8_VN, m3d_s8_ST As Double
-        Public m3d_s8_suolo As String = String.Empty
+        Public m3d_s8_suolo As Char = " "c
         Public m3d_s8_PVRprogetto, m3d_s8_PVResercizio As Double
         Public m3d_s8_ag_progetto, m3d_s8_F0_progetto, m3d_s8_ag_esercizio, m3d_s8_F0_esercizio As Double
         Public m3d_srel_ag_ProgettoOri, m3d_srel_F_ProgettoOri, m3d_srel_ag_EsercizioOri, m3d_srel_F_EsercizioOri As Double
@@ -118,7 +118,8 @@ Namespace p_leggi3D
             m3d_s8_longitudine = Num(Valore(v, "longitudine"))
             m3d_s8_VN = Num(Valore(v, "VN"))
             m3d_s8_ST = Num(Valore(v, "ST"))
-            m3d_s8_suolo = Valore(v, "suolo")
+            Dim suolo As String = Valore(v, "suolo")
+            m3d_s8_suolo = If(suolo.Length > 0, Char.ToUpperInvariant(suolo(0)), " "c)
             m3d_s8_PVRprogetto = Num(Valore(v, "PVRprogetto"))
             m3d_s8_PVResercizio = Num(Valore(v, "PVResercizio"))
             m3d_s8_ag_progetto = Num(Valore(v, "ag_progetto"))

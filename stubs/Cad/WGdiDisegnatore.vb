@@ -205,11 +205,13 @@ Namespace OmniaIS
             End If
             Using f As New Font(If(String.IsNullOrEmpty(stte.Testo.NomeFont), "Arial", stte.Testo.NomeFont), CSng(hpx), GraphicsUnit.Pixel)
                 Using b As New SolidBrush(ColoreTesto(col, stte))
-                    Dim sf As New StringFormat(StringFormat.GenericTypographic)
-                    sf.Alignment = oriz
-                    sf.LineAlignment = StringAlignment.Center
-                    sf.FormatFlags = sf.FormatFlags Or StringFormatFlags.NoWrap Or StringFormatFlags.NoClip
-                    m_g.DrawString(txt, f, b, RectangleF.Inflate(box, CSng(0.1 * hpx), 0), sf)
+                    ' Placed by hand from the measured size (drawing into a layout rectangle is unreliable on Mono).
+                    Dim sz As SizeF = m_g.MeasureString(txt, f, PointF.Empty, StringFormat.GenericTypographic)
+                    Dim x As Single = box.X
+                    If oriz = StringAlignment.Center Then x = box.X + 0.5F * (box.Width - sz.Width)
+                    If oriz = StringAlignment.Far Then x = box.Right - sz.Width
+                    Dim y As Single = box.Y + 0.5F * (box.Height - sz.Height)
+                    m_g.DrawString(txt, f, b, x, y, StringFormat.GenericTypographic)
                 End Using
             End Using
         End Sub
