@@ -236,27 +236,27 @@ Partial Module Disegni
         Dim ils_palo_s As Integer = dis.Livelli.IndiceDi("ArmaturePalo_Palo")
         If ils_palo_s < 0 Then
             dis.Livelli.Crea("ArmaturePalo_Palo", False)
-            dis.Livelli.set_StatoIntrappolabile("ArmaturePalo_Palo", False)
-            dis.Livelli.set_StatoSelezionabile("ArmaturePalo_Palo", False)
-            dis.Livelli.set_StatoLeggibile("ArmaturePalo_Palo", False)
+            dis.Livelli.StatoIntrappolabile("ArmaturePalo_Palo") = False
+            dis.Livelli.StatoSelezionabile("ArmaturePalo_Palo") = False
+            dis.Livelli.StatoLeggibile("ArmaturePalo_Palo") = False
             ils_palo_s = dis.Livelli.Numero - 1
         End If
 
         Dim ils_armatura_s As Integer = dis.Livelli.IndiceDi("ArmaturePalo_Armature")
         If ils_armatura_s < 0 Then
             dis.Livelli.Crea("ArmaturePalo_Armature", False)
-            dis.Livelli.set_StatoIntrappolabile("ArmaturePalo_Armature", False)
-            dis.Livelli.set_StatoSelezionabile("ArmaturePalo_Armature", False)
-            dis.Livelli.set_StatoLeggibile("ArmaturePalo_Armature", False)
+            dis.Livelli.StatoIntrappolabile("ArmaturePalo_Armature") = False
+            dis.Livelli.StatoSelezionabile("ArmaturePalo_Armature") = False
+            dis.Livelli.StatoLeggibile("ArmaturePalo_Armature") = False
             ils_armatura_s = dis.Livelli.Numero - 1
         End If
 
         Dim ils_quote_s As Integer = dis.Livelli.IndiceDi("ArmaturePalo_Quote")
         If ils_quote_s < 0 Then
             dis.Livelli.Crea("ArmaturePalo_Quote", False)
-            dis.Livelli.set_StatoIntrappolabile("ArmaturePalo_Quote", False)
-            dis.Livelli.set_StatoSelezionabile("ArmaturePalo_Quote", False)
-            dis.Livelli.set_StatoLeggibile("ArmaturePalo_Quote", False)
+            dis.Livelli.StatoIntrappolabile("ArmaturePalo_Quote") = False
+            dis.Livelli.StatoSelezionabile("ArmaturePalo_Quote") = False
+            dis.Livelli.StatoLeggibile("ArmaturePalo_Quote") = False
             ils_quote_s = dis.Livelli.Numero - 1
         End If
 
@@ -265,9 +265,9 @@ Partial Module Disegni
         ' stay -1, but it is used only inside the dis_espl block.
         If dis_espl AndAlso ils_sezioni_s < 0 Then
             dis.Livelli.Crea("ArmaturePalo_Sezioni", False)
-            dis.Livelli.set_StatoIntrappolabile("ArmaturePalo_Sezioni", False)
-            dis.Livelli.set_StatoSelezionabile("ArmaturePalo_Sezioni", False)
-            dis.Livelli.set_StatoLeggibile("ArmaturePalo_Sezioni", False)
+            dis.Livelli.StatoIntrappolabile("ArmaturePalo_Sezioni") = False
+            dis.Livelli.StatoSelezionabile("ArmaturePalo_Sezioni") = False
+            dis.Livelli.StatoLeggibile("ArmaturePalo_Sezioni") = False
             ils_sezioni_s = dis.Livelli.Numero - 1
         End If
 

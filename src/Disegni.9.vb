@@ -56,9 +56,9 @@ Partial Module Disegni
         ' selectable and not readable.
         If (ilsoll < 0) Then
             dis.Livelli.Crea("SollecitazioniPalo", False)
-            dis.Livelli.set_StatoIntrappolabile("SollecitazioniPalo", False)
-            dis.Livelli.set_StatoSelezionabile("SollecitazioniPalo", False)
-            dis.Livelli.set_StatoLeggibile("SollecitazioniPalo", False)
+            dis.Livelli.StatoIntrappolabile("SollecitazioniPalo") = False
+            dis.Livelli.StatoSelezionabile("SollecitazioniPalo") = False
+            dis.Livelli.StatoLeggibile("SollecitazioniPalo") = False
             ' The index of a newly created layer is read as Numero - 1, so the new layer is
             ' expected at the end of the list.
             ilsoll = dis.Livelli.Numero - 1

@@ -112,7 +112,28 @@ Namespace OmniaIS
             sfd.FileName = If(String.IsNullOrEmpty(NomeFile), "disegno", Path.GetFileNameWithoutExtension(NomeFile)) & ".jpg"
             If sfd.ShowDialog() <> DialogResult.OK Then Return False
             Try
-                SalvaImmagineControllo(ctl, dimpix, sfd.FileName)
+                If TypeOf ctl Is CtrMiniCad Then
+                    CType(ctl, CtrMiniCad).CadSalvaImmagine(sfd.FileName, dimpix)
+                Else
+                    SalvaImmagineControllo(ctl, dimpix, sfd.FileName)
+                End If
+                Return True
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, m_titolo, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return False
+            End Try
+        End Function
+
+        ''' <summary>Asks where to save and writes the drawing of the CAD control as a DXF file.</summary>
+        Public Function ProgSalvaDXF(ByVal sfd As SaveFileDialog, ByVal cad As CtrMiniCad, ByVal opz As Cad.OpzEsportaDxf) As Boolean
+            If cad Is Nothing Then Return False
+            sfd.Filter = "Disegno DXF (*.dxf)|*.dxf|Tutti i file (*.*)|*.*"
+            sfd.DefaultExt = "dxf"
+            sfd.AddExtension = True
+            sfd.FileName = If(String.IsNullOrEmpty(NomeFile), "disegno", Path.GetFileNameWithoutExtension(NomeFile)) & ".dxf"
+            If sfd.ShowDialog() <> DialogResult.OK Then Return False
+            Try
+                cad.CadEsportaDxf(sfd.FileName, opz)
                 Return True
             Catch ex As Exception
                 MessageBox.Show(ex.Message, m_titolo, MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -53,7 +53,7 @@ Namespace OmniaIS
         End Function
 
         ' Creates the layer (or finds it, when it exists) and makes it active if attiva.
-        Public Function Crea(ByVal nome As String, ByVal attiva As Boolean) As Integer
+        Public Function Crea(ByVal nome As String, Optional ByVal attiva As Boolean = False) As Integer
             Dim i As Integer = IndiceDi(nome)
             If i < 0 Then
                 m_l.Add(New CadLivello With {.Nome = nome})

@@ -41,6 +41,9 @@ Namespace OmniaIS
         Public Sub New(ByVal c As G2dPunto, ByVal d As Double)
             m_c = c : m_d = d
         End Sub
+        Public Sub New(ByVal xc As Double, ByVal yc As Double, ByVal d As Double)
+            Me.New(New G2dPunto(xc, yc), d)
+        End Sub
         Public Property Centro As G2dPunto
             Get
                 Return m_c
