@@ -1,3 +1,5 @@
+Imports OmniaIS
+
 Partial Friend Class DBPalificate
   'sezioni
 

@@ -825,6 +825,14 @@ Partial Friend Class DBPalificate
 
     End Function
 
+    ' Orders of se3_fer_elenco_fi_: 03 by increasing diameter, 04 by decreasing diameter.
+    Private Shared Function FuncComp03(ByVal a As Tuple(Of Double, Integer), ByVal b As Tuple(Of Double, Integer)) As Integer
+        Return a.Item1.CompareTo(b.Item1)
+    End Function
+    Private Shared Function FuncComp04(ByVal a As Tuple(Of Double, Integer), ByVal b As Tuple(Of Double, Integer)) As Integer
+        Return b.Item1.CompareTo(a.Item1)
+    End Function
+
 
 #End Region
 

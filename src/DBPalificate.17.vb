@@ -654,10 +654,16 @@ Partial Friend Class DBPalificate
     ''' only under Approccio2. The analysis type no2_n08_meta is not consulted.
     ''' </summary>
     Friend Function cc3_por_usafsazioni_(ByVal pcas As Integer) As Boolean
+        Return cc3_por_usafsazioni_(cc2_tipo(pcas))
+    End Function
+    Friend Function cc3_por_usafsazioni_(ByVal jcas As TipoCasoId) As Boolean
+        Return cc3_por_usafsazioni_(CType(jcas, TipoCaso))
+    End Function
+    Friend Function cc3_por_usafsazioni_(ByVal tcas As TipoCaso) As Boolean
         Select Case no2_norma
             Case NormativaUtilizzata.NTC08
                 '3.6.3.1.1 - combinazioni di carico SLU
-                Select Case cc2_tipo(pcas)
+                Select Case tcas
                     Case TipoCaso.SLU
                         Select Case no2_n08_appr
                             Case ApproccioNTC08.Approccio1

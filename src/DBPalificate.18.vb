@@ -5,6 +5,12 @@ Partial Friend Class DBPalificate
     '*** FUNZIONI CASI DI CARICO MODULO 3 *************************************************************
 
     Friend Function cc3_por_fsazioni_(ByVal pcas As Integer) As FsAzioni
+        Return cc3_por_fsazioni_(cc2_tipo(pcas), cc2_sism(pcas))
+    End Function
+    Friend Function cc3_por_fsazioni_(ByVal jcas As TipoCasoId) As FsAzioni
+        Return cc3_por_fsazioni_(CType(jcas, TipoCaso), False)
+    End Function
+    Friend Function cc3_por_fsazioni_(ByVal tcas As TipoCaso, ByVal csism As Boolean) As FsAzioni
         ' Picks the partial factors on actions for load case pcas from the code tables, by case
         ' type, seismic flag and design approach.
         Dim fsv As New FsAzioni
@@ -12,7 +18,7 @@ Partial Friend Class DBPalificate
             Case NormativaUtilizzata.NTC08
                 ' Under NTC08 a seismic case gets unit action factors and returns before the case
                 ' type is read, so the SLU and SLU_GEO tables never apply to it.
-                If cc2_sism(pcas) Then
+                If csism Then
                     'Non viene prevista l'amplificazione ulteriore delle azioni per le ntc08
                     fsv.GammaG1Fav = 1
                     fsv.GammaG1Sfa = 1
@@ -22,7 +28,7 @@ Partial Friend Class DBPalificate
                     fsv.GammaQiSfa = 1
                     Return fsv
                 End If
-                Select Case cc2_tipo(pcas)
+                Select Case tcas
                     Case TipoCaso.SLU
                         Select Case no2_n08_appr
                             Case ApproccioNTC08.Approccio1

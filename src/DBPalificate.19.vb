@@ -142,6 +142,9 @@ Partial Class DBPalificate
         ' same case index.
         cc3_por_usaopzsisma_ = cc3_por_usaopzsisma_(cc2_tipo(pcas), cc2_sism(pcas))
     End Function
+    Friend Function cc3_por_usaopzsisma_(ByVal jcas As TipoCasoId) As Boolean
+        Return cc3_por_usaopzsisma_(CType(jcas, TipoCaso), False)
+    End Function
     Friend Function cc3_por_usaopzsisma_(ByVal tcas As TipoCaso, ByVal csism As Boolean) As Boolean
         ' Under NTC08, SLU, SLU_GEO and SLD follow the case's seismic flag. Every other case type
         ' or norm gives False.
@@ -170,6 +173,9 @@ Partial Class DBPalificate
     End Function
     Friend Function cc3_por_opzsisma_(ByVal pcas As Integer) As GeoPalo.OpzSisma
         cc3_por_opzsisma_ = cc3_por_opzsisma_(cc2_tipo(pcas), cc2_sism(pcas))
+    End Function
+    Friend Function cc3_por_opzsisma_(ByVal jcas As TipoCasoId) As GeoPalo.OpzSisma
+        Return cc3_por_opzsisma_(CType(jcas, TipoCaso), False)
     End Function
     Friend Function cc3_por_opzsisma_(ByVal tcas As TipoCaso, ByVal csism As Boolean) As GeoPalo.OpzSisma
         ' Any norm other than NTC08 returns this fresh OpzSisma unchanged.

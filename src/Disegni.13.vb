@@ -305,8 +305,8 @@ Partial Module Disegni
 
             For ipcpt As Integer = 0 To ilstpcpt.Length - 1
                 Dim imin2 As Double, imax2 As Double, fmin2 As Double, fmax2 As Double
-                db.pc3_minmax_qc(ilstpcpt(ipcpt), imin2, imax2)
-                db.pc3_minmax_fs(ilstpcpt(ipcpt), fmin2, fmax2)
+                db.pc3_minmax_qc(New Integer() {ilstpcpt(ipcpt)}, imin2, imax2)
+                db.pc3_minmax_fs(New Integer() {ilstpcpt(ipcpt)}, fmin2, fmax2)
 
                 Dim delqc As Double = Math.Max(imax2, fmax2) - Math.Min(imin2, fmin2)
                 lstpro = Module1.g_dp.ParGlo(0).ParDouble(14) * lst
@@ -347,7 +347,7 @@ Partial Module Disegni
             For ipspt As Integer = 0 To ilstpspt.Length - 1
                 Dim nmin2 As Integer, nmax2 As Integer
 
-                db.ps3_minmax_n(ilstpspt(ipspt), nmin2, nmax2)
+                db.ps3_minmax_n(New Integer() {ilstpspt(ipspt)}, nmin2, nmax2)
 
                 Dim deln As Integer = nmax2 - nmin2
                 lstpro = Module1.g_dp.ParGlo(0).ParDouble(15) * lst

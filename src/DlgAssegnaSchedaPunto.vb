@@ -1,3 +1,5 @@
+Imports OmniaIS
+
 Public Class DlgAssegnaSchedaPunto
     Dim m_DisattivaEvento As Boolean = True ' Disattiva levento di chiamata presentazione
     Dim m_ppm As Integer

@@ -5,7 +5,7 @@ Partial Public Class DlgOpzioniCalcolo
 
     Private Sub c_bt_canc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_bt_canc.Click
         ' Cancel copies the saved parameters back over the global ones before closing.
-        g_dp.ParGlo.Copia(m_p1)
+        g_dp.ParGlo(2).Copia(m_p1)
 
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()

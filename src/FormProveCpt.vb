@@ -13,6 +13,8 @@ Public Class FormProveCpt
     ' CAD layers: the test drawing and the hidden temporary layer.
     Private Const LIV_PAL_STD As String = "Disegno"
     Private Const LIV_PAL_TEMP As String = "TemporaneoPunto"
+    ' Width of the drawn CPT profile (cm); the view is then fitted to the drawing.
+    Private Const CADLUNMARKERPROVACPT As Double = 500
     ''' <summary>
     ''' Read at field initialisation, before the constructor may maximise the window. The first
     ''' change to Maximized is then seen as a state change in OnResize.

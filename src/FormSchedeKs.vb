@@ -23,7 +23,7 @@ Partial Public Class FormSchedeKs
         Me.InitializeComponent()
 
         ' Honours the global preference for opening windows maximized.
-        If (g_dp.ParGlo(Tpg.gui).ParBoolean(Tpg.gui_wsmax)) Then
+        If (g_dp.ParGlo(0).ParBoolean(3)) Then
             Me.WindowState = FormWindowState.Maximized
         End If
 
@@ -54,7 +54,7 @@ Partial Public Class FormSchedeKs
         '
         'Gestione DPI
         '
-        If g_dp.ParGlo(Tpg.gui).ParBoolean(Tpg.gui_dpikey) Then
+        If g_dp.ParGlo(0).ParBoolean(4) Then
             '
             OmniaIS.WGui.ScalaFontDpi(Me, 96)
             '    

@@ -16,7 +16,7 @@ Public Class FormSchedeQb
     Public Sub New()
         ' Chiamata richiesta da Progettazione Windows Form.
         InitializeComponent()
-        If g_dp.ParGlo(0).ParBoolean(PrmGlobale.AvvioProgrammaVergrandito) Then
+        If g_dp.ParGlo(0).ParBoolean(3) Then
             Me.WindowState = FormWindowState.Maximized
         End If
         ' The main toolbar goes just below the menu, with the input strip to its right on the same
@@ -27,7 +27,7 @@ Public Class FormSchedeQb
         CtrImposta()
 
         m_DisattivaEvento = False
-        If g_dp.ParGlo(0).ParBoolean(PrmGlobale.ScalaCaratteri) Then
+        If g_dp.ParGlo(0).ParBoolean(4) Then
             WGui.ScalaFontDpi(Me, 96)
         End If
     End Sub

@@ -179,8 +179,8 @@ Partial Public Class FormSezioni
         If ic < 0 Then Exit Sub
         Select Case e.ICol
             ' Column 0 holds Z and column 1 holds Y, matching the order asked for when pasting.
-            Case 0 : g_db.se2_zver(m_psez, ic, e.IRig) = c_poli_ver.get_GriValoreNumero(e.IRig, e.ICol)
-            Case 1 : g_db.se2_yver(m_psez, ic, e.IRig) = c_poli_ver.get_GriValoreNumero(e.IRig, e.ICol)
+            Case 0 : g_db.se2_zver(m_psez, ic, e.IRig) = c_poli_ver.GriValoreNumero(e.IRig, e.ICol)
+            Case 1 : g_db.se2_yver(m_psez, ic, e.IRig) = c_poli_ver.GriValoreNumero(e.IRig, e.ICol)
         End Select
 
         g_db.se3_sezione_limiti(m_psez, String.Empty, "", 0)

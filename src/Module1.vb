@@ -857,6 +857,15 @@ Module Module1
     End Enum
 
     ''' <summary>
+    ''' The non-seismic cases the mixed-foundation macro checks without a case of the list: Jsu the
+    ''' SLU, Jsle the quasi-permanent SLE. Values are those of TipoCaso.
+    ''' </summary>
+    Friend Enum TipoCasoId
+        Jsu = TipoCaso.SLU
+        Jsle = TipoCaso.Quasi_Permamente
+    End Enum
+
+    ''' <summary>
     ''' Nessuno is 0, so a variable of this type that was never assigned reads as Nessuno. Superata
     ''' is 1 and NonSuperata is 2.
     ''' </summary>

@@ -21,33 +21,33 @@ Partial Public Class Principale
 
         ' Each Find(...).Item(0) needs a node with that exact key to exist in the tree. If the key
         ' is missing, Item(0) raises an exception while the guard is still set.
-        c_od_alb.Nodes.Find("c_od_nod_pm", True).Item(0).Checked = True             ' i punti maglia
-        c_od_alb.Nodes.Find("c_od_nod_pm_pal", True).Item(0).Checked = True         ' i palificate
-        c_od_alb.Nodes.Find("c_od_nod_pm_ter", True).Item(0).Checked = False        ' gli attacchi dei pali al terreno
-        c_od_alb.Nodes.Find("c_od_nod_pm_ppe", True).Item(0).Checked = False        ' il perimetro del pile
-        c_od_alb.Nodes.Find("c_od_nod_pm_ind", True).Item(0).Checked = True         ' gli indici dei pali
-        c_od_alb.Nodes.Find("c_od_nod_pm_nom", True).Item(0).Checked = True         ' il nome dei pali
+        c_od_alb.Nodes.Find("c_od_nod_pm", True)(0).Checked = True             ' i punti maglia
+        c_od_alb.Nodes.Find("c_od_nod_pm_pal", True)(0).Checked = True         ' i palificate
+        c_od_alb.Nodes.Find("c_od_nod_pm_ter", True)(0).Checked = False        ' gli attacchi dei pali al terreno
+        c_od_alb.Nodes.Find("c_od_nod_pm_ppe", True)(0).Checked = False        ' il perimetro del pile
+        c_od_alb.Nodes.Find("c_od_nod_pm_ind", True)(0).Checked = True         ' gli indici dei pali
+        c_od_alb.Nodes.Find("c_od_nod_pm_nom", True)(0).Checked = True         ' il nome dei pali
         ' The model node numbers are shown only when the data come from one of these two origins.
         ' Any other origin hides them.
         If g_db.gr2_orda = OrigineDati.MacroguscioDolmen OrElse g_db.gr2_orda = OrigineDati.VincoliDolmen Then
-            c_od_alb.Nodes.Find("c_od_nod_pm_nndw", True).Item(0).Checked = True    ' + il numero nodo del modello del macroguscio
+            c_od_alb.Nodes.Find("c_od_nod_pm_nndw", True)(0).Checked = True    ' + il numero nodo del modello del macroguscio
         Else
-            c_od_alb.Nodes.Find("c_od_nod_pm_nndw", True).Item(0).Checked = False
+            c_od_alb.Nodes.Find("c_od_nod_pm_nndw", True)(0).Checked = False
         End If
-        c_od_alb.Nodes.Find("c_od_nod_pm_ie", True).Item(0).Checked = False         ' l'impronta del pile all'estradosso
-        c_od_alb.Nodes.Find("c_od_nod_pm_iii", True).Item(0).Checked = False        ' l'impronta del pile all'intradosso
-        c_od_alb.Nodes.Find("c_od_nod_pm_srl", True).Item(0).Checked = False        ' l'asse scarico dei vincoli lineari ai fili
-        c_od_alb.Nodes.Find("c_od_nod_arm", True).Item(0).Checked = False          ' le armature
-        c_od_alb.Nodes.Find("c_od_nod_geo", True).Item(0).Checked = False           ' la geometria
-        c_od_alb.Nodes.Find("c_od_nod_sol", True).Item(0).Checked = False           ' le sollecitazioni
-        c_od_alb.Nodes.Find("c_od_nod_mob", True).Item(0).Checked = False           ' e la mobilitazione
-        c_od_alb.Nodes.Find("c_od_nod_int", True).Item(0).Checked = False           ' e i risultati terreno
-        c_od_alb.Nodes.Find("c_od_nod_ver", True).Item(0).Checked = True            ' il verifiche strutturali
-        c_od_alb.Nodes.Find("c_od_nod_ver_geo", True).Item(0).Checked = True        ' solo la geometria
-        c_od_alb.Nodes.Find("c_od_nod_ver_str", True).Item(0).Checked = True        ' e lo stato tensionale
-        c_od_alb.Nodes.Find("c_od_nod_ver_str_fs", True).Item(0).Checked = True     ' solo i fattori di sicurezza
-        c_od_alb.Nodes.Find("c_od_nod_ver_str_sd", True).Item(0).Checked = False    ' solo le sollecitazioni
-        c_od_alb.Nodes.Find("c_od_nod_ver_str_rd", True).Item(0).Checked = False    ' solo le resistenze
+        c_od_alb.Nodes.Find("c_od_nod_pm_ie", True)(0).Checked = False         ' l'impronta del pile all'estradosso
+        c_od_alb.Nodes.Find("c_od_nod_pm_iii", True)(0).Checked = False        ' l'impronta del pile all'intradosso
+        c_od_alb.Nodes.Find("c_od_nod_pm_srl", True)(0).Checked = False        ' l'asse scarico dei vincoli lineari ai fili
+        c_od_alb.Nodes.Find("c_od_nod_arm", True)(0).Checked = False          ' le armature
+        c_od_alb.Nodes.Find("c_od_nod_geo", True)(0).Checked = False           ' la geometria
+        c_od_alb.Nodes.Find("c_od_nod_sol", True)(0).Checked = False           ' le sollecitazioni
+        c_od_alb.Nodes.Find("c_od_nod_mob", True)(0).Checked = False           ' e la mobilitazione
+        c_od_alb.Nodes.Find("c_od_nod_int", True)(0).Checked = False           ' e i risultati terreno
+        c_od_alb.Nodes.Find("c_od_nod_ver", True)(0).Checked = True            ' il verifiche strutturali
+        c_od_alb.Nodes.Find("c_od_nod_ver_geo", True)(0).Checked = True        ' solo la geometria
+        c_od_alb.Nodes.Find("c_od_nod_ver_str", True)(0).Checked = True        ' e lo stato tensionale
+        c_od_alb.Nodes.Find("c_od_nod_ver_str_fs", True)(0).Checked = True     ' solo i fattori di sicurezza
+        c_od_alb.Nodes.Find("c_od_nod_ver_str_sd", True)(0).Checked = False    ' solo le sollecitazioni
+        c_od_alb.Nodes.Find("c_od_nod_ver_str_rd", True)(0).Checked = False    ' solo le resistenze
 
         ' The section combo goes back to its first entry with the rest of this preset.
         c_od_scco.SelectedIndex = 0

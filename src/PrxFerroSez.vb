@@ -54,7 +54,7 @@ Friend Class PrxFerroSez
             m_streca.Riempimento.MotivoStile = CadDatiTinta.StileMotivo.Obliquo
         Else
             m_streca.Riempimento.Tipo = CadDatiTinta.TipoRetino.Solido
-            m_streca.Riempimento.Colore = g_dp.ParGlo.ParColor(ParColEnum.RiempimentoBN)
+            m_streca.Riempimento.Colore = g_dp.ParGlo(0).ParColor(82)
         End If
     End Sub
 

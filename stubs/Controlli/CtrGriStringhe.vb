@@ -412,6 +412,12 @@ Namespace OmniaIS
                     Return m_testo
                 End Get
             End Property
+            ''' <summary>Text of one pasted cell (row, column of the pasted block).</summary>
+            Public ReadOnly Property Testo(ByVal irig As Integer, ByVal icol As Integer) As String
+                Get
+                    Return m_mat(irig, icol)
+                End Get
+            End Property
             Public ReadOnly Property Matrice As String(,)
                 Get
                     Return m_mat
@@ -482,7 +488,7 @@ Namespace OmniaIS
 #Region "Shape of the grid"
 
         ''' <summary>Sets the grid to nrig rows and ncol plain text columns; conserva keeps the values that still fit.</summary>
-        Public Sub GriImposta(ByVal nrig As Integer, ByVal ncol As Integer, ByVal conserva As Boolean)
+        Public Sub GriImposta(ByVal nrig As Integer, ByVal ncol As Integer, Optional ByVal conserva As Boolean = False)
             m_interno += 1
             Try
                 If Not conserva Then m_celle.Clear() : m_righe.Clear()

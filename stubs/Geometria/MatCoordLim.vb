@@ -44,10 +44,13 @@ Namespace OmniaIS
                 Return New MatCoordLim(0, TipoPosizione.Intermedio)
             End Get
         End Property
-        Public ReadOnly Property Coordinata As Double
+        Public Property Coordinata As Double
             Get
                 Return m_c
             End Get
+            Set(ByVal value As Double)
+                m_c = value
+            End Set
         End Property
         ''' <summary>The coordinate (same as Coordinata).</summary>
         Public ReadOnly Property Valore As Double

@@ -66,6 +66,13 @@ Namespace OmniaIS
         Public Sub PuntoAggiungi(ByVal x As Double, ByVal y As Double)
             m_x.Add(x) : m_y.Add(y)
         End Sub
+        ''' <summary>A copy with its own points and the same end options.</summary>
+        Public Function Clone() As MatFunLineaSpezzata
+            Dim c As New MatFunLineaSpezzata
+            c.m_x.AddRange(m_x) : c.m_y.AddRange(m_y)
+            c.m_inf = m_inf : c.m_sup = m_sup
+            Return c
+        End Function
         Public Sub Svuota()
             m_x.Clear() : m_y.Clear()
         End Sub
