@@ -219,7 +219,7 @@ Partial Friend Class DBPalificate
     ''' Returns, in ascending order, the cases whose type appears in tc. Array.IndexOf throws
     ''' ArgumentNullException if tc is Nothing.
     ''' </summary>
-    Friend Function cc3_lista_casi_(ByVal tc As TipoCaso()) As Integer()
+    Friend Function cc3_lista_casi_(ByVal ParamArray tc As TipoCaso()) As Integer()
         Dim lc As New List(Of Integer)(cc2_nro)
         For c = 0 To cc2_nro - 1
             If Array.IndexOf(tc, cc2_tipo(c)) >= 0 Then

@@ -493,6 +493,17 @@ Partial Friend Class DBPalificate
         Return nro
     End Function
 
+    ''' <summary>
+    ''' Counts the points that use pile ipa of type tpa (the number of such piles to be built).
+    ''' </summary>
+    Friend Function pm3_numero_tipopalo_utilizzati_(ByVal tpa As TipoPalo, ByVal ipa As Integer) As Integer
+        Dim nro As Integer = 0
+        For i As Integer = 0 To pm2_nro - 1
+            If pm2_tpa(i) = tpa AndAlso pm2_ipa(i) = ipa Then nro += 1
+        Next
+        Return nro
+    End Function
+
     Friend Function pm3_stratigrafia_utilizzata_(ByVal istr As Integer) As Boolean
         For i As Integer = 0 To pm2_nro - 1
             If pm2_ist(i) = istr Then

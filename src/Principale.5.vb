@@ -304,7 +304,7 @@ Partial Public Class Principale
             c_car_calc.GriTitoloRighe(ipa - idx1).UsaColoriCelle = True
             ' Rows that pass turn light green and rows that fail turn orange-red. Any other result
             ' switches cell colouring off for the row.
-            rver = g_ri.pm3_ver_ok(g_db, icas, ises, ipa, RisultatoVerificaPalo.Nessuno)
+            rver = g_ri.pm3_ver_ok_tot_(g_db, icas, ises, ipa, RisultatoVerificaPalo.Nessuno)
             If rver = RisultatoVerificaPalo.Superata Then
                 c_car_calc.GriTitoloRighe(ipa - idx1).ColSfondoCelle = Color.LightGreen
             ElseIf rver = RisultatoVerificaPalo.NonSuperata Then

@@ -66,6 +66,76 @@ Partial Friend Class PrxPuntoMagliaDettaglio
         CalcoliDisegno()
     End Sub
 
+    ''' <summary>
+    ''' Lays out the drawing once: the extents of the pile (m_cd_pal_*) and of the layer band around
+    ''' it (m_cd_str_*, the pile width plus ParDouble(28) on each side), and one info box per layer
+    ''' (text, rows, widest row) stacked to the right of the band from its top (m_cs_str_*).
+    ''' </summary>
+    Private Sub CalcoliDisegno()
+        Dim o As OmniaIS.G2dPunto = PuntoOrigine()
+        Dim ps As OmniaIS.G2dPunto = PuntoSuperiore(), pi As OmniaIS.G2dPunto = PuntoInferiore()
+        Dim xt1 As Double = o.x, xt0 As Double = o.x
+        If m_db.pm2_tpa(m_ppm) <> TipoPalo.Nessuno AndAlso m_db.pm2_ipa(m_ppm) >= 0 Then
+            m_db.tp3_estremi_x(m_db.pm2_tpa(m_ppm), m_db.pm2_ipa(m_ppm), o.x, m_db.pm2_teta(m_ppm), xt1, xt0)
+        End If
+        m_cd_pal_xmin = Math.Min(Math.Min(xt1, xt0), Math.Min(ps.x, pi.x))
+        m_cd_pal_xmax = Math.Max(Math.Max(xt1, xt0), Math.Max(ps.x, pi.x))
+        m_cd_pal_zmin = Math.Min(ps.y, pi.y)
+        m_cd_pal_zmax = Math.Max(ps.y, pi.y)
+
+        Dim istr As Integer = m_db.pm2_ist(m_ppm)
+        Dim nstr As Integer = If(istr >= 0, m_db.st2_strnro(istr), 0)
+        Dim lar As Double = g_dp.ParGlo(0).ParDouble(28)
+        m_cd_str_xmin = m_cd_pal_xmin - lar
+        m_cd_str_xmax = m_cd_pal_xmax + lar
+        If nstr > 0 Then
+            m_cd_str_zmax = m_db.st3_strato_z0_(istr, 0)
+            m_cd_str_zmin = m_db.st3_strato_z1_(istr, nstr - 1)
+        Else
+            m_cd_str_zmax = m_cd_pal_zmax
+            m_cd_str_zmin = m_cd_pal_zmin
+        End If
+
+        ReDim m_cs_str_pms(Math.Max(nstr, 1) - 1), m_cs_str_txt(Math.Max(nstr, 1) - 1), m_cs_str_nrig(Math.Max(nstr, 1) - 1)
+        Dim oot As OmniaIS.UMis.OpzTesto = OmniaIS.UMis.OpzTesto.Predefinito
+        m_cs_str_ncol = "** STRATO 00 **".Length
+        For i As Integer = 0 To nstr - 1
+            Dim z0 As Double = m_db.st3_strato_z0_(istr, i), z1 As Double = m_db.st3_strato_z1_(istr, i)
+            Dim itt As Integer = m_db.st2_strtt(istr, i)
+            Dim righe As New List(Of String)
+            If itt >= 0 AndAlso itt < m_db.tt2_nro Then
+                righe.Add(m_db.tt3_nome_terreno_(itt, True, True))
+                righe.Add("z: " & g_dp.UnitaMisura.TestoMisura(z0, UMisConvenzioni.Tipologia.Quota, oot) & " ÷ " & g_dp.UnitaMisura.TestoMisura(z1, UMisConvenzioni.Tipologia.Quota, oot))
+                righe.Add("γ: " & g_dp.UnitaMisura.TestoMisura(m_db.tt2_gt(itt), UMisConvenzioni.Tipologia.TerrenoPesoSpecifico, oot))
+                If m_db.tt2_nvcfi(itt) > 0 Then
+                    righe.Add("c: " & g_dp.UnitaMisura.TestoMisura(m_db.tt2_c(itt, 0), UMisConvenzioni.Tipologia.GeoCoesione, oot))
+                    righe.Add(String.Format("φ: {0:0.#}°", m_db.tt2_fi(itt, 0)))
+                End If
+                If m_db.tt2_nvsu(itt) > 0 Then righe.Add("su: " & g_dp.UnitaMisura.TestoMisura(m_db.tt2_su(itt, 0), UMisConvenzioni.Tipologia.GeoCoesione, oot))
+            Else
+                righe.Add("z: " & g_dp.UnitaMisura.TestoMisura(z0, UMisConvenzioni.Tipologia.Quota, oot) & " ÷ " & g_dp.UnitaMisura.TestoMisura(z1, UMisConvenzioni.Tipologia.Quota, oot))
+            End If
+            For Each r As String In righe
+                m_cs_str_ncol = Math.Max(m_cs_str_ncol, r.Length)
+            Next
+            m_cs_str_txt(i) = String.Join(Environment.NewLine, righe)
+            ' The title row is drawn apart, above the text, and counted here.
+            m_cs_str_nrig(i) = righe.Count + 1
+            m_cs_str_pms(i) = New OmniaIS.G2dPunto(m_cd_str_xmax, 0.5 * (z0 + z1))
+        Next
+
+        Dim h_r As Double = g_dp.ParGlo(0).ParDouble(29) * m_cst
+        Dim lrig As Double = (m_cs_str_ncol + 1) * g_dp.ParGlo(0).ParDouble(26) * h_r
+        m_cs_str_dzst = h_r
+        m_cs_str_xmin = Math.Max(m_cd_str_xmax, m_cd_pal_xmax) + 4 * h_r
+        m_cs_str_xmax = m_cs_str_xmin + lrig
+        m_cs_str_zmax = Math.Max(m_cd_str_zmax, m_cd_pal_zmax)
+        m_cs_str_zmin = m_cs_str_zmax
+        For i As Integer = 0 To nstr - 1
+            m_cs_str_zmin -= m_cs_str_nrig(i) * h_r + m_cs_str_dzst
+        Next
+    End Sub
+
     Friend ReadOnly Property DataBase() As DBPalificate
         Get
             Return m_db

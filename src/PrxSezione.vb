@@ -71,17 +71,17 @@ Friend MustInherit Class PrxSezione
     ''' Box of the working vertices of all contours; G2dRett.Nullo when there are none.
     ''' </summary>
     Protected Function Ingombro() As G2dRett
-        Dim r As G2dRett = Nothing
+        Dim r As G2dRett = G2dRett.Nullo
         For ic As Integer = 0 To m_w.Length - 1
             For Each p As G2dPunto In m_w(ic)
-                If r Is Nothing Then
+                If r.Vuoto Then
                     r = New G2dRett(p.x, p.y, p.x, p.y)
                 Else
                     r.Includi(p)
                 End If
             Next
         Next ic
-        If r Is Nothing Then Return G2dRett.Nullo
+        If r.Vuoto Then Return G2dRett.Nullo
         Return r
     End Function
 

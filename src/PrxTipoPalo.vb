@@ -135,6 +135,31 @@ Partial Friend MustInherit Class PrxTipoPalo
         stte.RiempimentoBordo.Tipo = OmniaIS.CadDatiTinta.TipoRetino.Tinta
         stte.RiempimentoBordo.Colore = Color.Black
     End Sub
+    ''' <summary>
+    ''' The data label: its text (name, description, length, mean diameter, weight), the lower-left
+    ''' corner pt of its box, centred under the pile dz below it, and the box size lb by ha, from
+    ''' the text height of CadImpostaStileTestoDati and the character ratio ParDouble(26).
+    ''' </summary>
+    Protected Sub TestoDati(ByVal dz As Double, ByRef tt As String, ByRef pt As OmniaIS.G2dPunto, ByRef lb As Double, ByRef ha As Double)
+        Dim tpa As Module1.TipoPalo = Me.Tipo
+        Dim righe As New List(Of String)
+        righe.Add(m_db.tp3_nome_palo_(tpa, m_ppal, True, False))
+        Dim des As String = m_db.tp3_descrizione_(tpa, m_ppal)
+        If Not String.IsNullOrEmpty(des) Then righe.Add(des)
+        righe.Add("L: " & g_dp.UnitaMisura.TestoMisura(m_db.tp3_lunghezza_tot_(tpa, m_ppal), OmniaIS.UMisConvenzioni.Tipologia.PaloLunghezza))
+        righe.Add("D: " & g_dp.UnitaMisura.TestoMisura(m_db.tp3_diametro_med_(tpa, m_ppal, True), OmniaIS.UMisConvenzioni.Tipologia.PaloCalibro))
+        righe.Add("W: " & g_dp.UnitaMisura.TestoMisura(m_db.tp3_peso_(tpa, m_ppal, True), OmniaIS.UMisConvenzioni.Tipologia.PaloPeso))
+        tt = String.Join(Environment.NewLine, righe)
+        Dim ncol As Integer = 0
+        For Each r As String In righe
+            ncol = Math.Max(ncol, r.Length)
+        Next
+        Dim lim As OmniaIS.G2dRett = Limiti()
+        Dim h As Double = Math.Max(g_dp.ParGlo(0).ParDouble(1) * 0.5 * (lim.Base + lim.Altezza), 1)
+        lb = (ncol + 1) * g_dp.ParGlo(0).ParDouble(26) * h
+        ha = (righe.Count + 0.5) * 1.5 * h
+        pt = New OmniaIS.G2dPunto(0.5 * (lim.MinX + lim.MaxX) - 0.5 * lb, lim.MinY - dz - ha)
+    End Sub
     ' esegue disegno testo dati
     Protected Sub EseguiDisegnoDati(ByVal dis As OmniaIS.WGdiDisegnatore, ByVal tr_rf As OmniaIS.G2dTrasf, ByVal tr_fd As OmniaIS.G2dTrasf, ByVal ist As OmniaIS.CadInsStili, ByVal opzd As OmniaIS.Cad.OpzDisegno, ByVal dz As Double)
         Dim lb, ha As Double

@@ -23,6 +23,10 @@ Namespace OmniaIS
             Dim s As New RelStileTes : s.Posizione = pos
             Pezzi.Add(New RelPezzo(testo, s))
         End Sub
+        ''' <summary>Text as a subscript (pedice True) or on the base line.</summary>
+        Public Sub Inserisci(ByVal testo As String, ByVal pedice As Boolean)
+            Inserisci(testo, If(pedice, RelStileTes.RelPosTesto.Pedice, RelStileTes.RelPosTesto.Normale))
+        End Sub
         Public Sub Inserisci(ByVal testo As String, ByVal car As RelStileTes.RelCarTipo)
             Dim s As New RelStileTes : s.Carattere = car
             Pezzi.Add(New RelPezzo(testo, s))
