@@ -6,18 +6,20 @@ Public Class ProgrammaAvviato
     Friend ReadOnly Menu As New List(Of String)
 
     Public Sub New()
-        Dim t As New Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If TypeOf f Is Principale Then
-                                       Menu.AddRange(CType(f, Principale).c_menu.Items.Cast(Of ToolStripItem)().Select(Function(i) i.Text.Replace("&", "")))
-                                       t.Stop()
-                                       f.Close()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
+        Dim chiudi As EventHandler = Nothing
+        chiudi = Sub()
+                     For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                         If TypeOf f Is Principale AndAlso f.Visible Then
+                             RemoveHandler Application.Idle, chiudi
+                             Menu.AddRange(CType(f, Principale).c_menu.Items.Cast(Of ToolStripItem)().Select(Function(i) i.Text.Replace("&", "")))
+                             f.Close()
+                         End If
+                     Next
+                 End Sub
+        AddHandler Application.Idle, chiudi
+        Dim guardia As Timer = Finestre.AvviaChiusuraMessaggi()
         Module1.Main()
+        guardia.Stop()
     End Sub
 End Class
 

@@ -34,12 +34,20 @@ Friend Module Finestre
         AddHandler g.Tick, Sub()
                                For Each fm As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                    If fm.GetType().Name.Contains("MessageBox") Then
-                                       MessaggiChiusi.Add(fm.Text & ": " & String.Join(" ", fm.Controls.Cast(Of Control)().Select(Function(c) c.Text)))
-                                       fm.Close()
+                                       MessaggiChiusi.Add(TestoMessaggio(fm))
+                                       ' A question is answered No (do not save, do not go on); anything else is closed.
+                                       Dim no As Button = fm.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "No")
+                                       If no IsNot Nothing Then no.PerformClick() Else fm.Close()
                                    End If
                                Next
                            End Sub
         g.Start()
         Return g
+    End Function
+
+    ''' <summary>The text a message box shows (Mono keeps it in a private field).</summary>
+    Private Function TestoMessaggio(ByVal fm As Form) As String
+        Dim f As Reflection.FieldInfo = fm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return fm.Text & ": " & If(f Is Nothing, String.Empty, CStr(f.GetValue(fm)))
     End Function
 End Module

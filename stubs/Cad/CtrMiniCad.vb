@@ -5,6 +5,16 @@
 Namespace OmniaIS
     Partial Public Class CtrMiniCad
         Inherits UserControl
+        Implements System.ComponentModel.ISupportInitialize
+
+        ' The Designer brackets its settings with BeginInit/EndInit: the view is drawn once they are all set.
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+            CadSospendiDisegno = True
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+            CadSospendiDisegno = False
+        End Sub
 
         Partial Public Class ISCadMouseEventArgs
             Inherits EventArgs

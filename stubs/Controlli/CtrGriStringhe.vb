@@ -184,12 +184,7 @@ Namespace OmniaIS
 
             Public Property TipoDatoOpzioniNumero As UMis.OpzTestoNumero
                 Get
-                    If m_opz Is Nothing Then
-                        Try
-                            m_opz = CType(Activator.CreateInstance(GetType(UMis.OpzTestoNumero)), UMis.OpzTestoNumero)
-                        Catch
-                        End Try
-                    End If
+                    If m_opz Is Nothing Then m_opz = UMis.OpzTestoNumero.Predefinito
                     Return m_opz
                 End Get
                 Set(ByVal value As UMis.OpzTestoNumero)

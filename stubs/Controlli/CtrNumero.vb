@@ -104,12 +104,7 @@ Namespace OmniaIS
         ''' <summary>Options of the number's text (rounding).</summary>
         Public Property NumOpzioni As UMis.OpzTestoNumero
             Get
-                If m_opzioni Is Nothing Then
-                    Try
-                        m_opzioni = CType(Activator.CreateInstance(GetType(UMis.OpzTestoNumero)), UMis.OpzTestoNumero)
-                    Catch
-                    End Try
-                End If
+                If m_opzioni Is Nothing Then m_opzioni = UMis.OpzTestoNumero.Predefinito
                 Return m_opzioni
             End Get
             Set(ByVal value As UMis.OpzTestoNumero)
