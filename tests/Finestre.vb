@@ -28,6 +28,40 @@ Friend Module Finestre
         If errore IsNot Nothing Then Throw New Exception(errore.Message, errore)
     End Sub
 
+    ''' <summary>
+    ''' Runs apri (which opens a modal dialog of type T, e.g. a menu item's PerformClick) and, once the
+    ''' dialog is shown, runs azione on it; azione ends it (clicking OK or Cancel). The dialog is closed
+    ''' if azione leaves it open; an exception of azione is thrown again.
+    ''' </summary>
+    Friend Sub ConDialogo(Of T As Form)(ByVal apri As Action, ByVal azione As Action(Of T))
+        Dim errore As Exception = Nothing
+        Dim fatto As Boolean = False
+        Dim cerca As New Timer With {.Interval = 100}
+        AddHandler cerca.Tick, Sub()
+                               Dim d As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                               If d Is Nothing OrElse fatto Then Return
+                               fatto = True
+                               cerca.Stop()
+                               Try
+                                   azione(d)
+                               Catch ex As Exception
+                                   errore = ex
+                               Finally
+                                   If d.Visible Then d.Close()
+                               End Try
+                           End Sub
+        Dim guardia As Timer = AvviaChiusuraMessaggi()
+        cerca.Start()
+        Try
+            apri()
+        Finally
+            cerca.Stop()
+            guardia.Stop()
+        End Try
+        If errore IsNot Nothing Then Throw New Exception(errore.Message, errore)
+        If Not fatto Then Throw New Exception("Nessuna finestra " & GetType(T).Name & " aperta.")
+    End Sub
+
     ''' <summary>Closes every message box that opens while the returned timer runs.</summary>
     Friend Function AvviaChiusuraMessaggi() As Timer
         Dim g As New Timer With {.Interval = 200}
