@@ -3,6 +3,8 @@
 ' column (text, number, list index, yes/no, colour). A cell edited by the user is read, offered to
 ' ISGriTextChanging (the form may refuse it), stored and announced by ISGriTextChanged; text that is
 ' no number in a number column is refused. Ctrl+V hands the clipboard's table to ISGriPaste.
+' A number column with a quantity (TipoDatoGrandezza) keeps its values in the program's internal unit
+' and shows them, and reads what is typed, in unit TipoDatoIndiceUnita.
 Imports System.Collections.ObjectModel
 Imports System.Globalization
 
@@ -803,6 +805,7 @@ Namespace OmniaIS
             Dim c As TabColonna = m_colonne(j)
             Select Case Categoria(c.TipoDato)
                 Case TabTipoDato.Numero
+                    If c.TipoDatoGrandezza IsNot Nothing Then Return TestoNumero(c.TipoDatoGrandezza.ValoreInUnita(CDbl(v), c.TipoDatoIndiceUnita))
                     Return TestoNumero(CDbl(v))
                 Case TabTipoDato.Intero
                     Return Math.Round(CDbl(v)).ToString(CultureInfo.CurrentCulture)
@@ -1057,8 +1060,12 @@ Namespace OmniaIS
                     End If
                     If Categoria(c.TipoDato) = TabTipoDato.Intero Then v = Math.Round(v)
                     If c.Intervallo IsNot Nothing AndAlso Not c.Intervallo.Contiene(v) Then Return False
-                    nuovo = v
                     testo = TestoNumero(v)
+                    ' typed text is in the unit shown
+                    If Categoria(c.TipoDato) = TabTipoDato.Numero AndAlso c.TipoDatoGrandezza IsNot Nothing AndAlso Not TypeOf grezzo Is Double Then
+                        v = c.TipoDatoGrandezza.ValoreBase(v, c.TipoDatoIndiceUnita)
+                    End If
+                    nuovo = v
                 Case TabTipoDato.Booleano
                     Dim b As Boolean
                     If TypeOf grezzo Is Boolean Then

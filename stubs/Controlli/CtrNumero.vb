@@ -1,6 +1,7 @@
 ' Stand-in for the maker's library (OmniaIS): CtrNumero, the numeric field with a unit label.
 ' A TextBox holds the text; each change is parsed, offered to ISNumTextChanging (the form may refuse
-' it) and, when accepted, stored in NumValore and announced by ISNumTextChanged. Text that is no
+' it) and, when accepted, stored in NumValore and announced by ISNumTextChanged. NumValore is in the
+' program's internal unit of NumGrandezza; the text shows it, and is typed, in unit NumIndiceUnita. Text that is no
 ' number, or that the form refuses, leaves NumValore unchanged and is put back when the field is left.
 Imports System.Globalization
 
@@ -68,13 +69,16 @@ Namespace OmniaIS
             AddHandler m_txt.Leave, AddressOf Txt_Leave
         End Sub
 
-        ''' <summary>The value shown, in the unit NumIndiceUnita of NumGrandezza.</summary>
+        ''' <summary>The value, in the internal unit of NumGrandezza (shown in unit NumIndiceUnita).</summary>
         Public Property NumValore As Double
             Get
                 Return m_valore
             End Get
             Set(ByVal value As Double)
                 m_valore = value
+                ' While the user types, text that already reads as this value is left as typed ("2." stays "2.").
+                Dim u As Double
+                If m_txt.Focused AndAlso Not m_errore AndAlso LeggiNumero(m_txt.Text, u) AndAlso DaUnita(u) = value Then Return
                 MostraValore()
             End Set
         End Property
@@ -87,6 +91,7 @@ Namespace OmniaIS
             Set(ByVal value As UMisGrandezza)
                 m_grandezza = value
                 AggiornaUnita()
+                MostraValore()
             End Set
         End Property
 
@@ -98,6 +103,7 @@ Namespace OmniaIS
             Set(ByVal value As Integer)
                 m_indUnita = value
                 AggiornaUnita()
+                MostraValore()
             End Set
         End Property
 
@@ -181,9 +187,21 @@ Namespace OmniaIS
             Return Double.TryParse(t, NumberStyles.Float, CultureInfo.InvariantCulture, v) AndAlso Not Double.IsNaN(v) AndAlso Not Double.IsInfinity(v)
         End Function
 
+        ''' <summary>An internal value in the unit shown (unchanged without a quantity).</summary>
+        Private Function InUnita(ByVal v As Double) As Double
+            If m_grandezza Is Nothing Then Return v
+            Return m_grandezza.ValoreInUnita(v, m_indUnita)
+        End Function
+
+        ''' <summary>A value typed in the unit shown, back in the internal unit.</summary>
+        Private Function DaUnita(ByVal u As Double) As Double
+            If m_grandezza Is Nothing Then Return u
+            Return m_grandezza.ValoreBase(u, m_indUnita)
+        End Function
+
         Private Sub MostraValore()
             m_interno = True
-            m_txt.Text = TestoValore(m_valore)
+            m_txt.Text = TestoValore(InUnita(m_valore))
             m_interno = False
             SegnaErrore(False)
         End Sub
@@ -246,6 +264,7 @@ Namespace OmniaIS
                 SegnaErrore(True)
                 Return
             End If
+            v = DaUnita(v)
             Dim a As New ISNumTextChangingEventArgs(v)
             RaiseEvent ISNumTextChanging(Me, a)
             If Not a.ConsentiModifica Then
