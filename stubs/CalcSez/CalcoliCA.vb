@@ -2,18 +2,18 @@
 ' helper calls that build a section (vertices, bars, materials) and run its ultimate analysis.
 Namespace p_calsez.materialiCA08_funzioniedati
 
-    ''' <summary>Concrete and reinforcing steel of a check, in kN/m2. Standard classes come from NTC 2008.</summary>
+    ''' <summary>Concrete and reinforcing steel of a check, in daN/cm2. Standard classes come from NTC 2008.</summary>
     Public Class materiali08_dati
         Public m81_ambiente As Integer
         Public Fck As Double, Gammac As Double = 1.5, Alfacc As Double = 0.85, Epsc2 As Double = 0.002, Epscu As Double = 0.0035
-        Public Fyk As Double, Gammas As Double = 1.15, Es As Double = 200000000.0, FtFyk As Double = 1.15, Epsuk As Double = 0.075
+        Public Fyk As Double, Gammas As Double = 1.15, Es As Double = 2000000.0, FtFyk As Double = 1.15, Epsuk As Double = 0.075
         Public CoefOmog As Double = 15
         Public NomeCls As String = "", NomeBar As String = ""
 
         ''' <summary>
         ''' Sets concrete and steel. Concrete index 0..15 picks the NTC class C8/10..C90/105 (the values after it
-        ''' are not used); index 16 takes fck [kN/m2], eps_c2 and eps_cu (fractions), acc as given. Steel index
-        ''' 0 = B450C, 1 = B450A, 2 = given fyk, Es [kN/m2], (ft/fy)k and eps_uk. n is the homogenisation coefficient.
+        ''' are not used); index 16 takes fck [daN/cm2], eps_c2 and eps_cu (fractions), acc as given. Steel index
+        ''' 0 = B450C, 1 = B450A, 2 = given fyk, Es [daN/cm2], (ft/fy)k and eps_uk. n is the homogenisation coefficient.
         ''' </summary>
         Public Sub m83_impostaMateriale(ByVal tipo As Integer, ByVal alfaTermico As Double,
                                         ByVal iCls As Integer, ByVal gc As Double, ByVal nomeCls As String, ByVal fck As Double,
@@ -35,7 +35,7 @@ Namespace p_calsez.materialiCA08_funzioniedati
             Gammas = gs
             If iBar = 0 OrElse iBar = 1 Then
                 Dim cb As OmniaIS.NorNTC14gen08.ClasseBar = CType(iBar + 1, OmniaIS.NorNTC14gen08.ClasseBar)
-                Me.Fyk = OmniaIS.NorNTC14gen08.BarFyk(cb) : Me.Es = 200000000.0
+                Me.Fyk = OmniaIS.NorNTC14gen08.BarFyk(cb) : Me.Es = 2000000.0
                 Epsuk = OmniaIS.NorNTC14gen08.BarEpsuk(cb) : FtFyk = OmniaIS.NorNTC14gen08.BarFtk(Me.Fyk, 0, cb) / Me.Fyk
                 NomeBar = OmniaIS.NorNTC14gen08.BarNome(cb)
             Else
@@ -129,7 +129,7 @@ Namespace OmniaIS
     ''' <summary>Crack helpers on a solved section (NTC 2008, C4.1.2.2.4).</summary>
     Public NotInheritable Class EstPCalSez
 
-        ''' <summary>Equivalent bar diameter sum(phi^2)/sum(phi) [m].</summary>
+        ''' <summary>Equivalent bar diameter sum(phi^2)/sum(phi) [cm].</summary>
         Public Shared Function CalcolaDiamEquivFerri(ByVal pfd As p_calsez.pfd_classePrincipale.PfdEc2) As Double
             Dim s1 As Double = 0, s2 As Double = 0
             For i As Integer = 0 To pfd.nrofer_ec2 - 1
@@ -141,7 +141,7 @@ Namespace OmniaIS
         End Function
 
         ''' <summary>
-        ''' Mean crack spacing srm = 2 (c + s/10) + k2 k3 phi/rho_eff [m] and mean steel strain
+        ''' Mean crack spacing srm = 2 (c + s/10) + k2 k3 phi/rho_eff [cm] and mean steel strain
         ''' esm = max(ss - kt fctm/rho_eff (1 + ae rho_eff), 0.6 ss)/Es of the section solved by
         ''' Ec2_calcolodeformazioni. False when no solution is available.
         ''' </summary>

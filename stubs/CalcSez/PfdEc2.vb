@@ -1,7 +1,7 @@
 ' Stand-in for the maker's library (p_calsez): a reinforced-concrete section (concrete outline of one or
 ' more contours plus bars) and its analyses: ultimate resisting moment for a given axial force
 ' (parabola-rectangle concrete, elastic-plastic steel, plane sections) and the elastic cracked-section
-' stresses under N, Mx, My. Units as given (kN, m, kN/m2). Compression is positive inside this class;
+' stresses under N, Mx, My. Units as given (the program's daN, cm, daN/cm2). Compression is positive inside this class;
 ' the caller's axial force is positive in tension.
 Namespace p_calsez
 
@@ -20,7 +20,7 @@ Namespace p_calsez
             Friend Tolleranza As Double = 0.1
             ' materials (design values for SLU, characteristic for SLE)
             Friend Fcd As Double, Epsc2 As Double = 0.002, Epscu As Double = 0.0035
-            Friend Fyd As Double, Es As Double = 200000000.0, Epsud As Double = 0.0675
+            Friend Fyd As Double, Es As Double = 2000000.0, Epsud As Double = 0.0675
             Friend Fck As Double, Ecm As Double, CoefOmog As Double = 15
             ' elastic solution: concrete stress plane s(x,y) = a + b (x - Xg) + c (y - Yg), compression positive
             Private m_pa As Double, m_pb As Double, m_pc As Double

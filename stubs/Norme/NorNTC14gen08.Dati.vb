@@ -1,5 +1,5 @@
 ' Stand-in for the maker's library (OmniaIS): NTC 2008 material records (concrete, reinforcing bars,
-' structural steel). Choosing a class fills the strengths and moduli of that class. Stresses in kN/m2.
+' structural steel). Choosing a class fills the strengths and moduli of that class. Stresses in daN/cm2, unit weights in daN/cm3 (shown in MPa and kN/m3).
 Namespace OmniaIS
 
     Partial Public Class NorNTC14gen08
@@ -19,12 +19,12 @@ Namespace OmniaIS
             Public MustOverride Function CampoDaClasse(ByVal i As Integer) As Boolean
         End Class
 
-        ''' <summary>Concrete: Fck [kN/m2], strains in percent, partial factor, long-term coefficient, unit weight [kN/m3].</summary>
+        ''' <summary>Concrete: Fck [daN/cm2], strains in percent, partial factor, long-term coefficient, unit weight [daN/cm3].</summary>
         Public Class DatiCls
             Inherits DatiMateriale
             Private m_classe As ClasseCLS = ClasseCLS.C25_30
-            Public Fck As Double = 25000, Epsc2 As Double = 0.2, Epscu As Double = 0.35, Nu As Double = 0.2
-            Public Gammac As Double = 1.5, Alfacc As Double = 0.85, PesoVol As Double = 25
+            Public Fck As Double = 250, Epsc2 As Double = 0.2, Epscu As Double = 0.35, Nu As Double = 0.2
+            Public Gammac As Double = 1.5, Alfacc As Double = 0.85, PesoVol As Double = 0.0025
             ''' <summary>Setting a class other than ND sets Fck and the strains of that class.</summary>
             Public Property Classe As ClasseCLS
                 Get
@@ -55,7 +55,7 @@ Namespace OmniaIS
                 Return {"MPa", "%", "%", "", "", "", "kN/m³"}
             End Function
             Public Overrides Function Scala() As Double()
-                Return {1000, 1, 1, 1, 1, 1, 1}
+                Return {10, 1, 1, 1, 1, 1, 0.0001}
             End Function
             Public Overrides Property Campo(ByVal i As Integer) As Double
                 Get
@@ -86,13 +86,13 @@ Namespace OmniaIS
             End Function
         End Class
 
-        ''' <summary>Reinforcing bars: Fyk and Es [kN/m2], Epsuk as a fraction, (ft/fy)k, partial factor, unit weight.</summary>
+        ''' <summary>Reinforcing bars: Fyk and Es [daN/cm2], Epsuk as a fraction, (ft/fy)k, partial factor, unit weight [daN/cm3].</summary>
         Public Class DatiBar
             Inherits DatiMateriale
             Private m_classe As ClasseBar = ClasseBar.ACQ
             Public TipoLeggeCostitutiva As TipoLeggeCostitutivaBar = TipoLeggeCostitutivaBar.ElasticoPerfettamentePlastico
-            Public Fyk As Double = 450000, Epsuk As Double = 0.075, FtFyk As Double = 1.15, Es As Double = 200000000
-            Public Gammas As Double = 1.15, PesoVol As Double = 78.5
+            Public Fyk As Double = 4500, Epsuk As Double = 0.075, FtFyk As Double = 1.15, Es As Double = 2000000
+            Public Gammas As Double = 1.15, PesoVol As Double = 0.00785
             Public Property Classe As ClasseBar
                 Get
                     Return m_classe
@@ -122,7 +122,7 @@ Namespace OmniaIS
                 Return {"MPa", "", "", "MPa", "", "kN/m³"}
             End Function
             Public Overrides Function Scala() As Double()
-                Return {1000, 1, 1, 1000, 1, 1}
+                Return {10, 1, 1, 10, 1, 0.0001}
             End Function
             Public Overrides Property Campo(ByVal i As Integer) As Double
                 Get
@@ -151,17 +151,17 @@ Namespace OmniaIS
             End Function
         End Class
 
-        ''' <summary>Structural steel: Fyk and Ftk per thickness band, E [kN/m2], partial factors gM0..gM3.</summary>
+        ''' <summary>Structural steel: Fyk and Ftk per thickness band, E [daN/cm2], partial factors gM0..gM3, unit weight [daN/cm3].</summary>
         Public Class DatiAcc
             Inherits DatiMateriale
             Private m_classe As ClasseAcc = ClasseAcc.S355
             Public NomeNorma As String = "UNI EN 10025-2"
-            Private ReadOnly m_fyk As Double() = {355000, 335000}
-            Private ReadOnly m_ftk As Double() = {510000, 470000}
-            Public E As Double = 210000000, Nu As Double = 0.3
+            Private ReadOnly m_fyk As Double() = {3550, 3350}
+            Private ReadOnly m_ftk As Double() = {5100, 4700}
+            Public E As Double = 2100000, Nu As Double = 0.3
             Public TipoProfilo As TipoProfiloAcc = TipoProfiloAcc.Laminato
             Public GammaM0 As Double = 1.05, GammaM1 As Double = 1.05, GammaM2 As Double = 1.25, GammaM3 As Double = 1.25
-            Public PesoVol As Double = 78.5
+            Public PesoVol As Double = 0.00785
             Public Property Fyk(ByVal sp As SpessoreProfiloAcc) As Double
                 Get
                     Return m_fyk(If(sp = SpessoreProfiloAcc.sp1, 1, 0))
@@ -211,7 +211,7 @@ Namespace OmniaIS
                 Return {"MPa", "MPa", "MPa", "MPa", "MPa", "", "", "", "", "", "kN/m³"}
             End Function
             Public Overrides Function Scala() As Double()
-                Return {1000, 1000, 1000, 1000, 1000, 1, 1, 1, 1, 1, 1}
+                Return {10, 10, 10, 10, 10, 1, 1, 1, 1, 1, 0.0001}
             End Function
             Public Overrides Property Campo(ByVal i As Integer) As Double
                 Get

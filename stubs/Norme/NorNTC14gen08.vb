@@ -1,6 +1,7 @@
 ' Stand-in for the maker's library (OmniaIS): the Italian building code D.M. 14/01/2008 (NTC 2008) as the
 ' program uses it: enums, material classes with their strengths, partial-factor tables of chapter 6 and the
-' textbook checks of chapter 4 (shear, stress and crack limits). Stresses are in kN/m2, lengths in m.
+' textbook checks of chapter 4 (shear, stress and crack limits). Units are the program's internal ones:
+' stresses in daN/cm2, forces in daN, lengths in cm (1 MPa = 10 daN/cm2).
 Namespace OmniaIS
 
     Public Partial Class NorNTC14gen08
@@ -110,11 +111,11 @@ Namespace OmniaIS
         Private Shared ReadOnly s_fckCls As Double() = {0, 8, 12, 16, 20, 25, 28, 32, 35, 40, 45, 50, 55, 60, 70, 80, 90}
         Private Shared ReadOnly s_rckCls As Double() = {0, 10, 15, 20, 25, 30, 35, 40, 45, 50, 55, 60, 67, 75, 85, 95, 105}
 
-        ''' <summary>Characteristic cylinder strength of a class [kN/m2] (C25/30 gives 25000).</summary>
+        ''' <summary>Characteristic cylinder strength of a class [daN/cm2] (C25/30 gives 250).</summary>
         Public Shared Function ClsFck(ByVal cla As ClasseCLS) As Double
             Dim i As Integer = CInt(cla)
             If i <= 0 OrElse i >= s_fckCls.Length Then Return 0
-            Return s_fckCls(i) * 1000.0
+            Return s_fckCls(i) * 10.0
         End Function
         Public Shared Function ClsNome(ByVal cla As ClasseCLS) As String
             Dim i As Integer = CInt(cla)
@@ -126,12 +127,12 @@ Namespace OmniaIS
             If gc <= 0 Then Return 0
             Return acc * fck / gc
         End Function
-        ''' <summary>Mean tensile strength (4.1.1.1) [kN/m2].</summary>
+        ''' <summary>Mean tensile strength (4.1.1.1) [daN/cm2].</summary>
         Public Shared Function ClsFctm(ByVal fck As Double) As Double
-            Dim f As Double = fck / 1000.0
+            Dim f As Double = fck / 10.0
             If f <= 0 Then Return 0
-            If f <= 50 Then Return 300.0 * f ^ (2.0 / 3.0)
-            Return 2120.0 * Math.Log(1 + (f + 8) / 10.0)
+            If f <= 50 Then Return 3.0 * f ^ (2.0 / 3.0)
+            Return 21.2 * Math.Log(1 + (f + 8) / 10.0)
         End Function
         ''' <summary>Design bond strength fbd = 2.25 eta fctk / gc, eta = 1 (4.1.2.1.1.4).</summary>
         Public Shared Function ClsFbd(ByVal fck As Double, ByVal gc As Double) As Double
@@ -140,20 +141,20 @@ Namespace OmniaIS
         End Function
         ''' <summary>Peak strain of the parabola, in percent (0.20 up to C50/60).</summary>
         Public Shared Function ClsEpsc2(ByVal fck As Double) As Double
-            Dim f As Double = fck / 1000.0
+            Dim f As Double = fck / 10.0
             If f <= 50 Then Return 0.2
             Return 0.2 + 0.0085 * (f - 50) ^ 0.53
         End Function
         ''' <summary>Ultimate strain, in percent (0.35 up to C50/60).</summary>
         Public Shared Function ClsEpscu(ByVal fck As Double) As Double
-            Dim f As Double = fck / 1000.0
+            Dim f As Double = fck / 10.0
             If f <= 50 Then Return 0.35
             Return 0.26 + 3.5 * ((90 - f) / 100.0) ^ 4
         End Function
-        ''' <summary>Secant modulus Ecm = 22000 (fcm/10)^0.3 MPa [kN/m2].</summary>
+        ''' <summary>Secant modulus Ecm = 22000 (fcm/10)^0.3 MPa [daN/cm2].</summary>
         Public Shared Function ClsEcm(ByVal fck As Double) As Double
             If fck <= 0 Then Return 0
-            Return 22000000.0 * ((fck / 1000.0 + 8) / 10.0) ^ 0.3
+            Return 220000.0 * ((fck / 10.0 + 8) / 10.0) ^ 0.3
         End Function
         Public Shared Function ClsG(ByVal e As Double, ByVal nu As Double) As Double
             Return e / (2 * (1 + nu))
@@ -168,9 +169,9 @@ Namespace OmniaIS
                 Case Else : Return "ND"
             End Select
         End Function
-        ''' <summary>fyk of a class [kN/m2] (B450C gives 450000).</summary>
+        ''' <summary>fyk of a class [daN/cm2] (B450C gives 4500).</summary>
         Public Shared Function BarFyk(ByVal cla As ClasseBar) As Double
-            If cla = ClasseBar.ACQ OrElse cla = ClasseBar.ACR Then Return 450000.0
+            If cla = ClasseBar.ACQ OrElse cla = ClasseBar.ACR Then Return 4500.0
             Return 0
         End Function
         ''' <summary>Characteristic strain at maximum load (7.5% for B450C, 2.5% for B450A).</summary>
@@ -187,7 +188,7 @@ Namespace OmniaIS
         End Function
         ''' <summary>ftk: 540 MPa for the standard classes, fyk (ft/fy)k otherwise.</summary>
         Public Shared Function BarFtk(ByVal fyk As Double, ByVal ftfyk As Double, ByVal cla As ClasseBar) As Double
-            If cla = ClasseBar.ACQ OrElse cla = ClasseBar.ACR Then Return 540000.0
+            If cla = ClasseBar.ACQ OrElse cla = ClasseBar.ACR Then Return 5400.0
             Return fyk * ftfyk
         End Function
         Public Shared Function BarFtd(ByVal ftk As Double, ByVal gs As Double) As Double
@@ -204,19 +205,19 @@ Namespace OmniaIS
             If cla <= 0 OrElse cla > ClasseAcc.S460 Then Return "ND"
             Return cla.ToString()
         End Function
-        ''' <summary>Young's modulus of structural steel, 210000 MPa [kN/m2].</summary>
+        ''' <summary>Young's modulus of structural steel, 210000 MPa [daN/cm2].</summary>
         Public Shared ReadOnly Property AccE As Double
             Get
-                Return 210000000.0
+                Return 2100000.0
             End Get
         End Property
         Public Shared Function AccG(ByVal e As Double, ByVal nu As Double) As Double
             Return e / (2 * (1 + nu))
         End Function
-        ''' <summary>fyk of a grade for a thickness band [kN/m2] (S355, t up to 40 mm: 355000).</summary>
+        ''' <summary>fyk of a grade for a thickness band [daN/cm2] (S355, t up to 40 mm: 3550).</summary>
         Public Shared Function AccFyk(ByVal cla As ClasseAcc, ByVal sp As SpessoreProfiloAcc) As Double
             If cla <= 0 OrElse cla > ClasseAcc.S460 Then Return 0
-            Return s_accFyk(CInt(cla), If(sp = SpessoreProfiloAcc.sp1, 1, 0)) * 1000.0
+            Return s_accFyk(CInt(cla), If(sp = SpessoreProfiloAcc.sp1, 1, 0)) * 10.0
         End Function
         ''' <summary>fyk for a thickness in cm: band up to 4 cm, band 4 to 8 cm, 0 beyond.</summary>
         Public Shared Function AccFyk(ByVal cla As ClasseAcc, ByVal spessore As Double) As Double
@@ -226,7 +227,7 @@ Namespace OmniaIS
         End Function
         Public Shared Function AccFtk(ByVal cla As ClasseAcc, ByVal sp As SpessoreProfiloAcc) As Double
             If cla <= 0 OrElse cla > ClasseAcc.S460 Then Return 0
-            Return s_accFtk(CInt(cla), If(sp = SpessoreProfiloAcc.sp1, 1, 0)) * 1000.0
+            Return s_accFtk(CInt(cla), If(sp = SpessoreProfiloAcc.sp1, 1, 0)) * 10.0
         End Function
         Public Shared Function AccFyd(ByVal fyk As Double, ByVal gm0 As Double) As Double
             If gm0 <= 0 Then Return 0
@@ -237,25 +238,25 @@ Namespace OmniaIS
 #Region "Verifiche (cap. 4)"
         ''' <summary>
         ''' Shear resistance without shear reinforcement (4.1.2.1.3.1):
-        ''' VRd = max[0.18 k (100 rho1 fck)^(1/3)/gc + 0.15 scp ; vmin + 0.15 scp] bw d  [kN].
+        ''' VRd = max[0.18 k (100 rho1 fck)^(1/3)/gc + 0.15 scp ; vmin + 0.15 scp] bw d  [daN], k = 1 + (200/d[mm])^0.5.
         ''' </summary>
         Public Shared Function SluTagNoArmVrd(ByVal fck As Double, ByVal gc As Double, ByVal asl As Double,
                                               ByVal bw As Double, ByVal d As Double, ByVal sigcp As Double) As Double
             If fck <= 0 OrElse gc <= 0 OrElse bw <= 0 OrElse d <= 0 Then Return 0
-            Dim f As Double = fck / 1000.0
-            Dim k As Double = Math.Min(2.0, 1 + Math.Sqrt(0.2 / d))
+            Dim f As Double = fck / 10.0
+            Dim k As Double = Math.Min(2.0, 1 + Math.Sqrt(20.0 / d))
             Dim rho As Double = Math.Min(0.02, Math.Max(0, asl) / (bw * d))
             Dim fcd As Double = 0.85 * f / gc
-            Dim scp As Double = Math.Min(Math.Max(0, sigcp / 1000.0), 0.2 * fcd)
+            Dim scp As Double = Math.Min(Math.Max(0, sigcp / 10.0), 0.2 * fcd)
             Dim vmin As Double = 0.035 * k ^ 1.5 * Math.Sqrt(f)
             Dim v As Double = Math.Max(0.18 * k * (100 * rho * f) ^ (1.0 / 3.0) / gc, vmin) + 0.15 * scp
-            Return v * bw * d * 1000.0
+            Return v * bw * d * 10.0
         End Function
 
         ''' <summary>
         ''' Shear resistance with shear reinforcement (4.1.2.1.3.2): min of the steel strut
         ''' VRsd = 0.9 d Asw/s fyd (cot a + cot t) sin a and the concrete strut
-        ''' VRcd = 0.9 d bw ac f'cd (cot a + cot t)/(1 + cot^2 t), with f'cd = 0.5 fcd  [kN].
+        ''' VRcd = 0.9 d bw ac f'cd (cot a + cot t)/(1 + cot^2 t), with f'cd = 0.5 fcd  [daN].
         ''' alfa in degrees; ac from the mean compression sigcp.
         ''' </summary>
         Public Shared Function SluTagArmVrd(ByVal fck As Double, ByVal gc As Double, ByVal fyk As Double, ByVal gs As Double,
@@ -304,12 +305,12 @@ Namespace OmniaIS
         Private Shared ReadOnly s_fesPas As Double(,) = {{300, 300, 200}, {300, 250, 150}, {250, 200, 100}, {200, 150, 50}, {150, 100, -1}, {100, 50, -1}}
 
         ''' <summary>
-        ''' Indirect crack check: for the steel stress sigma [kN/m2] and the crack limit wd [m] gives the
-        ''' largest bar diameter and spacing [m] allowed. False when the tables give no value.
+        ''' Indirect crack check: for the steel stress sigma [daN/cm2] and the crack limit wd [cm] gives the
+        ''' largest bar diameter and spacing [cm] allowed. False when the tables give no value.
         ''' </summary>
         Public Shared Function SleFessEseIndiretta(ByVal sigma As Double, ByVal wd As Double, ByRef diametroMax As Double, ByRef passoMax As Double) As Boolean
             diametroMax = 0 : passoMax = 0
-            Dim w As Double = wd * 1000.0
+            Dim w As Double = wd * 10.0
             Dim col As Integer
             If w >= 0.4 - 0.000001 Then
                 col = 0
@@ -320,7 +321,7 @@ Namespace OmniaIS
             Else
                 Return False
             End If
-            Dim s As Double = Math.Max(Math.Abs(sigma) / 1000.0, s_fesSig(0))
+            Dim s As Double = Math.Max(Math.Abs(sigma) / 10.0, s_fesSig(0))
             If s > s_fesSig(s_fesSig.Length - 1) Then Return False
             Dim i As Integer = 0
             While i < s_fesSig.Length - 2 AndAlso s > s_fesSig(i + 1)
@@ -331,16 +332,16 @@ Namespace OmniaIS
             Dim p0 As Double = s_fesPas(i, col), p1 As Double = s_fesPas(i + 1, col)
             If p0 < 0 OrElse (p1 < 0 AndAlso t > 0) Then Return False
             If p1 < 0 Then p1 = p0
-            diametroMax = (d0 + t * (d1 - d0)) / 1000.0
-            passoMax = (p0 + t * (p1 - p0)) / 1000.0
+            diametroMax = (d0 + t * (d1 - d0)) / 10.0
+            passoMax = (p0 + t * (p1 - p0)) / 10.0
             Return True
         End Function
 
         ''' <summary>Table 4.1.IV: crack width limits by environment, combination and bar sensitivity.</summary>
         Public NotInheritable Class TabCap4p1pIV
-            ''' <summary>Limit crack width [m]: w1 = 0.2 mm, w2 = 0.3 mm, w3 = 0.4 mm, 0 = decompression.</summary>
+            ''' <summary>Limit crack width [cm]: w1 = 0.2 mm, w2 = 0.3 mm, w3 = 0.4 mm, 0 = decompression.</summary>
             Public Shared Function WdLim(ByVal ambiente As CondizioniAmbientali, ByVal comb As CombinazioneAzioni, ByVal sens As SensibilitaArmature) As Double
-                Dim w1 As Double = 0.0002, w2 As Double = 0.0003, w3 As Double = 0.0004
+                Dim w1 As Double = 0.02, w2 As Double = 0.03, w3 As Double = 0.04
                 Dim poco As Boolean = (sens = SensibilitaArmature.Poco_Sensibile)
                 Dim qp As Boolean = (comb = CombinazioneAzioni.Quasi_Permamente)
                 Select Case ambiente

@@ -1,0 +1,251 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports ObteRo
+Imports OmniaIS
+
+''' <summary>
+''' Dati > Tipologie di pali (with the tip and helix-tube catalogues), Sezioni, Normativa, Materiali, and the
+''' structural check of a circular reinforced pile (Calcolo > Calcola (tutto)).
+''' </summary>
+<Collection("Programma")>
+Public Class DatiPaliTests
+
+    ' ---- small local helpers: what a user does with keyboard and mouse ----
+
+    ''' <summary>Types testo into cell (i, j) of a grid of the program and ends the edit, as a user does.</summary>
+    Private Shared Sub DigitaCella(ByVal gri As CtrGriStringhe, ByVal i As Integer, ByVal j As Integer, ByVal testo As String)
+        Dim g As DataGridView = gri.Controls.OfType(Of DataGridView)().Single()
+        g.CurrentCell = g.Rows(i).Cells(j)
+        g.BeginEdit(True)
+        g.EditingControl.Text = testo
+        g.EndEdit()
+    End Sub
+
+    ''' <summary>Types testo into a DataGridView cell of a code or material control.</summary>
+    Private Shared Sub DigitaGriglia(ByVal c As Control, ByVal i As Integer, ByVal j As Integer, ByVal testo As String)
+        Dim g As DataGridView = c.Controls.OfType(Of DataGridView)().Single()
+        g.Rows(i).Cells(j).Value = testo
+    End Sub
+
+    ''' <summary>A left click on the mini-CAD at the real point (x, y).</summary>
+    Private Shared Sub Clic(ByVal cad As CtrMiniCad, ByVal x As Double, ByVal y As Double)
+        Dim p As Drawing.Point = cad.CadPuntoFormDaReale(x, y)
+        GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cad, {New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
+    End Sub
+
+    ''' <summary>Types testo into a tool-strip text box and presses Enter.</summary>
+    Private Shared Sub Invio(ByVal t As ToolStripTextBox, ByVal testo As String)
+        t.Text = testo
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(t.TextBox, {New KeyEventArgs(Keys.Enter)})
+    End Sub
+
+    ''' <summary>Runs Calcolo > Calcola (tutto) and closes the execution window when the run ends.</summary>
+    Private Shared Sub CalcolaTutto(ByVal p As Principale)
+        ConDialogo(Of FrmMsgEsecuzioneBgt)(Sub() p.m_calc_calcola.PerformClick(),
+            Sub(d)
+                Dim chiudi As Button = d.Controls.OfType(Of Panel)().SelectMany(Function(x) x.Controls.OfType(Of Button)()).Single()
+                Dim fine As Date = Date.Now.AddSeconds(60)
+                While Not chiudi.Enabled AndAlso Date.Now < fine
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(20)
+                End While
+                Assert.Equal(0, d.NumeroErrori)
+                chiudi.PerformClick()
+            End Sub)
+    End Sub
+
+    ''' <summary>The lowest safety factor of check tv on pile ipm in case 0.</summary>
+    Private Shared Function FsMin(ByVal ipm As Integer, ByVal tv As TipoVerificaPalo) As Double
+        Dim iver As Integer = g_ri.pm3_ver_ind_(0, ipm, tv)
+        Assert.True(iver >= 0, tv.ToString() & " non calcolata")
+        Return g_ri.pm3_ver_fs_(0, g_ri.pm3_ver_fs_min_(g_db, ipm, 0, tv), ipm, iver)
+    End Function
+
+    ''' <summary>The default project with one SLU case: odd piles pressed, even ones pulled (500 kN), 50 kN across.</summary>
+    Private Shared Sub ProgettoConCaso()
+        g_db.db3_db_reset()
+        g_db.db3_aggiungi_caso(1)
+        For ipm As Integer = 0 To g_db.pm2_nro - 1
+            g_db.cc3_soll_pm_Nz(0, 0, ipm, If(ipm Mod 2 = 0, 50000.0, -50000.0))
+            g_db.cc3_soll_pm_Nx(0, 0, ipm, 5000.0)
+        Next
+    End Sub
+
+    ' ---- the jobs ----
+
+    <Fact>
+    Public Sub TipologiePali_circolare_dal_menu_i_valori_digitati_vanno_in_g_db_e_il_testo_e_rifiutato()
+        g_db.db3_db_reset()
+        Esegui(New Principale(), Sub(f)
+                                     CType(f, Principale).m_dati_tpa.PerformClick()
+                                     Dim t As FormTipoPalo = f.OwnedForms.OfType(Of FormTipoPalo)().Single()
+                                     Assert.Equal("8", t.c_circ_l.Text)          ' 800 cm shown in m
+                                     t.c_circ_ds.Text = "80"                      ' cm
+                                     Assert.Equal(80.0, g_db.tc2_db0(0))
+                                     t.c_circ_al_cf.Text = "0.06"                 ' m
+                                     Assert.Equal(6.0, g_db.tc2_al_cf(0), 6)
+                                     t.c_circ_ds.Text = "abc"                     ' no number
+                                     t.c_circ_ds.Text = "-5"                      ' refused by the form
+                                     Assert.Equal(80.0, g_db.tc2_db0(0))
+                                     DigitaCella(t.c_circ_al_cam, 0, 2, "12")     ' bars of the constant field
+                                     Assert.Equal(12, g_db.tc2_al_nf(0, 0))
+                                     DigitaCella(t.c_circ_al_cam, 0, 2, "dodici")
+                                     Assert.Equal(12, g_db.tc2_al_nf(0, 0))
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TipologiePali_micropalo_vite_e_generico_tengono_cio_che_si_digita()
+        g_db.db3_db_reset()
+        Esegui(New Principale(), Sub(f)
+                                     CType(f, Principale).m_dati_tpa.PerformClick()
+                                     Dim t As FormTipoPalo = f.OwnedForms.OfType(Of FormTipoPalo)().Single()
+                                     t.c_cb_tipo.SelectedIndex = 1                ' micropile
+                                     Dim de As Double = 0.5 * (g_db.tm2_din(0) + g_db.tm2_dpr(0))
+                                     t.c_micr_de.Text = de.ToString(Globalization.CultureInfo.InvariantCulture)
+                                     Assert.Equal(de, g_db.tm2_des(0), 6)
+                                     t.c_micr_de.Text = (g_db.tm2_dpr(0) + 1).ToString(Globalization.CultureInfo.InvariantCulture)
+                                     Assert.Equal(de, g_db.tm2_des(0), 6)       ' not wider than the borehole
+                                     t.c_cb_tipo.SelectedIndex = 2                ' screw pile
+                                     t.c_vite_lta.Text = "1.5"                    ' m
+                                     Assert.Equal(150.0, g_db.tv2_lta(0), 6)
+                                     t.c_cb_tipo.SelectedIndex = 3                ' general pile
+                                     t.c_gene_con.SelectedIndex = 0
+                                     t.c_gene_al_cf.Text = "0.07"
+                                     Assert.Equal(7.0, g_db.tg2_al_cf(0, 0), 6)
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Cataloghi_puntazze_e_tubi_elica_riempiono_il_palo_a_vite_solo_con_OK()
+        g_db.db3_db_reset()
+        Esegui(New Principale(), Sub(f)
+                                     CType(f, Principale).m_dati_tpa.PerformClick()
+                                     Dim t As FormTipoPalo = f.OwnedForms.OfType(Of FormTipoPalo)().Single()
+                                     t.c_cb_tipo.SelectedIndex = 2
+                                     Dim h0 As Double = g_db.tv2_pth(0)
+                                     ConDialogo(Of DlgCatalogoPuntazze)(Sub() t.c_vite_pt_dacat.PerformClick(),
+                                                                        Sub(d)
+                                                                            d.c_pun.GriAttivaRiga(1)
+                                                                            d.c_bt_canc.PerformClick()
+                                                                        End Sub)
+                                     Assert.Equal(h0, g_db.tv2_pth(0))
+                                     ConDialogo(Of DlgCatalogoPuntazze)(Sub() t.c_vite_pt_dacat.PerformClick(),
+                                                                        Sub(d)
+                                                                            d.c_salcus.Checked = False
+                                                                            d.c_pun.GriAttivaRiga(1)
+                                                                            d.c_bt_ok.PerformClick()
+                                                                        End Sub)
+                                     Assert.Equal({30.0, 20.0, 1.5}, {g_db.tv2_pth(0), g_db.tv2_ptl(0), g_db.tv2_pts(0)})
+                                     Assert.Equal("30", t.c_vite_pth.Text)       ' cm
+                                     t.c_vite_con.SelectedIndex = 0
+                                     ConDialogo(Of DlgCatalogoTubiElica)(Sub() t.c_vite_con_dacat.PerformClick(),
+                                                                         Sub(d)
+                                                                             d.c_salcus.Checked = False
+                                                                             d.c_tce.GriAttivaRiga(2)
+                                                                             d.c_bt_ok.PerformClick()
+                                                                         End Sub)
+                                     Assert.Equal({200.0, 16.83, 50.0}, {g_db.tv2_conh(0, 0), g_db.tv2_conde(0, 0), g_db.tv2_conds(0, 0)})
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Sezioni_aggiunge_ferri_per_punto_segmento_e_poligono_dal_minicad()
+        g_db.db3_db_reset()
+        Esegui(New Principale(), Sub(f)
+                                     CType(f, Principale).m_dati_sez.PerformClick()
+                                     Dim s As FormSezioni = f.OwnedForms.OfType(Of FormSezioni)().Single()
+                                     Assert.Equal(0, g_db.se2_nrofer(0))
+                                     s.c_tool_feragg.PerformClick()               ' by point: diameter in mm, then the point
+                                     Invio(s.c_tool_inp_txt, "20")
+                                     Clic(s.c_cad, 0, 20)
+                                     s.c_cmd_coda.ChiudiOAnnulla(True)
+                                     Assert.Equal(1, g_db.se2_nrofer(0))
+                                     Assert.Equal(2.0, g_db.se2_Dfer(0, 0), 6)
+                                     s.c_tool_ferags.PerformClick()               ' by segment: count, diameter, two points
+                                     Invio(s.c_tool_inp_txt, "3,16")
+                                     Clic(s.c_cad, -20, -20)
+                                     Clic(s.c_cad, 20, -20)
+                                     s.c_cmd_coda.ChiudiOAnnulla(True)
+                                     Assert.Equal(4, g_db.se2_nrofer(0))
+                                     s.c_tool_feragp.PerformClick()               ' polar: centre and a point of the circle
+                                     Invio(s.c_tool_inp_txt, "6,12")
+                                     Clic(s.c_cad, 0, 0)
+                                     Clic(s.c_cad, 0, 10)
+                                     s.c_cmd_coda.ChiudiOAnnulla(True)
+                                     Assert.Equal(10, g_db.se2_nrofer(0))
+                                     Assert.Equal(1.2, g_db.se2_Dfer(0, 9), 6)
+                                     Invio(s.c_tool_inp_txt, "x")                 ' no command: nothing happens
+                                     Assert.Equal(10, g_db.se2_nrofer(0))
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Normativa_un_coefficiente_cambiato_resta_in_g_db_e_abbassa_la_portata()
+        ProgettoConCaso()
+        Calcoli.verifica_tutto(g_db, g_ri, New FrmMsgEsecuzioneBgt(), True)
+        Dim fs0 As Double = FsMin(1, TipoVerificaPalo.GeoCapacitaPortante)
+        Esegui(New Principale(), Sub(f)
+                                     ConDialogo(Of DlgNormaNTC2008)(Sub() CType(f, Principale).m_dati_norm.PerformClick(),
+                                                                    Sub(d)
+                                                                        ' every factor of Tab. 6.4.II, column R3, doubled
+                                                                        For i As Integer = 0 To 11
+                                                                            DigitaGriglia(d.c_tab_c6p4pII, i, 2, (2 * d.c_tab_c6p4pII.TabDati.Valore(i, 2)).ToString(Globalization.CultureInfo.CurrentCulture))
+                                                                        Next
+                                                                        d.c_bt_ok.PerformClick()
+                                                                    End Sub)
+                                 End Sub)
+        Assert.Equal(2.3, g_db.no2_n08_tab6p4pii_r3_gbci, 6)
+        Calcoli.verifica_tutto(g_db, g_ri, New FrmMsgEsecuzioneBgt(), True)
+        Assert.Equal(fs0 / 2, FsMin(1, TipoVerificaPalo.GeoCapacitaPortante), 2)
+    End Sub
+
+    <Fact>
+    Public Sub Materiali_la_classe_scelta_da_le_resistenze_e_Annulla_la_ripristina()
+        g_db.db3_db_reset()
+        Assert.Equal(250.0, g_db.no3_cls_tc_fck_(0), 6)                       ' C25/30: 25 MPa in daN/cm²
+        Assert.Equal(4500.0, g_db.no3_bar_tc_fyk_(0), 6)                      ' B450C: 450 MPa
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     ConDialogo(Of DlgMaterialiNTC2008)(Sub() p.m_dati_mat.PerformClick(),
+                                                                        Sub(d)
+                                                                            Dim cla As ComboBox = d.c_mat_cls.Controls.OfType(Of TableLayoutPanel)().Single().Controls.OfType(Of ComboBox)().Single()
+                                                                            cla.SelectedIndex = cla.Items.IndexOf("C32/40")
+                                                                            d.c_bt_ok.PerformClick()
+                                                                        End Sub)
+                                     Assert.Equal(320.0, g_db.no3_cls_tc_fck_(0), 6)
+                                     ConDialogo(Of DlgMaterialiNTC2008)(Sub() p.m_dati_mat.PerformClick(),
+                                                                        Sub(d)
+                                                                            Dim cla As ComboBox = d.c_mat_cls.Controls.OfType(Of TableLayoutPanel)().Single().Controls.OfType(Of ComboBox)().Single()
+                                                                            cla.SelectedIndex = cla.Items.IndexOf("C45/55")
+                                                                            d.c_bt_canc.PerformClick()
+                                                                        End Sub)
+                                 End Sub)
+        Assert.Equal(320.0, g_db.no3_cls_tc_fck_(0), 6)
+    End Sub
+
+    <Fact>
+    Public Sub Calcola_tutto_il_fs_STR_del_palo_circolare_cresce_con_i_ferri()
+        ProgettoConCaso()
+        Dim fs8, fs16, fsTrazione8, fsTrazione16 As Double
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     CalcolaTutto(p)
+                                     fs8 = FsMin(1, TipoVerificaPalo.CaSluMom)
+                                     fsTrazione8 = FsMin(0, TipoVerificaPalo.CaSluMom)
+                                     p.m_dati_tpa.PerformClick()
+                                     Dim t As FormTipoPalo = f.OwnedForms.OfType(Of FormTipoPalo)().Single()
+                                     DigitaCella(t.c_circ_al_cam, 0, 2, "16")
+                                     t.Close()
+                                     CalcolaTutto(p)
+                                     fs16 = FsMin(1, TipoVerificaPalo.CaSluMom)
+                                     fsTrazione16 = FsMin(0, TipoVerificaPalo.CaSluMom)
+                                 End Sub)
+        Assert.InRange(fs8, 1.0, 100.0)
+        Assert.True(fs16 > 1.2 * fs8, String.Format("fs {0} -> {1}", fs8, fs16))
+        ' 500 kN of tension: 8 bars of 14 mm (482 kN) cannot carry it, 16 can.
+        Assert.Equal(0.0, fsTrazione8)
+        Assert.True(fsTrazione16 > 1.0, String.Format("fs a trazione {0}", fsTrazione16))
+    End Sub
+
+End Class
