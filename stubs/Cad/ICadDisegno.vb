@@ -27,6 +27,14 @@ Namespace OmniaIS
             m_att = 0
         End Sub
 
+        ' Empties every layer but keeps the layers, their order (the drawing order) and their states.
+        Friend Sub SvuotaElementi()
+            For Each l As CadLivello In m_l
+                l.Elementi.Clear()
+            Next
+            m_att = 0
+        End Sub
+
         Public ReadOnly Property Numero As Integer
             Get
                 Return m_l.Count
@@ -128,8 +136,9 @@ Namespace OmniaIS
             RaiseEvent Modificato(Me, EventArgs.Empty)
         End Sub
 
+        ' The layers made once by the program keep their order and states: only their elements go.
         Friend Sub SvuotaTutto()
-            m_livelli.Svuota()
+            m_livelli.SvuotaElementi()
             m_stili.Svuota()
             Cambiato()
         End Sub
