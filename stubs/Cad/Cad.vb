@@ -80,11 +80,13 @@ Namespace OmniaIS
             Public EsportaRetini As Boolean = True
         End Class
 
-        ' True when sizes of this kind are in drawing units (they zoom with the drawing).
+        ' True when sizes of this kind are in drawing units (they zoom with the drawing). The control has no
+        ' paper space (its sheet is the drawing), so sheet sizes (Carta) are drawing units too: the detail
+        ' view gives its texts 40 and 25 beside a pile 800 long.
         Friend Shared Function InUnitaDisegno(ByVal d As DimensioniStile) As Boolean
             Select Case d
                 Case DimensioniStile.Normali, DimensioniStile.Assolute, DimensioniStile.Verdadero, DimensioniStile.Modello,
-                     DimensioniStile.INDISEGNO, DimensioniStile.Inscalato, DimensioniStile.StiliDisegnoNellaScala
+                     DimensioniStile.INDISEGNO, DimensioniStile.Inscalato, DimensioniStile.StiliDisegnoNellaScala, DimensioniStile.Carta
                     Return True
             End Select
             Return False
