@@ -96,7 +96,7 @@ Namespace OmniaIS
         End Sub
 
         Private Function Punto(ByVal i As Integer) As G2dPunto
-            If i < m_punti.Count Then Return m_punti(i)
+            If i >= 0 AndAlso i < m_punti.Count Then Return m_punti(i)
             Return New G2dPunto
         End Function
 
@@ -238,7 +238,7 @@ Namespace OmniaIS
     Partial Public Class AppComandiStandard
         ' Fits the whole drawing into the control; runs at once.
         Public Class CadOttimizza
-            Inherits AppComando
+            Inherits AppComandoImmediato
             Private m_cad As CtrMiniCad
             Public Sub New(ByVal c As CtrMiniCad)
                 m_cad = c

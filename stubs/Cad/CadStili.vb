@@ -289,6 +289,11 @@ Namespace OmniaIS
         Public Sub AttivaStileTratto(ByVal indice As Integer)
             If indice >= 0 AndAlso indice < m_tratti.Count Then m_att(0) = indice
         End Sub
+        ' By name (an unknown name leaves the active style as it is).
+        Public Sub AttivaStileTratto(ByVal nome As String)
+            Dim s As CadStile = Trova(m_tratti, nome)
+            If s IsNot Nothing Then m_att(0) = s.Indice
+        End Sub
 
         ' --- text styles
         Public Function AggiungiStileTesto(ByVal nome As String, ByVal altezza As Single, ByVal font As String, ByVal attiva As Boolean) As CadStileTesto
@@ -313,6 +318,11 @@ Namespace OmniaIS
         Public Sub AttivaStileTesto(ByVal indice As Integer)
             If indice >= 0 AndAlso indice < m_testi.Count Then m_att(1) = indice
         End Sub
+        ' By name (an unknown name leaves the active style as it is).
+        Public Sub AttivaStileTesto(ByVal nome As String)
+            Dim s As CadStile = Trova(m_testi, nome)
+            If s IsNot Nothing Then m_att(1) = s.Indice
+        End Sub
 
         ' --- hatch styles
         Public Function AggiungiStileRetino(ByVal nome As String, ByVal attiva As Boolean) As CadStileRetino
@@ -334,6 +344,11 @@ Namespace OmniaIS
         End Function
         Public Sub AttivaStileRetino(ByVal indice As Integer)
             If indice >= 0 AndAlso indice < m_retini.Count Then m_att(2) = indice
+        End Sub
+        ' By name (an unknown name leaves the active style as it is).
+        Public Sub AttivaStileRetino(ByVal nome As String)
+            Dim s As CadStile = Trova(m_retini, nome)
+            If s IsNot Nothing Then m_att(2) = s.Indice
         End Sub
 
         ' --- dimension styles

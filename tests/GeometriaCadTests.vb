@@ -1,0 +1,289 @@
+Imports System.Drawing
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports ObteRo
+Imports OmniaIS
+
+''' <summary>
+''' The Geometry tab (mesh points, free-shape vertices, load points), the CAD panel of the main
+''' window (plan, click selection, context menu, JPG/DXF, detail view), the pile selection dialog,
+''' the two macros and the geometry rules they rest on. Each test starts from the default project
+''' (4 piles of type C1 at (±100, ±100), a 300 x 300 free shape, 1 load point).
+''' </summary>
+<Collection("Programma")>
+Public Class GeometriaCadTests
+    Public Sub New(prg As ProgrammaAvviato)
+        g_db.db3_db_reset()
+    End Sub
+
+    ' ------------------------------------------------------------------ helpers of this file
+
+    ''' <summary>A left click of the mouse on the drawing point (x, y) of a CAD control.</summary>
+    Private Shared Sub Clicca(ByVal cad As CtrMiniCad, ByVal x As Double, ByVal y As Double)
+        Dim q As Point = cad.CadPuntoFormDaReale(x, y)
+        Dim m As MethodInfo = GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance)
+        m.Invoke(cad, New Object() {New MouseEventArgs(MouseButtons.Left, 1, q.X, q.Y, 0)})
+    End Sub
+
+    ''' <summary>Opens the CAD context menu of p with the mouse on (x, y), clicks voce, closes the menu.</summary>
+    Private Shared Sub Menu(ByVal p As Principale, ByVal x As Double, ByVal y As Double, ByVal voce As ToolStripItem)
+        ' Mono leaves the text boxes of a menu once shown to the finalizer, which fails at the end of the
+        ' run: they go with the window.
+        If Not p.c_cmcad.Items.OfType(Of ToolStripControlHost)().Any(Function(t) t.Tag Is p) Then
+            For Each t As ToolStripControlHost In p.c_cmcad.Items.OfType(Of ToolStripControlHost)()
+                t.Tag = p
+            Next
+            AddHandler p.FormClosed, Sub()
+                                         For Each t As ToolStripControlHost In p.c_cmcad.Items.OfType(Of ToolStripControlHost)().ToList()
+                                             t.Dispose()
+                                         Next
+                                     End Sub
+        End If
+        Dim q As Point = p.c_cad.PointToScreen(p.c_cad.CadPuntoFormDaReale(x, y))
+        Cursor.Position = q
+        ' WM_CONTEXTMENU, as a right click sends it: the control shows its menu with itself as source.
+        Dim m As Message = Message.Create(p.c_cad.Handle, &H7B, p.c_cad.Handle, New IntPtr((q.Y << 16) Or (q.X And &HFFFF)))
+        GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(p.c_cad, New Object() {m})
+        Try
+            voce.PerformClick()
+        Finally
+            p.c_cmcad.Close()
+        End Try
+    End Sub
+
+    ''' <summary>Runs azione with question boxes answered Yes.</summary>
+    Private Shared Sub RispondendoSi(ByVal azione As Action)
+        Finestre.Risposta = "Yes"
+        Try
+            azione()
+        Finally
+            Finestre.Risposta = "No"
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' True when the outline of a circle of diameter dia centred at (x, y) is drawn in the picture
+    ''' bm of cad: dark pixels lie on it all around.
+    ''' </summary>
+    Private Shared Function CerchioDisegnato(ByVal bm As Bitmap, ByVal cad As CtrMiniCad, ByVal x As Double, ByVal y As Double, ByVal dia As Double) As Boolean
+        Dim trovati As Integer = 0
+        For k As Integer = 0 To 35
+            Dim a As Double = k * Math.PI / 18
+            Dim q As Point = cad.CadPuntoFormDaReale(x + 0.5 * dia * Math.Cos(a), y + 0.5 * dia * Math.Sin(a))
+            Dim scuro As Boolean = False
+            For dx As Integer = -1 To 1
+                For dy As Integer = -1 To 1
+                    Dim c As Color = bm.GetPixel(q.X + dx, q.Y + dy)
+                    If CInt(c.R) + c.G + c.B < 200 Then scuro = True
+                Next
+            Next
+            If scuro Then trovati += 1
+        Next
+        Return trovati >= 30
+    End Function
+
+    Private Shared Function Immagine(ByVal c As Control) As Bitmap
+        Dim bm As New Bitmap(c.Width, c.Height)
+        c.DrawToBitmap(bm, New Rectangle(0, 0, c.Width, c.Height))
+        Return bm
+    End Function
+
+    Private Shared Function CartellaTemp() As String
+        Dim d As String = Path.Combine(Path.GetTempPath(), "GeometriaCadTests_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(d)
+        Return d
+    End Function
+
+    ' ------------------------------------------------------------------ plan, click, detail
+
+    <Fact>
+    Public Sub Pianta_mostra_i_pali_e_un_clic_seleziona_il_palo_e_il_dettaglio()
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     Application.DoEvents()
+                                     Using bm As Bitmap = Immagine(p.c_cad)
+                                         For i As Integer = 0 To 3
+                                             Assert.True(CerchioDisegnato(bm, p.c_cad, g_db.pm2_xpm(i), g_db.pm2_ypm(i), g_db.tc2_db0(0)), "palo " & i)
+                                         Next
+                                     End Using
+                                     Clicca(p.c_cad, g_db.pm2_xpm(2) + 3, g_db.pm2_ypm(2) - 2)
+                                     Assert.Equal(2, p.c_pma.GriSelRig)
+                                     Assert.Equal(3, p.c_tool_dis_pma.SelectedIndex)
+                                     ' Nothing there: the selection stays.
+                                     Clicca(p.c_cad, 0, 60)
+                                     Assert.Equal(2, p.c_pma.GriSelRig)
+                                 End Sub)
+    End Sub
+
+    ' ------------------------------------------------------------------ Geometry tab
+
+    <Fact>
+    Public Sub Punti_maglia_si_aggiungono_eliminano_e_svuotano()
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     p.c_tablat.SelectedTab = p.c_tablat_geo
+                                     p.c_pma.GriAttivaNulla()
+                                     p.c_pma_agg.PerformClick()
+                                     Assert.Equal(5, g_db.pm2_nro)
+                                     Assert.Equal(5, p.c_pma.GriNumRig)
+                                     Assert.Equal(0.0, g_db.pm2_xpm(4))
+                                     p.c_pma.GriAttivaNulla()
+                                     p.c_pma_eli.PerformClick()
+                                     Assert.Equal(4, g_db.pm2_nro)
+                                     Assert.Equal(100.0, g_db.pm2_xpm(3))
+                                     ' Answered No: nothing is emptied.
+                                     p.c_pma_svu.PerformClick()
+                                     Assert.Equal(4, g_db.pm2_nro)
+                                     RispondendoSi(Sub() p.c_pma_svu.PerformClick())
+                                     Assert.Equal(0, g_db.pm2_nro)
+                                     Assert.Equal(0, p.c_pma.GriNumRig)
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Vertici_forma_libera_si_aggiungono_eliminano_e_svuotano_senza_cambiare_il_peso()
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     p.c_tablat.SelectedTab = p.c_tablat_geo
+                                     Dim peso As Double = g_db.eo3_peso_()
+                                     ' 300 x 300 x 50 cm of concrete at 0.0025 per cm³.
+                                     Assert.Equal(11250.0, peso, 6)
+                                     p.c_eosver.GriAttivaNulla()
+                                     p.c_eosver_agg.PerformClick()
+                                     ' The new vertex is the middle of the closing side: the outline is the same.
+                                     Assert.Equal(5, g_db.eo2_nver)
+                                     Assert.Equal(New Double() {-150, 0}, New Double() {g_db.eo2_xver(4), g_db.eo2_yver(4)})
+                                     Assert.Equal(peso, g_db.eo3_peso_(), 6)
+                                     p.c_eosver.GriAttivaNulla()
+                                     p.c_eosver_eli.PerformClick()
+                                     Assert.Equal(4, g_db.eo2_nver)
+                                     RispondendoSi(Sub() p.c_eosver_svu.PerformClick())
+                                     Assert.Equal(0, g_db.eo2_nver)
+                                     Assert.Equal(0.0, g_db.eo3_peso_())
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Punti_di_carico_si_aggiungono_eliminano_e_svuotano()
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     p.c_tablat.SelectedTab = p.c_tablat_geo
+                                     p.c_eospas.GriAttivaNulla()
+                                     p.c_eospas_agg.PerformClick()
+                                     Assert.Equal(2, g_db.eo2_npas)
+                                     Assert.Equal(2, p.c_eospas.GriNumRig)
+                                     ' A new point takes the section of the one before it.
+                                     Assert.Equal(g_db.eo2_spas(0), g_db.eo2_spas(1))
+                                     p.c_eospas.GriAttivaNulla()
+                                     p.c_eospas_eli.PerformClick()
+                                     Assert.Equal(1, g_db.eo2_npas)
+                                     RispondendoSi(Sub() p.c_eospas_svu.PerformClick())
+                                     Assert.Equal(0, g_db.eo2_npas)
+                                 End Sub)
+    End Sub
+
+    ' ------------------------------------------------------------------ CAD panel
+
+    <Fact>
+    Public Sub Zoom_piu_e_meno_attorno_al_punto_cliccato()
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     Dim a0 As Point = p.c_cad.CadPuntoFormDaReale(0, 0), b0 As Point = p.c_cad.CadPuntoFormDaReale(100, 0)
+                                     Menu(p, 0, 0, p.c_cmcad_zoomin)
+                                     Clicca(p.c_cad, 0, 0)
+                                     Dim a1 As Point = p.c_cad.CadPuntoFormDaReale(0, 0), b1 As Point = p.c_cad.CadPuntoFormDaReale(100, 0)
+                                     Assert.InRange(a1.X - a0.X, -1, 1)
+                                     Assert.InRange(a1.Y - a0.Y, -1, 1)
+                                     Assert.InRange((b1.X - a1.X) / CDbl(b0.X - a0.X), 1.95, 2.05)
+                                     Menu(p, 0, 0, p.c_cmcad_zoomout)
+                                     Clicca(p.c_cad, 0, 0)
+                                     Dim b2 As Point = p.c_cad.CadPuntoFormDaReale(100, 0)
+                                     Assert.InRange(b2.X - b0.X, -1, 1)
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Trasla_sposta_la_vista_ottimizza_la_riporta_ridisegna_mostra_le_modifiche()
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     Dim d0 As Point = p.c_cad.CadPuntoFormDaReale(-140, 0)
+                                     Menu(p, 0, 0, p.c_cmcad_tra)
+                                     Clicca(p.c_cad, 100, 0)
+                                     Clicca(p.c_cad, -140, 0)
+                                     ' The drawing point of the first click is now where the second click was: pile 0 is out of sight.
+                                     Dim a1 As Point = p.c_cad.CadPuntoFormDaReale(100, 0)
+                                     Assert.InRange(a1.X - d0.X, -1, 1)
+                                     Assert.InRange(a1.Y - d0.Y, -1, 1)
+                                     Dim vista As Rectangle = p.c_cad.ClientRectangle
+                                     Assert.False(vista.Contains(p.c_cad.CadPuntoFormDaReale(-100, 100)))
+                                     Menu(p, 0, 0, p.c_cmcad_ott)
+                                     For i As Integer = 0 To 3
+                                         Assert.True(vista.Contains(p.c_cad.CadPuntoFormDaReale(g_db.pm2_xpm(i), g_db.pm2_ypm(i))))
+                                     Next
+                                     ' Redraw after a change made behind the view's back shows it.
+                                     g_db.pm2_xpm(0) = -50
+                                     p.c_status_txt.Text = "x"
+                                     Menu(p, 0, 0, p.c_cmcad_rid)
+                                     Assert.Equal(String.Empty, p.c_status_txt.Text)
+                                     Using bm As Bitmap = Immagine(p.c_cad)
+                                         Assert.True(CerchioDisegnato(bm, p.c_cad, -50, 100, g_db.tc2_db0(0)))
+                                     End Using
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Griglia_attiva_sposta_il_palo_cliccato_sul_nodo_della_griglia()
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     Menu(p, 0, 0, p.c_cmcad_gri)
+                                     Assert.True(p.c_cad.CadTrappolaAttiva)
+                                     ' Grid of 50: the pile at (100, 100) is taken and dropped near (143, 62).
+                                     Clicca(p.c_cad, 100, 100)
+                                     Clicca(p.c_cad, 143, 62)
+                                     Assert.Equal(150.0, g_db.pm2_xpm(1))
+                                     Assert.Equal(50.0, g_db.pm2_ypm(1))
+                                     Menu(p, 0, 0, p.c_cmcad_gri)
+                                     Assert.False(p.c_cad.CadTrappolaAttiva)
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Assegna_dal_menu_della_pianta_la_stratigrafia_del_palo_sotto_il_mouse()
+        Assert.Equal(0, g_db.db3_aggiungi_stratigrafia())
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     ConDialogo(Of DlgScegliStratigrafia)(Sub() Menu(p, 100, -100, p.c_cmcad_mod_ist),
+                                                                         Sub(d)
+                                                                             Assert.Equal(0, d.c_lststr.SelectedIndex)
+                                                                             d.c_lststr.SelectedIndex = 1
+                                                                             d.c_bt_ok.PerformClick()
+                                                                         End Sub)
+                                     Assert.Equal(1, g_db.pm2_ist(3))
+                                     Assert.Equal(0, g_db.pm2_ist(2))
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Salva_jpg_e_dxf_scrivono_i_pali_disegnati()
+        Dim dir As String = CartellaTemp()
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     ' What c_cmcad_espjpg/espdxf do once the file dialog gave the name.
+                                     Dim jpg As String = Path.Combine(dir, "pianta.jpg"), dxf As String = Path.Combine(dir, "pianta.dxf")
+                                     p.c_cad.CadSalvaImmagine(jpg, 1000)
+                                     p.c_cad.CadEsportaDxf(dxf, New Cad.OpzEsportaDxf With {.EsportaRetini = False})
+                                     Using bm As New Bitmap(jpg)
+                                         Assert.Equal(1000, Math.Max(bm.Width, bm.Height))
+                                     End Using
+                                     Dim r As New DXFLettoreGeometria
+                                     Using s As New StreamReader(dxf)
+                                         r.Leggi(s)
+                                     End Using
+                                     For i As Integer = 0 To 3
+                                         Dim x As Double = g_db.pm2_xpm(i), y As Double = g_db.pm2_ypm(i)
+                                         Assert.Contains(r.Cerchi2D, Function(c) Math.Abs(c.Centro.x - x) < 0.01 AndAlso Math.Abs(c.Centro.y - y) < 0.01 AndAlso Math.Abs(c.Diametro - 60) < 0.01)
+                                     Next
+                                 End Sub)
+        Directory.Delete(dir, True)
+    End Sub
+End Class
