@@ -648,9 +648,9 @@ Partial Public Class DlgImportaDxf
                     Case 2 : eer.Errore("Raggiunto il numero massimo di sestetti.", OmniaIS.Err.LivelloErrore.Errore) : Return False
                 End Select
 
-                g_db.pm2_nome(j) = String.Format("P{0}", j + 1)
-                g_db.pm2_nodo3d(j) = -1
-                g_db.db3_assegna_tipopalo(Module1.TipoPalo.PaloCircolareCA, 0, j)
+                g_db.pm2_nome(g_db.pm2_nro - 1) = String.Format("P{0}", j + 1)
+                g_db.pm2_nodo3d(g_db.pm2_nro - 1) = -1
+                g_db.db3_assegna_tipopalo(Module1.TipoPalo.PaloCircolareCA, 0, g_db.pm2_nro - 1)
             Next
             Return True
         End If

@@ -286,4 +286,186 @@ Public Class GeometriaCadTests
                                  End Sub)
         Directory.Delete(dir, True)
     End Sub
+    ' ------------------------------------------------------------------ pile selection dialog
+
+    <Fact>
+    Public Sub Seleziona_pali_con_un_clic_con_una_finestra_e_con_un_elenco()
+        Esegui(New DlgSelezionaPali(), Sub(f)
+                                           Dim d As DlgSelezionaPali = CType(f, DlgSelezionaPali)
+                                           Assert.Equal({0, 1, 2, 3}, d.ListaPuntiMagliaSelezionati())
+                                           ' A click inside a pile's circle toggles it.
+                                           Clicca(d.c_cad, 110, 105)
+                                           Assert.Equal({0, 2, 3}, d.ListaPuntiMagliaSelezionati())
+                                           ' Disattiva: a window round the two lower piles.
+                                           d.c_bt_dispal.PerformClick()
+                                           Clicca(d.c_cad, -130, -130)
+                                           Clicca(d.c_cad, 130, -70)
+                                           Assert.Equal({0}, d.ListaPuntiMagliaSelezionati())
+                                           Assert.False(d.PuntoMagliaSelezionato(3))
+                                           ' A typed list (1-based) replaces the selection.
+                                           d.c_txt.Text = "2-3"
+                                           d.c_txt_ok.PerformClick()
+                                           Assert.Equal({1, 2}, d.ListaPuntiMagliaSelezionati())
+                                       End Sub)
+    End Sub
+
+    ' ------------------------------------------------------------------ Macro > Pali da tavola DXF
+
+    ''' <summary>A DXF drawing with circles (layer, x, y, radius) in its entities.</summary>
+    Private Shared Sub ScriviDxf(ByVal nf As String, ParamArray cerchi As Object()())
+        Dim t As New System.Text.StringBuilder()
+        Dim g As Action(Of Integer, Object) = Sub(c, v) t.Append(c).Append(vbLf).Append(Convert.ToString(v, Globalization.CultureInfo.InvariantCulture)).Append(vbLf)
+        g(0, "SECTION") : g(2, "TABLES") : g(0, "TABLE") : g(2, "LAYER")
+        g(0, "LAYER") : g(2, "PALI") : g(62, 1)
+        g(0, "LAYER") : g(2, "ALTRO") : g(62, 3)
+        g(0, "ENDTAB") : g(0, "ENDSEC")
+        g(0, "SECTION") : g(2, "ENTITIES")
+        For Each c As Object() In cerchi
+            g(0, "CIRCLE") : g(8, c(0)) : g(10, c(1)) : g(20, c(2)) : g(30, 0.0) : g(40, c(3))
+        Next
+        g(0, "ENDSEC") : g(0, "EOF")
+        File.WriteAllText(nf, t.ToString())
+    End Sub
+
+    <Fact>
+    Public Sub Pali_da_tavola_DXF_legge_i_cerchi_dei_pali_e_li_mette_in_pianta()
+        Dim dir As String = CartellaTemp()
+        Dim nf As String = Path.Combine(dir, "tavola.dxf")
+        ' Three piles of diameter 60 and a circle of 1000, beyond the diameter filter (10-150).
+        ScriviDxf(nf, {"PALI", 0.0, 0.0, 30.0}, {"PALI", 200.0, 0.0, 30.0}, {"ALTRO", 400.0, 300.0, 30.0}, {"PALI", 0.0, 0.0, 500.0})
+        g_db.wz2_t01_nf = nf
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     ConDialogo(Of DlgImportaDxf)(Sub() p.m_macro_impdxf.PerformClick(),
+                                                                  Sub(d)
+                                                                      Assert.Contains("trovati 3 pali", d.c_cad_info.Text)
+                                                                      ' The demo keeps OK off: the reading behind it is run directly.
+                                                                      Assert.False(d.c_bt_ok.Enabled)
+                                                                      ' The first pile is left out with a click.
+                                                                      Clicca(d.c_cad, 5, 0)
+                                                                      GetType(DlgImportaDxf).GetMethod("ImpostaDataBase", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, New Object() {New AppMsgMessageBox()})
+                                                                  End Sub)
+                                 End Sub)
+        Assert.Equal(2, g_db.pm2_nro)
+        Assert.Equal({200.0, 0.0, 400.0, 300.0}, {g_db.pm2_xpm(0), g_db.pm2_ypm(0), g_db.pm2_xpm(1), g_db.pm2_ypm(1)})
+        ' Each imported point gets its name, no model node and a circular pile.
+        For i As Integer = 0 To 1
+            Assert.Equal("P" & (i + 2), g_db.pm2_nome(i))
+            Assert.Equal(-1, g_db.pm2_nodo3d(i))
+            Assert.Equal(TipoPalo.PaloCircolareCA, g_db.pm2_tpa(i))
+        Next
+        Directory.Delete(dir, True)
+    End Sub
+
+    <Fact>
+    Public Sub Pali_da_tavola_DXF_filtra_per_layer_e_per_finestra()
+        Dim dir As String = CartellaTemp()
+        Dim nf As String = Path.Combine(dir, "tavola.dxf")
+        ScriviDxf(nf, {"PALI", 0.0, 0.0, 30.0}, {"PALI", 200.0, 0.0, 30.0}, {"ALTRO", 400.0, 300.0, 30.0})
+        g_db.wz2_t01_nf = nf
+        Esegui(New DlgImportaDxf(), Sub(f)
+                                        Dim d As DlgImportaDxf = CType(f, DlgImportaDxf)
+                                        Assert.Equal({"PALI", "ALTRO"}, d.c_icvl.Items.Cast(Of Object)().Select(Function(o) o.ToString()).Where(Function(n) n <> "0").ToArray())
+                                        d.c_icul.Checked = True
+                                        d.c_icvl.SelectedItem = "ALTRO"
+                                        d.c_bt_leggi.PerformClick()
+                                        Assert.Contains("trovati 1 pali", d.c_cad_info.Text)
+                                        d.c_icul.Checked = False
+                                        d.c_bt_leggi.PerformClick()
+                                        ' Disattiva with a window round the two piles on y = 0.
+                                        d.c_bt_dispal.PerformClick()
+                                        Clicca(d.c_cad, -50, -50)
+                                        Clicca(d.c_cad, 250, 50)
+                                        Assert.Contains("trovati 3 pali nel file. Di questi, 1 sono selezionati", d.c_cad_info.Text)
+                                    End Sub)
+        Directory.Delete(dir, True)
+    End Sub
+
+    ' ------------------------------------------------------------------ Macro > Fondazione mista
+
+    <Fact>
+    Public Sub Fondazione_mista_calcola_le_configurazioni_e_ok_le_conserva()
+        Assert.Equal(0, g_db.db3_aggiungi_provaspt())
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     ConDialogo(Of DlgMacro01)(Sub() p.m_macro_ottmis.PerformClick(),
+                                                               Sub(d)
+                                                                   Assert.Equal(g_db.wz2_t02_lc_n, d.c_conf.GriNumRig)
+                                                                   d.c_conf.GriAttivaNulla()
+                                                                   d.c_conf_agg.PerformClick()
+                                                                   d.c_bt_calc.PerformClick()
+                                                                   d.c_tab0.SelectedTab = d.c_tab0_p1
+                                                                   Assert.True(d.c_web_rel.Visible)
+                                                                   Assert.False(d.c_lab_rel.Visible)
+                                                                   d.c_bt_ok.PerformClick()
+                                                               End Sub)
+                                 End Sub)
+        Assert.Equal(6, g_db.wz2_t02_lc_n)
+        Assert.Equal("2x2, 4pali", g_db.wz2_t02_lc_no(5))
+    End Sub
+
+    <Fact>
+    Public Sub Fondazione_mista_senza_prove_penetrometriche_non_calcola_e_lo_dice()
+        Finestre.MessaggiChiusi.Clear()
+        Esegui(New DlgMacro01(), Sub(f)
+                                     Dim d As DlgMacro01 = CType(f, DlgMacro01)
+                                     d.c_bt_calc.PerformClick()
+                                     d.c_tab0.SelectedTab = d.c_tab0_p1
+                                     Assert.False(d.c_web_rel.Visible)
+                                     Assert.True(d.c_lab_rel.Visible)
+                                 End Sub)
+        Assert.Contains(Finestre.MessaggiChiusi, Function(m) m.Contains("prove penetrometriche"))
+    End Sub
+
+    ' ------------------------------------------------------------------ geometry rules
+
+    <Fact>
+    Public Sub Sollecitazioni_da_palo_a_globale_ruotano_come_il_palo_e_tornano_indietro()
+        ' beta = 90, teta = 0: the pile's x axis is the global y axis.
+        Dim g As New SdcSestettoSol
+        Calcoli.soll_da_palo_a_glob(New SdcSestettoSol(10, 0, 0, 0, 5, 0), 90, 0, g)
+        Assert.Equal({0.0, 10.0, 0.0, -5.0, 0.0, 0.0}, {g.NorX, g.NorY, g.NorZ, g.MomX, g.MomY, g.MomZ}, New Tolleranza())
+        ' Any beta, teta: global to pile and back gives the forces again, and their size is kept.
+        Dim s As New SdcSestettoSol(12, -7, 30, 4, 9, -2), l As New SdcSestettoSol, r As New SdcSestettoSol
+        Calcoli.soll_da_glob_a_palo(s, 35, 12, l)
+        Calcoli.soll_da_palo_a_glob(l, 35, 12, r)
+        Assert.Equal({s.NorX, s.NorY, s.NorZ, s.MomX, s.MomY, s.MomZ}, {r.NorX, r.NorY, r.NorZ, r.MomX, r.MomY, r.MomZ}, New Tolleranza())
+        Assert.Equal(Math.Sqrt(12 ^ 2 + 7 ^ 2 + 30 ^ 2), Math.Sqrt(l.NorX ^ 2 + l.NorY ^ 2 + l.NorZ ^ 2), 9)
+        ' An inclined pile (teta = 30) under an axial load only: the load has a horizontal part.
+        Calcoli.soll_da_palo_a_glob(New SdcSestettoSol(0, 0, 100, 0, 0, 0), 0, 30, g)
+        Assert.Equal(-50.0, g.NorX, 9)
+        Assert.Equal(100 * Math.Cos(Math.PI / 6), g.NorZ, 9)
+    End Sub
+
+    Private Class Tolleranza
+        Implements IEqualityComparer(Of Double)
+        Public Overloads Function Equals(a As Double, b As Double) As Boolean Implements IEqualityComparer(Of Double).Equals
+            Return Math.Abs(a - b) < 0.000000001
+        End Function
+        Public Overloads Function GetHashCode(v As Double) As Integer Implements IEqualityComparer(Of Double).GetHashCode
+            Return 0
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub Forma_libera_peso_di_una_pianta_a_L_e_magrone_che_sporge_di_fmag()
+        ' An L of 300 x 300 less a 150 x 150 corner, clockwise as the default outline: 67500 cm², 50 cm high.
+        g_db.eo3_svuota_vertici()
+        For Each v As Double() In New Double()() {New Double() {0, 0}, New Double() {0, 300}, New Double() {150, 300}, New Double() {150, 150}, New Double() {300, 150}, New Double() {300, 0}}
+            g_db.eo3_aggiungi_vertice(v(0), v(1))
+        Next
+        Assert.Equal(67500 * 50 * 0.0025, g_db.eo3_peso_(), 6)
+        Dim c As G2dPunto = g_db.eo3_baricentro_2d_()
+        Assert.Equal(125.0, c.x, 6)
+        Assert.Equal(125.0, c.y, 6)
+        ' The lean concrete (magrone) juts out by fmag all round, also at the inner corner.
+        g_db.eo2_hmag = 10 : g_db.eo2_fmag = 20
+        Dim x0, x1, y0, y1 As Double
+        g_db.eo3_estremi_x(x0, x1, True)
+        g_db.eo3_estremi_y(y0, y1, True)
+        Assert.Equal({-20.0, 320.0, -20.0, 320.0}, {x0, x1, y0, y1}, New Tolleranza())
+        Dim interno As G2dPunto = g_db.eo3_punto2d_(3, True)
+        Assert.Equal(170.0, interno.x, 6)
+        Assert.Equal(170.0, interno.y, 6)
+    End Sub
 End Class
