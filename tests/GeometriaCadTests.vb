@@ -109,9 +109,12 @@ Public Class GeometriaCadTests
                                      Clicca(p.c_cad, g_db.pm2_xpm(2) + 3, g_db.pm2_ypm(2) - 2)
                                      Assert.Equal(2, p.c_pma.GriSelRig)
                                      Assert.Equal(3, p.c_tool_dis_pma.SelectedIndex)
-                                     ' Nothing there: the selection stays.
+                                     ' Nothing there: the selection stays, also when the grid of the Geometry tab comes into view.
                                      Clicca(p.c_cad, 0, 60)
+                                     p.c_tablat.SelectedTab = p.c_tablat_geo
+                                     Application.DoEvents()
                                      Assert.Equal(2, p.c_pma.GriSelRig)
+                                     Assert.Equal(3, p.c_tool_dis_pma.SelectedIndex)
                                  End Sub)
     End Sub
 

@@ -437,7 +437,7 @@ Namespace OmniaIS
         Public Event ISGriSelectedIndexChanged(ByVal sender As Object, ByVal e As ISGriSelectedIndexChangedEventArgs)
         Public Event ISGriPaste(ByVal sender As Object, ByVal e As ISGriClipboardEventArgs)
 
-        Private ReadOnly m_dgv As New DataGridView()
+        Private ReadOnly m_dgv As New GrigliaDati()
         Private ReadOnly m_colonne As ColonneGriglia
         Private ReadOnly m_righe As New List(Of TabRiga)()
         Private ReadOnly m_celle As New List(Of List(Of Object))()
@@ -478,7 +478,31 @@ Namespace OmniaIS
             AddHandler m_dgv.CellDoubleClick, AddressOf Dgv_CellDoubleClick
             AddHandler m_dgv.KeyDown, AddressOf Dgv_KeyDown
             AddHandler m_dgv.DataError, AddressOf Dgv_DataError
+            m_dgv.DopoRilegatura = AddressOf MostraRigaAttiva
         End Sub
+
+        ' Mono's grid moves its current cell to the first row when it gets its handle or its binding context
+        ' (a hidden tab page coming into view): no choice of the user, so the active row is shown again.
+        Private Class GrigliaDati
+            Inherits DataGridView
+            Friend Rilegatura As Integer
+            Friend DopoRilegatura As Action
+            Private Sub Rilega(ByVal base As Action)
+                Rilegatura += 1
+                Try
+                    base()
+                Finally
+                    Rilegatura -= 1
+                End Try
+                If Rilegatura = 0 AndAlso DopoRilegatura IsNot Nothing Then DopoRilegatura()
+            End Sub
+            Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+                Rilega(Sub() MyBase.OnHandleCreated(e))
+            End Sub
+            Protected Overrides Sub OnBindingContextChanged(ByVal e As EventArgs)
+                Rilega(Sub() MyBase.OnBindingContextChanged(e))
+            End Sub
+        End Class
 
 #Region "Shape of the grid"
 
@@ -1016,7 +1040,7 @@ Namespace OmniaIS
         End Sub
 
         Private Sub Dgv_CurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs)
-            If m_interno > 0 Then Return
+            If m_interno > 0 OrElse m_dgv.Rilegatura > 0 Then Return
             If m_dgv.CurrentCell Is Nothing Then
                 If Not m_nienteAttiva AndAlso m_celle.Count > 0 Then Return
                 m_rigaAttiva = -1
