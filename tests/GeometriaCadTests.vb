@@ -25,14 +25,13 @@ Public Class GeometriaCadTests
         m.Invoke(cad, New Object() {New MouseEventArgs(MouseButtons.Left, 1, q.X, q.Y, 0)})
     End Sub
 
+    Private Shared ReadOnly s_conMenu As New HashSet(Of Form)
+
     ''' <summary>Opens the CAD context menu of p with the mouse on (x, y), clicks voce, closes the menu.</summary>
     Private Shared Sub Menu(ByVal p As Principale, ByVal x As Double, ByVal y As Double, ByVal voce As ToolStripItem)
         ' Mono leaves the text boxes of a menu once shown to the finalizer, which fails at the end of the
         ' run: they go with the window.
-        If Not p.c_cmcad.Items.OfType(Of ToolStripControlHost)().Any(Function(t) t.Tag Is p) Then
-            For Each t As ToolStripControlHost In p.c_cmcad.Items.OfType(Of ToolStripControlHost)()
-                t.Tag = p
-            Next
+        If s_conMenu.Add(p) Then
             AddHandler p.FormClosed, Sub()
                                          For Each t As ToolStripControlHost In p.c_cmcad.Items.OfType(Of ToolStripControlHost)().ToList()
                                              t.Dispose()
@@ -82,6 +81,19 @@ Public Class GeometriaCadTests
         Return trovati >= 30
     End Function
 
+    Private Shared Function PixelScuri(ByVal c As Control) As Integer
+        Dim n As Integer = 0
+        Using bm As Bitmap = Immagine(c)
+            For x As Integer = 0 To bm.Width - 1
+                For y As Integer = 0 To bm.Height - 1
+                    Dim k As Color = bm.GetPixel(x, y)
+                    If CInt(k.R) + k.G + k.B < 200 Then n += 1
+                Next
+            Next
+        End Using
+        Return n
+    End Function
+
     Private Shared Function Immagine(ByVal c As Control) As Bitmap
         Dim bm As New Bitmap(c.Width, c.Height)
         c.DrawToBitmap(bm, New Rectangle(0, 0, c.Width, c.Height))
@@ -106,9 +118,13 @@ Public Class GeometriaCadTests
                                              Assert.True(CerchioDisegnato(bm, p.c_cad, g_db.pm2_xpm(i), g_db.pm2_ypm(i), g_db.tc2_db0(0)), "palo " & i)
                                          Next
                                      End Using
+                                     ' No pile chosen yet: the detail view is empty; the click fills it.
+                                     Assert.Equal(-1, p.c_pma.GriSelRig)
+                                     Assert.InRange(PixelScuri(p.c_cad_det), 0, 50)
                                      Clicca(p.c_cad, g_db.pm2_xpm(2) + 3, g_db.pm2_ypm(2) - 2)
                                      Assert.Equal(2, p.c_pma.GriSelRig)
                                      Assert.Equal(3, p.c_tool_dis_pma.SelectedIndex)
+                                     Assert.True(PixelScuri(p.c_cad_det) > 2000)
                                      ' Nothing there: the selection stays, also when the grid of the Geometry tab comes into view.
                                      Clicca(p.c_cad, 0, 60)
                                      p.c_tablat.SelectedTab = p.c_tablat_geo
@@ -275,8 +291,17 @@ Public Class GeometriaCadTests
                                      Dim jpg As String = Path.Combine(dir, "pianta.jpg"), dxf As String = Path.Combine(dir, "pianta.dxf")
                                      p.c_cad.CadSalvaImmagine(jpg, 1000)
                                      p.c_cad.CadEsportaDxf(dxf, New Cad.OpzEsportaDxf With {.EsportaRetini = False})
+                                     ' The red marks of the four piles, one in each quarter of the picture.
                                      Using bm As New Bitmap(jpg)
                                          Assert.Equal(1000, Math.Max(bm.Width, bm.Height))
+                                         Dim quarti As New HashSet(Of Integer)
+                                         For x As Integer = 0 To bm.Width - 1 Step 2
+                                             For y As Integer = 0 To bm.Height - 1 Step 2
+                                                 Dim c As Color = bm.GetPixel(x, y)
+                                                 If c.R > 200 AndAlso c.G < 60 AndAlso c.B < 60 Then quarti.Add(If(x < bm.Width \ 2, 0, 1) + If(y < bm.Height \ 2, 0, 2))
+                                             Next
+                                         Next
+                                         Assert.Equal(4, quarti.Count)
                                      End Using
                                      Dim r As New DXFLettoreGeometria
                                      Using s As New StreamReader(dxf)
