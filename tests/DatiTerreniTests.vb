@@ -1,0 +1,139 @@
+Imports System.Windows.Forms
+Imports ObteRo
+Imports OmniaIS
+
+''' <summary>
+''' Dati menu, soil side: soil types, stratigraphies, SPT/CPT tests, calculation sheets, load cases,
+''' the option dialogs and the Assegna commands, each opened from Principale's own menu item.
+''' </summary>
+<Collection("Programma")>
+Public Class DatiTerreniTests
+
+    ''' <summary>Clicks a menu item of p and returns the (modeless) editor form it opened.</summary>
+    Private Shared Function Apri(Of T As Form)(ByVal p As Principale, ByVal voce As ToolStripMenuItem) As T
+        voce.PerformClick()
+        Application.DoEvents()
+        Return Application.OpenForms.OfType(Of T)().Single(Function(f) f.Visible AndAlso f.Owner Is p)
+    End Function
+
+    ''' <summary>Types testo into cell (i, j) of a grid as a user does: edit mode, text, end of edit.</summary>
+    Private Shared Sub Digita(ByVal g As CtrGriStringhe, ByVal i As Integer, ByVal j As Integer, ByVal testo As String)
+        Dim dgv As DataGridView = g.Controls.OfType(Of DataGridView)().Single()
+        dgv.CurrentCell = dgv(j, i)
+        dgv.BeginEdit(True)
+        dgv.EditingControl.Text = testo
+        dgv.EndEdit()
+    End Sub
+
+    ''' <summary>Types testo into a text box and leaves it (Leave is what stores it).</summary>
+    Private Shared Sub Scrivi(ByVal t As TextBox, ByVal testo As String, ByVal poi As Control)
+        t.Focus()
+        t.Text = testo
+        poi.Focus()
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub Tipologie_di_terreno_tengono_nome_pesi_e_valori_di_tabella()
+        g_db.db3_db_reset()
+        Esegui(New Principale(), Sub(f)
+                                     Dim t As FormTipoTerreno = Apri(Of FormTipoTerreno)(CType(f, Principale), CType(f, Principale).m_dati_tte)
+                                     Dim gt As Double = g_db.tt2_gt(0)
+                                     Dim c As Double = g_db.tt2_c(0, 0)
+                                     Scrivi(t.c_ternom, "Limo sabbioso", t.c_terdes)
+                                     t.c_tab.SelectedTab = t.c_tab_mec
+                                     t.c_tergd.Text = "0.0019"
+                                     t.c_tergt.Text = "-1"
+                                     Digita(t.c_tercfi, 0, 1, "31")
+                                     Digita(t.c_tercfi, 0, 0, "-0.1")
+                                     Assert.Equal("Limo sabbioso", g_db.tt2_nome(0))
+                                     Assert.Equal(0.0019, g_db.tt2_gd(0), 9)
+                                     Assert.Equal(gt, g_db.tt2_gt(0))
+                                     Assert.Equal(31.0, g_db.tt2_fi(0, 0), 9)
+                                     Assert.Equal(c, g_db.tt2_c(0, 0))
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Stratigrafie_tengono_le_quote_e_rifiutano_uno_strato_rovesciato()
+        g_db.db3_db_reset()
+        Esegui(New Principale(), Sub(f)
+                                     Dim s As FormStratigrafie = Apri(Of FormStratigrafie)(CType(f, Principale), CType(f, Principale).m_dati_str)
+                                     Dim z0 As Double = g_db.st2_strz0(0, 0)
+                                     Dim z1 As Double = g_db.st3_strato_z1_(0, 0)
+                                     Dim nuovo As Double = (z0 + z1) / 2
+                                     Digita(s.c_stra, 0, 1, nuovo.ToString(Globalization.CultureInfo.InvariantCulture))
+                                     Assert.Equal(nuovo, g_db.st3_strato_z1_(0, 0), 6)
+                                     Digita(s.c_stra, 0, 1, (z0 + 100).ToString(Globalization.CultureInfo.InvariantCulture))
+                                     Assert.Equal(nuovo, g_db.st3_strato_z1_(0, 0), 6)
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Correlazioni_del_tipo_di_terreno_mostrano_lo_strato_che_lo_usa()
+        g_db.db3_db_reset()
+        Dim testo As String = Nothing
+        Esegui(New Principale(), Sub(f)
+                                     Dim t As FormTipoTerreno = Apri(Of FormTipoTerreno)(CType(f, Principale), CType(f, Principale).m_dati_tte)
+                                     Dim cerca As New Timer With {.Interval = 100}
+                                     AddHandler cerca.Tick, Sub()
+                                                                Dim d As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Text.EndsWith("Correlazioni dalle prove"))
+                                                                If d Is Nothing Then Return
+                                                                cerca.Stop()
+                                                                testo = d.Controls.OfType(Of Label)().Single().Text
+                                                                d.Close()
+                                                            End Sub
+                                     cerca.Start()
+                                     t.c_tab.SelectedTab = t.c_tab_mec
+                                     t.c_tercfi_sugg.PerformClick()
+                                     cerca.Stop()
+                                 End Sub)
+        Assert.True(testo IsNot Nothing, String.Join(" / ", MessaggiChiusi))
+        Assert.StartsWith("Strato 1:", testo)
+    End Sub
+
+    <Fact>
+    Public Sub Prove_SPT_tengono_i_colpi_rifiutano_oltre_100_e_salvano_JPG_e_DXF()
+        g_db.db3_db_reset()
+        Dim cartella As String = Path.Combine(Path.GetTempPath(), "obtero-spt-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(cartella)
+        Try
+            Esegui(New Principale(), Sub(f)
+                                         Dim s As FormProveSpt = Apri(Of FormProveSpt)(CType(f, Principale), CType(f, Principale).m_dati_pro_spt)
+                                         s.c_bt_agg.PerformClick()
+                                         Dim ipr As Integer = g_db.ps2_nro - 1
+                                         s.c_spt_agg.PerformClick()
+                                         Dim ipt As Integer = g_db.ps2_ptnro(ipr) - 1
+                                         Digita(s.c_spt, ipt, 1, "23")
+                                         Digita(s.c_spt, ipt, 1, "150")
+                                         Assert.Equal(23, g_db.ps2_ptn(ipr, ipt))
+                                         ConFileDialog(Sub() s.c_cmcad_espjpg.PerformClick(), Path.Combine(cartella, "spt.jpg"))
+                                         ConFileDialog(Sub() s.c_cmcad_espdxf.PerformClick(), Path.Combine(cartella, "spt.dxf"))
+                                     End Sub)
+            Assert.True(New FileInfo(Path.Combine(cartella, "spt.jpg")).Length > 0)
+            Assert.Contains("EOF", File.ReadAllText(Path.Combine(cartella, "spt.dxf")))
+        Finally
+            Directory.Delete(cartella, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Prove_CPT_tengono_qc_e_rifiutano_una_quota_fuori_ordine()
+        g_db.db3_db_reset()
+        Esegui(New Principale(), Sub(f)
+                                     Dim c As FormProveCpt = Apri(Of FormProveCpt)(CType(f, Principale), CType(f, Principale).m_dati_pro_cpt)
+                                     c.c_bt_agg.PerformClick()
+                                     Dim ipr As Integer = g_db.pc2_nro - 1
+                                     c.c_cpt_agg.PerformClick()
+                                     c.c_cpt_agg.PerformClick()
+                                     Dim n As Integer = g_db.pc2_ptnro(ipr)
+                                     Digita(c.c_cpt, n - 1, 1, "45.5")
+                                     Dim zsopra As Double = g_db.pc2_ptz(ipr, n - 2)
+                                     Dim z As Double = g_db.pc2_ptz(ipr, n - 1)
+                                     Digita(c.c_cpt, n - 1, 0, (zsopra + 10).ToString(Globalization.CultureInfo.InvariantCulture))
+                                     Assert.Equal(45.5, g_db.pc2_ptqc(ipr, n - 1), 9)
+                                     Assert.Equal(z, g_db.pc2_ptz(ipr, n - 1), 9)
+                                 End Sub)
+    End Sub
+
+End Class
