@@ -33,11 +33,43 @@ Public Class DatiTerreniTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>First control of type T inside c (depth first).</summary>
+    Private Shared Function Dentro(Of T As Control)(ByVal c As Control) As T
+        For Each x As Control In c.Controls
+            If TypeOf x Is T Then Return CType(x, T)
+            Dim y As T = Dentro(Of T)(x)
+            If y IsNot Nothing Then Return y
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>The coefficient box of a sheet editor (beside its label, above the method's data).</summary>
+    Private Shared Function Coefficiente(ByVal scheda As CtrPaloScheda) As TextBox
+        Return scheda.Controls.OfType(Of Panel)().SelectMany(Function(x) x.Controls.OfType(Of TextBox)()).Single()
+    End Function
+
+    ''' <summary>
+    ''' Runs azione on a new main window (as Esegui does); the editors it owns are closed at the end, as
+    ''' the user would close them, which also refreshes the main window.
+    ''' </summary>
+    Private Shared Sub ConPrincipale(ByVal azione As Action(Of Principale))
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     Try
+                                         azione(p)
+                                     Finally
+                                         For Each o As Form In p.OwnedForms
+                                             o.Close()
+                                         Next
+                                     End Try
+                                 End Sub)
+    End Sub
+
     <Fact>
     Public Sub Tipologie_di_terreno_tengono_nome_pesi_e_valori_di_tabella()
         g_db.db3_db_reset()
-        Esegui(New Principale(), Sub(f)
-                                     Dim t As FormTipoTerreno = Apri(Of FormTipoTerreno)(CType(f, Principale), CType(f, Principale).m_dati_tte)
+        ConPrincipale(Sub(p)
+                                     Dim t As FormTipoTerreno = Apri(Of FormTipoTerreno)(p, p.m_dati_tte)
                                      Dim gt As Double = g_db.tt2_gt(0)
                                      Dim c As Double = g_db.tt2_c(0, 0)
                                      Scrivi(t.c_ternom, "Limo sabbioso", t.c_terdes)
@@ -57,8 +89,8 @@ Public Class DatiTerreniTests
     <Fact>
     Public Sub Stratigrafie_tengono_le_quote_e_rifiutano_uno_strato_rovesciato()
         g_db.db3_db_reset()
-        Esegui(New Principale(), Sub(f)
-                                     Dim s As FormStratigrafie = Apri(Of FormStratigrafie)(CType(f, Principale), CType(f, Principale).m_dati_str)
+        ConPrincipale(Sub(p)
+                                     Dim s As FormStratigrafie = Apri(Of FormStratigrafie)(p, p.m_dati_str)
                                      Dim z0 As Double = g_db.st2_strz0(0, 0)
                                      Dim z1 As Double = g_db.st3_strato_z1_(0, 0)
                                      Dim nuovo As Double = (z0 + z1) / 2
@@ -73,8 +105,8 @@ Public Class DatiTerreniTests
     Public Sub Correlazioni_del_tipo_di_terreno_mostrano_lo_strato_che_lo_usa()
         g_db.db3_db_reset()
         Dim testo As String = Nothing
-        Esegui(New Principale(), Sub(f)
-                                     Dim t As FormTipoTerreno = Apri(Of FormTipoTerreno)(CType(f, Principale), CType(f, Principale).m_dati_tte)
+        ConPrincipale(Sub(p)
+                                     Dim t As FormTipoTerreno = Apri(Of FormTipoTerreno)(p, p.m_dati_tte)
                                      Dim cerca As New Timer With {.Interval = 100}
                                      AddHandler cerca.Tick, Sub()
                                                                 Dim d As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Text.EndsWith("Correlazioni dalle prove"))
@@ -98,8 +130,8 @@ Public Class DatiTerreniTests
         Dim cartella As String = Path.Combine(Path.GetTempPath(), "obtero-spt-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(cartella)
         Try
-            Esegui(New Principale(), Sub(f)
-                                         Dim s As FormProveSpt = Apri(Of FormProveSpt)(CType(f, Principale), CType(f, Principale).m_dati_pro_spt)
+            ConPrincipale(Sub(p)
+                                         Dim s As FormProveSpt = Apri(Of FormProveSpt)(p, p.m_dati_pro_spt)
                                          s.c_bt_agg.PerformClick()
                                          Dim ipr As Integer = g_db.ps2_nro - 1
                                          s.c_spt_agg.PerformClick()
@@ -120,8 +152,8 @@ Public Class DatiTerreniTests
     <Fact>
     Public Sub Prove_CPT_tengono_qc_e_rifiutano_una_quota_fuori_ordine()
         g_db.db3_db_reset()
-        Esegui(New Principale(), Sub(f)
-                                     Dim c As FormProveCpt = Apri(Of FormProveCpt)(CType(f, Principale), CType(f, Principale).m_dati_pro_cpt)
+        ConPrincipale(Sub(p)
+                                     Dim c As FormProveCpt = Apri(Of FormProveCpt)(p, p.m_dati_pro_cpt)
                                      c.c_bt_agg.PerformClick()
                                      Dim ipr As Integer = g_db.pc2_nro - 1
                                      c.c_cpt_agg.PerformClick()
@@ -133,6 +165,35 @@ Public Class DatiTerreniTests
                                      Digita(c.c_cpt, n - 1, 0, (zsopra + 10).ToString(Globalization.CultureInfo.InvariantCulture))
                                      Assert.Equal(45.5, g_db.pc2_ptqc(ipr, n - 1), 9)
                                      Assert.Equal(z, g_db.pc2_ptz(ipr, n - 1), 9)
+                                 End Sub)
+    End Sub
+
+    ''' <summary>Dati > Schede Qb/Qs/Ra and Tr/Ks: the sheet editor's tick and coefficient reach the sheet in g_db.</summary>
+    <Theory>
+    <InlineData("m_dati_cpo_qb")>
+    <InlineData("m_dati_cpo_qs")>
+    <InlineData("m_dati_cpo_ra")>
+    <InlineData("m_dati_rtr_tr")>
+    <InlineData("m_dati_rtr_ks")>
+    Public Sub Schede_di_calcolo_tengono_metodo_attivo_e_coefficiente(ByVal voce As String)
+        g_db.db3_db_reset()
+        Dim attivo, conCoef As Boolean
+        ConPrincipale(Sub(p)
+                                     Dim mi As ToolStripMenuItem = CType(GetType(Principale).GetProperty(voce, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(p), ToolStripMenuItem)
+                                     Dim scheda As CtrPaloScheda = Dentro(Of CtrPaloScheda)(Apri(Of Form)(p, mi))
+                                     Dim lista As CheckedListBox = Dentro(Of CheckedListBox)(scheda)
+                                     Dim coef As TextBox = Coefficiente(scheda)
+                                     lista.SelectedIndex = 0
+                                     attivo = Not lista.GetItemChecked(0)
+                                     lista.SetItemChecked(0, attivo)
+                                     ' Ra keeps one active method and no coefficient.
+                                     conCoef = coef.Enabled
+                                     If conCoef Then coef.Text = "1.25" : coef.Text = "-2"
+                                     ' Closed and opened again, the editor shows what the sheet in g_db holds.
+                                     Apri(Of Form)(p, mi).Close()
+                                     scheda = Dentro(Of CtrPaloScheda)(Apri(Of Form)(p, mi))
+                                     Assert.Equal(attivo, Dentro(Of CheckedListBox)(scheda).GetItemChecked(0))
+                                     If conCoef Then Assert.Equal(1.25, Double.Parse(Coefficiente(scheda).Text), 9)
                                  End Sub)
     End Sub
 

@@ -25,6 +25,9 @@ Namespace OmniaIS
         Private m_metodi As Object
         Private m_interno As Boolean
         Private m_selezionato As [Enum]
+        ' A set that keeps one active method (MetAttivo, an enum) instead of a tick for each: the
+        ' enum's type; the items are its non-zero values and ticking one makes it the active method.
+        Private m_unico As Type
         Friend DatiPalo As Object
         Friend OpzioniCalcolo As Object
         Friend IndiceStrato As Integer
@@ -145,9 +148,37 @@ Namespace OmniaIS
                 Dim t As Type = If(TypeOf m Is PropertyInfo, DirectCast(m, PropertyInfo).PropertyType, DirectCast(m, FieldInfo).FieldType)
                 If t Is GetType(Boolean) AndAlso m.Name.StartsWith("Met") AndAlso m.Name.EndsWith("Attivo") AndAlso m.Name.Length > 9 Then
                     m_nomi.Add(m.Name.Substring(3, m.Name.Length - 9))
+                ElseIf t.IsEnum AndAlso m.Name = "MetAttivo" Then
+                    m_unico = t
                 End If
             Next
+            If m_nomi.Count > 0 OrElse m_unico Is Nothing Then
+                m_unico = Nothing
+                Return
+            End If
+            For Each v As Object In [Enum].GetValues(m_unico)
+                If Convert.ToInt64(v) <> 0 Then m_nomi.Add([Enum].GetName(m_unico, v))
+            Next
         End Sub
+
+        ''' <summary>Whether method n is active (its tick, or in a one-method set whether it is the active one).</summary>
+        Private Function Attivo(ByVal n As String) As Boolean
+            If m_unico Is Nothing Then Return CBool(If(Leggi(m_metodi, "Met" & n & "Attivo"), False))
+            Return [Enum].GetName(m_unico, Leggi(m_metodi, "MetAttivo")) = n
+        End Function
+
+        ''' <summary>Method n as the set's members spell it (in a one-method set ALL_meyerhof_adams gives MeyerhofAdams).</summary>
+        Private Function NomeMembro(ByVal n As String) As String
+            If m_unico Is Nothing Then Return n
+            Dim k As String = n.Replace("ALL_", "").Replace("_", "").ToLowerInvariant()
+            For Each m As MemberInfo In m_metodi.GetType().GetMembers(BindingFlags.Public Or BindingFlags.Instance)
+                If m.Name.StartsWith("Met") AndAlso m.Name.EndsWith("Dati") AndAlso m.Name.Length > 7 Then
+                    Dim d As String = m.Name.Substring(3, m.Name.Length - 7)
+                    If k.StartsWith(d.ToLowerInvariant()) Then Return d
+                End If
+            Next
+            Return n
+        End Function
 
         ''' <summary>Shows the set's current content.</summary>
         Friend Sub Aggiorna()
@@ -156,7 +187,7 @@ Namespace OmniaIS
                 Dim sel As Integer = m_lista.SelectedIndex
                 m_lista.Items.Clear()
                 For Each n As String In m_nomi
-                    m_lista.Items.Add(n, CBool(If(Leggi(m_metodi, "Met" & n & "Attivo"), False)))
+                    m_lista.Items.Add(n, Attivo(n))
                 Next
                 If m_nomi.Count > 0 Then m_lista.SelectedIndex = Math.Max(0, Math.Min(sel, m_nomi.Count - 1))
                 MostraMetodo()
@@ -175,10 +206,10 @@ Namespace OmniaIS
                     m_dati.SelectedObject = Nothing
                     Return
                 End If
-                Dim c As Object = Leggi(m_metodi, "Met" & m_nomi(i) & "Coef")
+                Dim c As Object = Leggi(m_metodi, "Met" & NomeMembro(m_nomi(i)) & "Coef")
                 m_coef.Enabled = c IsNot Nothing
                 m_coef.Text = If(c Is Nothing, String.Empty, Convert.ToDouble(c).ToString(CultureInfo.CurrentCulture))
-                m_dati.SelectedObject = Leggi(m_metodi, "Met" & m_nomi(i) & "Dati")
+                m_dati.SelectedObject = Leggi(m_metodi, "Met" & NomeMembro(m_nomi(i)) & "Dati")
             Finally
                 m_interno = was
             End Try
@@ -194,7 +225,19 @@ Namespace OmniaIS
 
         Private Sub Lista_ItemCheck(ByVal sender As Object, ByVal e As ItemCheckEventArgs)
             If m_interno OrElse e.Index < 0 OrElse e.Index >= m_nomi.Count Then Return
-            Scrivi(m_metodi, "Met" & m_nomi(e.Index) & "Attivo", e.NewValue = CheckState.Checked)
+            If m_unico Is Nothing Then
+                Scrivi(m_metodi, "Met" & m_nomi(e.Index) & "Attivo", e.NewValue = CheckState.Checked)
+            Else
+                ' One active method: ticking one unticks the others; unticking it leaves none.
+                Dim v As Object = If(e.NewValue = CheckState.Checked, [Enum].Parse(m_unico, m_nomi(e.Index)), [Enum].ToObject(m_unico, 0))
+                Dim f As FieldInfo = TryCast(Membro(m_metodi, "MetAttivo"), FieldInfo)
+                If f IsNot Nothing Then f.SetValue(m_metodi, v) Else DirectCast(Membro(m_metodi, "MetAttivo"), PropertyInfo).SetValue(m_metodi, v, Nothing)
+                m_interno = True
+                For k As Integer = 0 To m_nomi.Count - 1
+                    If k <> e.Index Then m_lista.SetItemChecked(k, False)
+                Next
+                m_interno = False
+            End If
             Cambiato()
         End Sub
 
@@ -206,7 +249,7 @@ Namespace OmniaIS
                 Return
             End If
             m_coef.BackColor = SystemColors.Window
-            Scrivi(m_metodi, "Met" & m_nomi(m_lista.SelectedIndex) & "Coef", v)
+            Scrivi(m_metodi, "Met" & NomeMembro(m_nomi(m_lista.SelectedIndex)) & "Coef", v)
             Cambiato()
         End Sub
 
