@@ -20,7 +20,8 @@ Public Class DatiTerreniTests
     Private Shared Sub Digita(ByVal g As CtrGriStringhe, ByVal i As Integer, ByVal j As Integer, ByVal testo As String)
         Dim dgv As DataGridView = g.Controls.OfType(Of DataGridView)().Single()
         dgv.CurrentCell = dgv(j, i)
-        dgv.BeginEdit(True)
+        ' A read-only cell does not enter edit mode: the typing is refused there.
+        If Not dgv.BeginEdit(True) OrElse dgv.EditingControl Is Nothing Then Return
         dgv.EditingControl.Text = testo
         dgv.EndEdit()
     End Sub
@@ -195,6 +196,52 @@ Public Class DatiTerreniTests
                                      Assert.Equal(attivo, Dentro(Of CheckedListBox)(scheda).GetItemChecked(0))
                                      If conCoef Then Assert.Equal(1.25, Double.Parse(Coefficiente(scheda).Text), 9)
                                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Casi_di_carico_tengono_nome_e_Nz_e_la_tabella_bloccata_rifiuta()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                          Dim c As FormCasi = Apri(Of FormCasi)(p, p.m_dati_cas)
+                          ' The tables open locked.
+                          c.c_blctab.Checked = False
+                          c.c_cas_agg.PerformClick()
+                          Dim icas As Integer = g_db.cc2_nro - 1
+                          ' The main window lists the new case at once.
+                          Assert.Equal(g_db.cc2_nro + 1, p.c_tool_dis_cas.Items.Count)
+                          Digita(c.c_cas, icas, 0, "Vento")
+                          Digita(c.c_ses_pm, 0, 2, "-120.5")
+                          c.c_blctab.Checked = True
+                          Digita(c.c_ses_pm, 0, 2, "999")
+                          Assert.Equal("Vento", g_db.cc2_nome(icas))
+                          Assert.Equal(-120.5, g_db.cc3_soll_pm_Nz_(icas, 0, 0), 9)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Proponi_casi_sostituisce_i_casi_con_quelli_scelti()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                          Dim c As FormCasi = Apri(Of FormCasi)(p, p.m_dati_cas)
+                          c.c_blctab.Checked = False
+                          ConDialogo(Of DlgProponiCasi)(Sub() c.c_cas_pre.PerformClick(),
+                                                        Sub(d)
+                                                            For Each cb As CheckBox In {d.c_cb_slustr, d.c_cb_slugeo, d.c_cb_slu_sismici, d.c_cb_slerara, d.c_cb_slefreq, d.c_cb_sleqper}
+                                                                cb.Checked = False
+                                                            Next
+                                                            d.c_cb_slustr.Checked = True
+                                                            d.c_ns_slustr.Value = 3
+                                                            d.c_cb_sleqper.Checked = True
+                                                            d.c_cb_elicas.Checked = True
+                                                            d.c_bt_ok.PerformClick()
+                                                        End Sub)
+                          Assert.Equal(2, g_db.cc2_nro)
+                          Assert.Equal(TipoCaso.SLU, g_db.cc2_tipo(0))
+                          Assert.Equal(3, g_db.cc2_nses(0))
+                          Assert.Equal(TipoCaso.Quasi_Permamente, g_db.cc2_tipo(1))
+                          Assert.Equal(2, c.c_cas.GriNumRig)
+                          Assert.Equal(3, p.c_tool_dis_cas.Items.Count)
+                      End Sub)
     End Sub
 
 End Class
