@@ -244,4 +244,75 @@ Public Class DatiTerreniTests
                       End Sub)
     End Sub
 
+    <Fact>
+    Public Sub Liquefazione_Idriss_chiede_una_prova_prima_di_chiudere()
+        g_db.db3_db_reset()
+        Dim aperta As Boolean
+        ConPrincipale(Sub(p)
+                          ConDialogo(Of DlgOpzioniLiquefazione)(Sub() p.m_dati_liq.PerformClick(),
+                                                                Sub(d)
+                                                                    d.c_liq_mcal_2.Checked = True
+                                                                    d.c_liq_mcal_2_spt.Checked = False
+                                                                    d.c_liq_mcal_2_cpt.Checked = False
+                                                                    d.c_liq_zmax.Text = "1500"
+                                                                    d.c_liq_zmax.Text = "0"
+                                                                    ' Without SPT or CPT the warning is answered No: the dialog stays.
+                                                                    MessaggiChiusi.Clear()
+                                                                    d.c_bt_ok.PerformClick()
+                                                                    aperta = d.Visible
+                                                                    d.c_liq_mcal_2_spt.Checked = True
+                                                                    d.c_bt_ok.PerformClick()
+                                                                End Sub)
+                      End Sub)
+        Assert.True(aperta)
+        Assert.Contains(MessaggiChiusi, Function(m) m.Contains("Idriss"))
+        Assert.Equal(OmniaIS.Geo.MCalLiquefazione.Idriss, g_db.vv2_liq_mcal)
+        Assert.True(g_db.vv2_liq_1_crr_spt)
+        Assert.Equal(1500.0, g_db.vv2_liq_zmax, 9)
+    End Sub
+
+    <Fact>
+    Public Sub Interazione_cinematica_tiene_il_coefficiente_e_Annulla_ripristina()
+        g_db.db3_db_reset()
+        Dim delta As Double
+        ConPrincipale(Sub(p)
+                          ConDialogo(Of DlgOpzioniInterazioneCinematica)(Sub() p.m_dati_ici.PerformClick(),
+                                                                         Sub(d)
+                                                                             d.c_ici_mcal_1.Checked = True
+                                                                             d.c_ici_mcal_1_fri1.Checked = True
+                                                                             d.c_ici_mcal_1_fri1_delta.Text = "1.3"
+                                                                             d.c_ici_mcal_1_fri1_delta.Text = "0"
+                                                                             d.c_ici_ndmom.Text = "4"
+                                                                             d.c_bt_ok.PerformClick()
+                                                                         End Sub)
+                          ConDialogo(Of DlgOpzioniInterazioneCinematica)(Sub() p.m_dati_ici.PerformClick(),
+                                                                         Sub(d)
+                                                                             delta = d.c_ici_mcal_1_fri1_delta.NumValore
+                                                                             d.c_ici_mcal_0.Checked = True
+                                                                             d.c_ici_ndmom.Text = "9"
+                                                                             d.c_bt_canc.PerformClick()
+                                                                         End Sub)
+                      End Sub)
+        Assert.Equal(1.3, delta, 9)
+        Assert.Equal(OmniaIS.Geo.MCalPaloIntCinematica.MetodoV2, g_db.vv2_ici_mcal)
+        Assert.Equal(1, g_db.vv2_ici_1_fri)
+        Assert.Equal(4.0, g_db.vv2_ici_ndmom, 9)
+    End Sub
+
+    <Fact>
+    Public Sub Carico_critico_tiene_metodo_e_fattore_di_sicurezza()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                          ConDialogo(Of DlgOpzioniCaricoCritico)(Sub() p.m_dati_cpu.PerformClick(),
+                                                                 Sub(d)
+                                                                     d.c_ccr_mcal_1.Checked = True
+                                                                     d.c_ccr_fs.Text = "2.5"
+                                                                     d.c_ccr_fs.Text = "-1"
+                                                                     d.c_bt_ok.PerformClick()
+                                                                 End Sub)
+                      End Sub)
+        Assert.Equal(MCalCaricoCritico.Timoshenko, g_db.vv2_ccr_mcal)
+        Assert.Equal(2.5, g_db.vv2_ccr_fspk, 9)
+    End Sub
+
 End Class
