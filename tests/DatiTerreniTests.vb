@@ -26,6 +26,13 @@ Public Class DatiTerreniTests
         dgv.EndEdit()
     End Sub
 
+    ''' <summary>Picks a value in cell (i, j) as a click does (a list item or a check box).</summary>
+    Private Shared Sub Scegli(ByVal g As CtrGriStringhe, ByVal i As Integer, ByVal j As Integer, ByVal valore As Object)
+        Dim dgv As DataGridView = g.Controls.OfType(Of DataGridView)().Single()
+        dgv.CurrentCell = dgv(j, i)
+        dgv(j, i).Value = valore
+    End Sub
+
     ''' <summary>Types testo into a text box and leaves it (Leave is what stores it).</summary>
     Private Shared Sub Scrivi(ByVal t As TextBox, ByVal testo As String, ByVal poi As Control)
         t.Focus()
@@ -313,6 +320,119 @@ Public Class DatiTerreniTests
                       End Sub)
         Assert.Equal(MCalCaricoCritico.Timoshenko, g_db.vv2_ccr_mcal)
         Assert.Equal(2.5, g_db.vv2_ccr_fspk, 9)
+    End Sub
+
+    <Fact>
+    Public Sub Assegna_palo_e_stratigrafia_sceglie_la_stratigrafia_del_palo()
+        g_db.db3_db_reset()
+        g_db.db3_aggiungi_stratigrafia()
+        ConPrincipale(Sub(p)
+                          ConDialogo(Of DlgAssegnaPalStr)(Sub() p.m_dati_ass_pes.PerformClick(),
+                                                          Sub(d)
+                                                              Scegli(d.c_ass, 1, 1, d.c_ass.GriTitoloColonne(1).TipoDatoElenco(1))
+                                                              d.c_bt_ok.PerformClick()
+                                                          End Sub)
+                      End Sub)
+        Assert.Equal(1, g_db.pm2_ist(1))
+        Assert.Equal(0, g_db.pm2_ist(0))
+    End Sub
+
+    <Fact>
+    Public Sub Assegna_prove_spunta_la_prova_e_Annulla_la_ripristina()
+        g_db.db3_db_reset()
+        g_db.db3_aggiungi_provaspt()
+        ConPrincipale(Sub(p)
+                          ConDialogo(Of DlgAssegnaProve)(Sub() p.m_dati_ass_pro.PerformClick(),
+                                                         Sub(d)
+                                                             Scegli(d.c_ass_spt, 2, 0, True)
+                                                             d.c_bt_ok.PerformClick()
+                                                         End Sub)
+                          ConDialogo(Of DlgAssegnaProve)(Sub() p.m_dati_ass_pro.PerformClick(),
+                                                         Sub(d)
+                                                             Scegli(d.c_ass_spt, 2, 0, False)
+                                                             d.c_bt_canc.PerformClick()
+                                                         End Sub)
+                      End Sub)
+        Assert.True(g_db.pm3_provaspt_utilizzata_(2, 0))
+        Assert.False(g_db.pm3_provaspt_utilizzata_(1, 0))
+    End Sub
+
+    <Fact>
+    Public Sub Assegna_schede_da_a_uno_strato_una_scheda_dell_utente()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                          ConDialogo(Of DlgAssegnaSchede)(Sub() p.m_dati_ass_scc.PerformClick(),
+                                                          Sub(d)
+                                                              ' Item 0 is the predefined sheet, item 1 the first sheet of the project.
+                                                              Scegli(d.c_ass_qbqs, 0, 0, d.c_ass_qbqs.GriTitoloColonne(0).TipoDatoElenco(1))
+                                                              d.c_bt_ok.PerformClick()
+                                                          End Sub)
+                      End Sub)
+        Assert.Equal(0, g_db.pm2_isqb(0, 0))
+        Assert.Equal(-1, g_db.pm2_isqs(0, 0))
+    End Sub
+
+    ''' <summary>A sheet dropped on a pile of the plan opens DlgAssegnaSchedaPunto set up for that pile and sheet.</summary>
+    <Fact>
+    Public Sub Scheda_trascinata_su_un_palo_va_agli_strati_spuntati()
+        g_db.db3_db_reset()
+        Dim d As New DlgAssegnaSchedaPunto
+        d.DlgPuntoMaglia = 0
+        d.DlgTipoScheda = TipoSchedaCalcolo.Ks
+        d.DlgIndiceScheda = 0
+        Esegui(d, Sub(f)
+                      Scegli(d.c_sch, 0, 2, True)
+                      d.c_bt_ok.PerformClick()
+                  End Sub)
+        Assert.Equal(0, g_db.pm2_isks(0, 0))
+        Assert.Equal(-1, g_db.pm2_isks(1, 0))
+    End Sub
+
+    <Fact>
+    Public Sub Schede_predefinite_verticali_tengono_la_scelta()
+        g_db.db3_db_reset()
+        Dim ultima As Integer
+        ConPrincipale(Sub(p)
+                          ConDialogo(Of DlgSchedePredefiniteVe)(Sub() p.m_dati_cpo_scpr.PerformClick(),
+                                                                Sub(d)
+                                                                    ultima = d.c_qs_tri_coe.Items.Count - 1
+                                                                    d.c_qs_tri_coe.SelectedIndex = ultima
+                                                                    d.c_bt_ok.PerformClick()
+                                                                End Sub)
+                      End Sub)
+        Assert.True(ultima > 0)
+        Assert.Equal(ultima, g_db.sd2_qs_tri_coe)
+    End Sub
+
+    <Fact>
+    Public Sub Schede_predefinite_orizzontali_Annulla_ripristina()
+        g_db.db3_db_reset()
+        Dim prima As Integer = g_db.sd2_ks_mic_roc
+        ConPrincipale(Sub(p)
+                          ConDialogo(Of DlgSchedePredefiniteOr)(Sub() p.m_dati_rtr_scpr.PerformClick(),
+                                                                Sub(d)
+                                                                    d.c_ks_mic_roc.SelectedIndex = If(prima = 0, d.c_ks_mic_roc.Items.Count - 1, 0)
+                                                                    d.c_bt_canc.PerformClick()
+                                                                End Sub)
+                      End Sub)
+        Assert.Equal(prima, g_db.sd2_ks_mic_roc)
+    End Sub
+
+    <Fact>
+    Public Sub Assegna_schede_predefinite_solo_se_confermato()
+        g_db.db3_db_reset()
+        g_db.pm2_isqb(0, 0) = 0
+        ConPrincipale(Sub(p)
+                          p.m_dati_ass_wizmet.PerformClick()
+                          Assert.Equal(0, g_db.pm2_isqb(0, 0))
+                          Finestre.Risposta = "Yes"
+                          Try
+                              p.m_dati_ass_wizmet.PerformClick()
+                          Finally
+                              Finestre.Risposta = "No"
+                          End Try
+                      End Sub)
+        Assert.Equal(-1, g_db.pm2_isqb(0, 0))
     End Sub
 
 End Class
