@@ -1,0 +1,438 @@
+Imports System.Windows.Forms
+Imports ObteRo
+Imports OmniaIS
+
+''' <summary>
+''' Dati menu, soil side: soil types, stratigraphies, SPT/CPT tests, calculation sheets, load cases,
+''' the option dialogs and the Assegna commands, each opened from Principale's own menu item.
+''' </summary>
+<Collection("Programma")>
+Public Class DatiTerreniTests
+
+    ''' <summary>Clicks a menu item of p and returns the (modeless) editor form it opened.</summary>
+    Private Shared Function Apri(Of T As Form)(ByVal p As Principale, ByVal voce As ToolStripMenuItem) As T
+        voce.PerformClick()
+        Application.DoEvents()
+        Return Application.OpenForms.OfType(Of T)().Single(Function(f) f.Visible AndAlso f.Owner Is p)
+    End Function
+
+    ''' <summary>Types testo into cell (i, j) of a grid as a user does: edit mode, text, end of edit.</summary>
+    Private Shared Sub Digita(ByVal g As CtrGriStringhe, ByVal i As Integer, ByVal j As Integer, ByVal testo As String)
+        Dim dgv As DataGridView = g.Controls.OfType(Of DataGridView)().Single()
+        dgv.CurrentCell = dgv(j, i)
+        ' A read-only cell does not enter edit mode: the typing is refused there.
+        If Not dgv.BeginEdit(True) OrElse dgv.EditingControl Is Nothing Then Return
+        dgv.EditingControl.Text = testo
+        dgv.EndEdit()
+    End Sub
+
+    ''' <summary>Picks a value in cell (i, j) as a click does (a list item or a check box).</summary>
+    Private Shared Sub Scegli(ByVal g As CtrGriStringhe, ByVal i As Integer, ByVal j As Integer, ByVal valore As Object)
+        Dim dgv As DataGridView = g.Controls.OfType(Of DataGridView)().Single()
+        dgv.CurrentCell = dgv(j, i)
+        dgv(j, i).Value = valore
+    End Sub
+
+    ''' <summary>Types testo into a text box and leaves it (Leave is what stores it).</summary>
+    Private Shared Sub Scrivi(ByVal t As TextBox, ByVal testo As String, ByVal poi As Control)
+        t.Focus()
+        t.Text = testo
+        poi.Focus()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>First control of type T inside c (depth first).</summary>
+    Private Shared Function Dentro(Of T As Control)(ByVal c As Control) As T
+        For Each x As Control In c.Controls
+            If TypeOf x Is T Then Return CType(x, T)
+            Dim y As T = Dentro(Of T)(x)
+            If y IsNot Nothing Then Return y
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>The coefficient box of a sheet editor (beside its label, above the method's data).</summary>
+    Private Shared Function Coefficiente(ByVal scheda As CtrPaloScheda) As TextBox
+        Return scheda.Controls.OfType(Of Panel)().SelectMany(Function(x) x.Controls.OfType(Of TextBox)()).Single()
+    End Function
+
+    ''' <summary>
+    ''' Runs azione on a new main window (as Esegui does); the editors it owns are closed at the end, as
+    ''' the user would close them, which also refreshes the main window.
+    ''' </summary>
+    Private Shared Sub ConPrincipale(ByVal azione As Action(Of Principale))
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     Try
+                                         azione(p)
+                                     Finally
+                                         For Each o As Form In p.OwnedForms
+                                             o.Close()
+                                         Next
+                                     End Try
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Tipologie_di_terreno_tengono_nome_pesi_e_valori_di_tabella()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                                     Dim t As FormTipoTerreno = Apri(Of FormTipoTerreno)(p, p.m_dati_tte)
+                                     Dim gt As Double = g_db.tt2_gt(0)
+                                     Dim c As Double = g_db.tt2_c(0, 0)
+                                     Scrivi(t.c_ternom, "Limo sabbioso", t.c_terdes)
+                                     t.c_tab.SelectedTab = t.c_tab_mec
+                                     t.c_tergd.Text = "0.0019"
+                                     t.c_tergt.Text = "-1"
+                                     Digita(t.c_tercfi, 0, 1, "31")
+                                     Digita(t.c_tercfi, 0, 0, "-0.1")
+                                     Assert.Equal("Limo sabbioso", g_db.tt2_nome(0))
+                                     Assert.Equal(0.0019, g_db.tt2_gd(0), 9)
+                                     Assert.Equal(gt, g_db.tt2_gt(0))
+                                     Assert.Equal(31.0, g_db.tt2_fi(0, 0), 9)
+                                     Assert.Equal(c, g_db.tt2_c(0, 0))
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Stratigrafie_tengono_le_quote_e_rifiutano_uno_strato_rovesciato()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                                     Dim s As FormStratigrafie = Apri(Of FormStratigrafie)(p, p.m_dati_str)
+                                     Dim z0 As Double = g_db.st2_strz0(0, 0)
+                                     Dim z1 As Double = g_db.st3_strato_z1_(0, 0)
+                                     Dim nuovo As Double = (z0 + z1) / 2
+                                     Digita(s.c_stra, 0, 1, nuovo.ToString(Globalization.CultureInfo.InvariantCulture))
+                                     Assert.Equal(nuovo, g_db.st3_strato_z1_(0, 0), 6)
+                                     Digita(s.c_stra, 0, 1, (z0 + 100).ToString(Globalization.CultureInfo.InvariantCulture))
+                                     Assert.Equal(nuovo, g_db.st3_strato_z1_(0, 0), 6)
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Correlazioni_del_tipo_di_terreno_mostrano_lo_strato_che_lo_usa()
+        g_db.db3_db_reset()
+        Dim testo As String = Nothing
+        ConPrincipale(Sub(p)
+                                     Dim t As FormTipoTerreno = Apri(Of FormTipoTerreno)(p, p.m_dati_tte)
+                                     Dim cerca As New Timer With {.Interval = 100}
+                                     AddHandler cerca.Tick, Sub()
+                                                                Dim d As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Text.EndsWith("Correlazioni dalle prove"))
+                                                                If d Is Nothing Then Return
+                                                                cerca.Stop()
+                                                                testo = d.Controls.OfType(Of Label)().Single().Text
+                                                                d.Close()
+                                                            End Sub
+                                     cerca.Start()
+                                     t.c_tab.SelectedTab = t.c_tab_mec
+                                     t.c_tercfi_sugg.PerformClick()
+                                     cerca.Stop()
+                                 End Sub)
+        Assert.True(testo IsNot Nothing, String.Join(" / ", MessaggiChiusi))
+        Assert.StartsWith("Strato 1:", testo)
+    End Sub
+
+    <Fact>
+    Public Sub Prove_SPT_tengono_i_colpi_rifiutano_oltre_100_e_salvano_JPG_e_DXF()
+        g_db.db3_db_reset()
+        Dim cartella As String = Path.Combine(Path.GetTempPath(), "obtero-spt-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(cartella)
+        Try
+            ConPrincipale(Sub(p)
+                                         Dim s As FormProveSpt = Apri(Of FormProveSpt)(p, p.m_dati_pro_spt)
+                                         s.c_bt_agg.PerformClick()
+                                         Dim ipr As Integer = g_db.ps2_nro - 1
+                                         s.c_spt_agg.PerformClick()
+                                         Dim ipt As Integer = g_db.ps2_ptnro(ipr) - 1
+                                         Digita(s.c_spt, ipt, 1, "23")
+                                         Digita(s.c_spt, ipt, 1, "150")
+                                         Assert.Equal(23, g_db.ps2_ptn(ipr, ipt))
+                                         ConFileDialog(Sub() s.c_cmcad_espjpg.PerformClick(), Path.Combine(cartella, "spt.jpg"))
+                                         ConFileDialog(Sub() s.c_cmcad_espdxf.PerformClick(), Path.Combine(cartella, "spt.dxf"))
+                                     End Sub)
+            Assert.True(New FileInfo(Path.Combine(cartella, "spt.jpg")).Length > 0)
+            Assert.Contains("EOF", File.ReadAllText(Path.Combine(cartella, "spt.dxf")))
+        Finally
+            Directory.Delete(cartella, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Prove_CPT_tengono_qc_e_rifiutano_una_quota_fuori_ordine()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                                     Dim c As FormProveCpt = Apri(Of FormProveCpt)(p, p.m_dati_pro_cpt)
+                                     c.c_bt_agg.PerformClick()
+                                     Dim ipr As Integer = g_db.pc2_nro - 1
+                                     c.c_cpt_agg.PerformClick()
+                                     c.c_cpt_agg.PerformClick()
+                                     Dim n As Integer = g_db.pc2_ptnro(ipr)
+                                     Digita(c.c_cpt, n - 1, 1, "45.5")
+                                     Dim zsopra As Double = g_db.pc2_ptz(ipr, n - 2)
+                                     Dim z As Double = g_db.pc2_ptz(ipr, n - 1)
+                                     Digita(c.c_cpt, n - 1, 0, (zsopra + 10).ToString(Globalization.CultureInfo.InvariantCulture))
+                                     Assert.Equal(45.5, g_db.pc2_ptqc(ipr, n - 1), 9)
+                                     Assert.Equal(z, g_db.pc2_ptz(ipr, n - 1), 9)
+                                 End Sub)
+    End Sub
+
+    ''' <summary>Dati > Schede Qb/Qs/Ra and Tr/Ks: the sheet editor's tick and coefficient reach the sheet in g_db.</summary>
+    <Theory>
+    <InlineData("m_dati_cpo_qb")>
+    <InlineData("m_dati_cpo_qs")>
+    <InlineData("m_dati_cpo_ra")>
+    <InlineData("m_dati_rtr_tr")>
+    <InlineData("m_dati_rtr_ks")>
+    Public Sub Schede_di_calcolo_tengono_metodo_attivo_e_coefficiente(ByVal voce As String)
+        g_db.db3_db_reset()
+        Dim attivo, conCoef As Boolean
+        ConPrincipale(Sub(p)
+                                     Dim mi As ToolStripMenuItem = CType(GetType(Principale).GetProperty(voce, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(p), ToolStripMenuItem)
+                                     Dim scheda As CtrPaloScheda = Dentro(Of CtrPaloScheda)(Apri(Of Form)(p, mi))
+                                     Dim lista As CheckedListBox = Dentro(Of CheckedListBox)(scheda)
+                                     Dim coef As TextBox = Coefficiente(scheda)
+                                     lista.SelectedIndex = 0
+                                     attivo = Not lista.GetItemChecked(0)
+                                     lista.SetItemChecked(0, attivo)
+                                     ' Ra keeps one active method and no coefficient.
+                                     conCoef = coef.Enabled
+                                     If conCoef Then coef.Text = "1.25" : coef.Text = "-2"
+                                     ' Closed and opened again, the editor shows what the sheet in g_db holds.
+                                     Apri(Of Form)(p, mi).Close()
+                                     scheda = Dentro(Of CtrPaloScheda)(Apri(Of Form)(p, mi))
+                                     Assert.Equal(attivo, Dentro(Of CheckedListBox)(scheda).GetItemChecked(0))
+                                     If conCoef Then Assert.Equal(1.25, Double.Parse(Coefficiente(scheda).Text), 9)
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Casi_di_carico_tengono_nome_e_Nz_e_la_tabella_bloccata_rifiuta()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                          Dim c As FormCasi = Apri(Of FormCasi)(p, p.m_dati_cas)
+                          ' The tables open locked.
+                          c.c_blctab.Checked = False
+                          c.c_cas_agg.PerformClick()
+                          Dim icas As Integer = g_db.cc2_nro - 1
+                          ' The main window lists the new case at once.
+                          Assert.Equal(g_db.cc2_nro + 1, p.c_tool_dis_cas.Items.Count)
+                          Digita(c.c_cas, icas, 0, "Vento")
+                          Digita(c.c_ses_pm, 0, 2, "-120.5")
+                          c.c_blctab.Checked = True
+                          Digita(c.c_ses_pm, 0, 2, "999")
+                          Assert.Equal("Vento", g_db.cc2_nome(icas))
+                          Assert.Equal(-120.5, g_db.cc3_soll_pm_Nz_(icas, 0, 0), 9)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Proponi_casi_sostituisce_i_casi_con_quelli_scelti()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                          Dim c As FormCasi = Apri(Of FormCasi)(p, p.m_dati_cas)
+                          c.c_blctab.Checked = False
+                          ConDialogo(Of DlgProponiCasi)(Sub() c.c_cas_pre.PerformClick(),
+                                                        Sub(d)
+                                                            For Each cb As CheckBox In {d.c_cb_slustr, d.c_cb_slugeo, d.c_cb_slu_sismici, d.c_cb_slerara, d.c_cb_slefreq, d.c_cb_sleqper}
+                                                                cb.Checked = False
+                                                            Next
+                                                            d.c_cb_slustr.Checked = True
+                                                            d.c_ns_slustr.Value = 3
+                                                            d.c_cb_sleqper.Checked = True
+                                                            d.c_cb_elicas.Checked = True
+                                                            d.c_bt_ok.PerformClick()
+                                                        End Sub)
+                          Assert.Equal(2, g_db.cc2_nro)
+                          Assert.Equal(TipoCaso.SLU, g_db.cc2_tipo(0))
+                          Assert.Equal(3, g_db.cc2_nses(0))
+                          Assert.Equal(TipoCaso.Quasi_Permamente, g_db.cc2_tipo(1))
+                          Assert.Equal(2, c.c_cas.GriNumRig)
+                          Assert.Equal(3, p.c_tool_dis_cas.Items.Count)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Liquefazione_Idriss_chiede_una_prova_prima_di_chiudere()
+        g_db.db3_db_reset()
+        Dim aperta As Boolean
+        ConPrincipale(Sub(p)
+                          ConDialogo(Of DlgOpzioniLiquefazione)(Sub() p.m_dati_liq.PerformClick(),
+                                                                Sub(d)
+                                                                    d.c_liq_mcal_2.Checked = True
+                                                                    d.c_liq_mcal_2_spt.Checked = False
+                                                                    d.c_liq_mcal_2_cpt.Checked = False
+                                                                    d.c_liq_zmax.Text = "1500"
+                                                                    d.c_liq_zmax.Text = "0"
+                                                                    ' Without SPT or CPT the warning is answered No: the dialog stays.
+                                                                    MessaggiChiusi.Clear()
+                                                                    d.c_bt_ok.PerformClick()
+                                                                    aperta = d.Visible
+                                                                    d.c_liq_mcal_2_spt.Checked = True
+                                                                    d.c_bt_ok.PerformClick()
+                                                                End Sub)
+                      End Sub)
+        Assert.True(aperta)
+        Assert.Contains(MessaggiChiusi, Function(m) m.Contains("Idriss"))
+        Assert.Equal(OmniaIS.Geo.MCalLiquefazione.Idriss, g_db.vv2_liq_mcal)
+        Assert.True(g_db.vv2_liq_1_crr_spt)
+        Assert.Equal(1500.0, g_db.vv2_liq_zmax, 9)
+    End Sub
+
+    <Fact>
+    Public Sub Interazione_cinematica_tiene_il_coefficiente_e_Annulla_ripristina()
+        g_db.db3_db_reset()
+        Dim delta As Double
+        ConPrincipale(Sub(p)
+                          ConDialogo(Of DlgOpzioniInterazioneCinematica)(Sub() p.m_dati_ici.PerformClick(),
+                                                                         Sub(d)
+                                                                             d.c_ici_mcal_1.Checked = True
+                                                                             d.c_ici_mcal_1_fri1.Checked = True
+                                                                             d.c_ici_mcal_1_fri1_delta.Text = "1.3"
+                                                                             d.c_ici_mcal_1_fri1_delta.Text = "0"
+                                                                             d.c_ici_ndmom.Text = "4"
+                                                                             d.c_bt_ok.PerformClick()
+                                                                         End Sub)
+                          ConDialogo(Of DlgOpzioniInterazioneCinematica)(Sub() p.m_dati_ici.PerformClick(),
+                                                                         Sub(d)
+                                                                             delta = d.c_ici_mcal_1_fri1_delta.NumValore
+                                                                             d.c_ici_mcal_0.Checked = True
+                                                                             d.c_ici_ndmom.Text = "9"
+                                                                             d.c_bt_canc.PerformClick()
+                                                                         End Sub)
+                      End Sub)
+        Assert.Equal(1.3, delta, 9)
+        Assert.Equal(OmniaIS.Geo.MCalPaloIntCinematica.MetodoV2, g_db.vv2_ici_mcal)
+        Assert.Equal(1, g_db.vv2_ici_1_fri)
+        Assert.Equal(4.0, g_db.vv2_ici_ndmom, 9)
+    End Sub
+
+    <Fact>
+    Public Sub Carico_critico_tiene_metodo_e_fattore_di_sicurezza()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                          ConDialogo(Of DlgOpzioniCaricoCritico)(Sub() p.m_dati_cpu.PerformClick(),
+                                                                 Sub(d)
+                                                                     d.c_ccr_mcal_1.Checked = True
+                                                                     d.c_ccr_fs.Text = "2.5"
+                                                                     d.c_ccr_fs.Text = "-1"
+                                                                     d.c_bt_ok.PerformClick()
+                                                                 End Sub)
+                      End Sub)
+        Assert.Equal(MCalCaricoCritico.Timoshenko, g_db.vv2_ccr_mcal)
+        Assert.Equal(2.5, g_db.vv2_ccr_fspk, 9)
+    End Sub
+
+    <Fact>
+    Public Sub Assegna_palo_e_stratigrafia_sceglie_la_stratigrafia_del_palo()
+        g_db.db3_db_reset()
+        g_db.db3_aggiungi_stratigrafia()
+        ConPrincipale(Sub(p)
+                          ConDialogo(Of DlgAssegnaPalStr)(Sub() p.m_dati_ass_pes.PerformClick(),
+                                                          Sub(d)
+                                                              Scegli(d.c_ass, 1, 1, d.c_ass.GriTitoloColonne(1).TipoDatoElenco(1))
+                                                              d.c_bt_ok.PerformClick()
+                                                          End Sub)
+                      End Sub)
+        Assert.Equal(1, g_db.pm2_ist(1))
+        Assert.Equal(0, g_db.pm2_ist(0))
+    End Sub
+
+    <Fact>
+    Public Sub Assegna_prove_spunta_la_prova_e_Annulla_la_ripristina()
+        g_db.db3_db_reset()
+        g_db.db3_aggiungi_provaspt()
+        ConPrincipale(Sub(p)
+                          ConDialogo(Of DlgAssegnaProve)(Sub() p.m_dati_ass_pro.PerformClick(),
+                                                         Sub(d)
+                                                             Scegli(d.c_ass_spt, 2, 0, True)
+                                                             d.c_bt_ok.PerformClick()
+                                                         End Sub)
+                          ConDialogo(Of DlgAssegnaProve)(Sub() p.m_dati_ass_pro.PerformClick(),
+                                                         Sub(d)
+                                                             Scegli(d.c_ass_spt, 2, 0, False)
+                                                             d.c_bt_canc.PerformClick()
+                                                         End Sub)
+                      End Sub)
+        Assert.True(g_db.pm3_provaspt_utilizzata_(2, 0))
+        Assert.False(g_db.pm3_provaspt_utilizzata_(1, 0))
+    End Sub
+
+    <Fact>
+    Public Sub Assegna_schede_da_a_uno_strato_una_scheda_dell_utente()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                          ConDialogo(Of DlgAssegnaSchede)(Sub() p.m_dati_ass_scc.PerformClick(),
+                                                          Sub(d)
+                                                              ' Item 0 is the predefined sheet, item 1 the first sheet of the project.
+                                                              Scegli(d.c_ass_qbqs, 0, 0, d.c_ass_qbqs.GriTitoloColonne(0).TipoDatoElenco(1))
+                                                              d.c_bt_ok.PerformClick()
+                                                          End Sub)
+                      End Sub)
+        Assert.Equal(0, g_db.pm2_isqb(0, 0))
+        Assert.Equal(-1, g_db.pm2_isqs(0, 0))
+    End Sub
+
+    ''' <summary>A sheet dropped on a pile of the plan opens DlgAssegnaSchedaPunto set up for that pile and sheet.</summary>
+    <Fact>
+    Public Sub Scheda_trascinata_su_un_palo_va_agli_strati_spuntati()
+        g_db.db3_db_reset()
+        Dim d As New DlgAssegnaSchedaPunto
+        d.DlgPuntoMaglia = 0
+        d.DlgTipoScheda = TipoSchedaCalcolo.Ks
+        d.DlgIndiceScheda = 0
+        Esegui(d, Sub(f)
+                      Scegli(d.c_sch, 0, 2, True)
+                      d.c_bt_ok.PerformClick()
+                  End Sub)
+        Assert.Equal(0, g_db.pm2_isks(0, 0))
+        Assert.Equal(-1, g_db.pm2_isks(1, 0))
+    End Sub
+
+    <Fact>
+    Public Sub Schede_predefinite_verticali_tengono_la_scelta()
+        g_db.db3_db_reset()
+        Dim ultima As Integer
+        ConPrincipale(Sub(p)
+                          ConDialogo(Of DlgSchedePredefiniteVe)(Sub() p.m_dati_cpo_scpr.PerformClick(),
+                                                                Sub(d)
+                                                                    ultima = d.c_qs_tri_coe.Items.Count - 1
+                                                                    d.c_qs_tri_coe.SelectedIndex = ultima
+                                                                    d.c_bt_ok.PerformClick()
+                                                                End Sub)
+                      End Sub)
+        Assert.True(ultima > 0)
+        Assert.Equal(ultima, g_db.sd2_qs_tri_coe)
+    End Sub
+
+    <Fact>
+    Public Sub Schede_predefinite_orizzontali_Annulla_ripristina()
+        g_db.db3_db_reset()
+        Dim prima As Integer = g_db.sd2_ks_mic_roc
+        ConPrincipale(Sub(p)
+                          ConDialogo(Of DlgSchedePredefiniteOr)(Sub() p.m_dati_rtr_scpr.PerformClick(),
+                                                                Sub(d)
+                                                                    d.c_ks_mic_roc.SelectedIndex = If(prima = 0, d.c_ks_mic_roc.Items.Count - 1, 0)
+                                                                    d.c_bt_canc.PerformClick()
+                                                                End Sub)
+                      End Sub)
+        Assert.Equal(prima, g_db.sd2_ks_mic_roc)
+    End Sub
+
+    <Fact>
+    Public Sub Assegna_schede_predefinite_solo_se_confermato()
+        g_db.db3_db_reset()
+        g_db.pm2_isqb(0, 0) = 0
+        ConPrincipale(Sub(p)
+                          p.m_dati_ass_wizmet.PerformClick()
+                          Assert.Equal(0, g_db.pm2_isqb(0, 0))
+                          Finestre.Risposta = "Yes"
+                          Try
+                              p.m_dati_ass_wizmet.PerformClick()
+                          Finally
+                              Finestre.Risposta = "No"
+                          End Try
+                      End Sub)
+        Assert.Equal(-1, g_db.pm2_isqb(0, 0))
+    End Sub
+
+End Class
