@@ -82,7 +82,7 @@ Public Class DatiTerreniTests
                                      Dim c As Double = g_db.tt2_c(0, 0)
                                      Scrivi(t.c_ternom, "Limo sabbioso", t.c_terdes)
                                      t.c_tab.SelectedTab = t.c_tab_mec
-                                     t.c_tergd.Text = "0.0019"
+                                     t.c_tergd.Text = "19"
                                      t.c_tergt.Text = "-1"
                                      Digita(t.c_tercfi, 0, 1, "31")
                                      Digita(t.c_tercfi, 0, 0, "-0.1")
@@ -102,9 +102,9 @@ Public Class DatiTerreniTests
                                      Dim z0 As Double = g_db.st2_strz0(0, 0)
                                      Dim z1 As Double = g_db.st3_strato_z1_(0, 0)
                                      Dim nuovo As Double = (z0 + z1) / 2
-                                     Digita(s.c_stra, 0, 1, nuovo.ToString(Globalization.CultureInfo.InvariantCulture))
+                                     Digita(s.c_stra, 0, 1, (nuovo / 100).ToString(Globalization.CultureInfo.InvariantCulture))
                                      Assert.Equal(nuovo, g_db.st3_strato_z1_(0, 0), 6)
-                                     Digita(s.c_stra, 0, 1, (z0 + 100).ToString(Globalization.CultureInfo.InvariantCulture))
+                                     Digita(s.c_stra, 0, 1, ((z0 + 100) / 100).ToString(Globalization.CultureInfo.InvariantCulture))
                                      Assert.Equal(nuovo, g_db.st3_strato_z1_(0, 0), 6)
                                  End Sub)
     End Sub
@@ -167,10 +167,10 @@ Public Class DatiTerreniTests
                                      c.c_cpt_agg.PerformClick()
                                      c.c_cpt_agg.PerformClick()
                                      Dim n As Integer = g_db.pc2_ptnro(ipr)
-                                     Digita(c.c_cpt, n - 1, 1, "45.5")
+                                     Digita(c.c_cpt, n - 1, 1, "4550")
                                      Dim zsopra As Double = g_db.pc2_ptz(ipr, n - 2)
                                      Dim z As Double = g_db.pc2_ptz(ipr, n - 1)
-                                     Digita(c.c_cpt, n - 1, 0, (zsopra + 10).ToString(Globalization.CultureInfo.InvariantCulture))
+                                     Digita(c.c_cpt, n - 1, 0, ((zsopra + 10) / 100).ToString(Globalization.CultureInfo.InvariantCulture))
                                      Assert.Equal(45.5, g_db.pc2_ptqc(ipr, n - 1), 9)
                                      Assert.Equal(z, g_db.pc2_ptz(ipr, n - 1), 9)
                                  End Sub)
@@ -217,7 +217,7 @@ Public Class DatiTerreniTests
                           ' The main window lists the new case at once.
                           Assert.Equal(g_db.cc2_nro + 1, p.c_tool_dis_cas.Items.Count)
                           Digita(c.c_cas, icas, 0, "Vento")
-                          Digita(c.c_ses_pm, 0, 2, "-120.5")
+                          Digita(c.c_ses_pm, 0, 2, "-1.205")
                           c.c_blctab.Checked = True
                           Digita(c.c_ses_pm, 0, 2, "999")
                           Assert.Equal("Vento", g_db.cc2_nome(icas))
@@ -261,7 +261,7 @@ Public Class DatiTerreniTests
                                                                     d.c_liq_mcal_2.Checked = True
                                                                     d.c_liq_mcal_2_spt.Checked = False
                                                                     d.c_liq_mcal_2_cpt.Checked = False
-                                                                    d.c_liq_zmax.Text = "1500"
+                                                                    d.c_liq_zmax.Text = "15"
                                                                     d.c_liq_zmax.Text = "0"
                                                                     ' Without SPT or CPT the warning is answered No: the dialog stays.
                                                                     MessaggiChiusi.Clear()
