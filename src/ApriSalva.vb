@@ -1122,8 +1122,8 @@ Partial Module ApriSalva
         AppSalvaFile.SalvaValore("wz2_t01_teb", g_db.wz2_t01_teb)
         AppSalvaFile.SalvaValore("wz2_t01_nmel", g_db.wz2_t01_nmel)
         AppSalvaFile.SalvaValore("wz2_t01_icsc", g_db.wz2_t01_icsc)
-        AppSalvaFile.SalvaValore("wz2_t01_icuc", g_db.wz2_t01_icul)
-        AppSalvaFile.SalvaValore("wz2_t01_icvc", g_db.wz2_t01_icvl)
+        AppSalvaFile.SalvaValore("wz2_t01_icul", g_db.wz2_t01_icul)
+        AppSalvaFile.SalvaValore("wz2_t01_icvl", g_db.wz2_t01_icvl)
 
         AppSalvaFile.SalvaValore("wz2_t01_icuc", g_db.wz2_t01_icuc)
         ' The colour is written as its ToArgb integer, the same way as tt2_col.

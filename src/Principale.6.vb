@@ -569,7 +569,7 @@ Partial Public Class Principale
             c_cmd_coda.ChiudiOAnnulla(True)
         End If
         g_dp.DatiModificati = True
-        Return g_dp.ProgEsciFile(c_salvafile, AddressOf ApriSalva.file_apri, True, True)
+        Return g_dp.ProgEsciFile(c_salvafile, AddressOf ApriSalva.file_salva, True, True)
     End Function
 
     ''' <summary>

@@ -6,6 +6,8 @@ Imports System.Windows.Forms
 ''' </summary>
 Friend Module Finestre
     Friend MessaggiChiusi As New List(Of String)
+    ''' <summary>The button a question is answered with ("No" unless a test needs "Yes").</summary>
+    Friend Risposta As String = "No"
 
     ''' <summary>Shows f, runs azione on it inside the loop, closes it; an exception of azione is thrown again.</summary>
     Friend Sub Esegui(ByVal f As Form, ByVal azione As Action(Of Form))
@@ -62,6 +64,43 @@ Friend Module Finestre
         If Not fatto Then Throw New Exception("Nessuna finestra " & GetType(T).Name & " aperta.")
     End Sub
 
+    ''' <summary>
+    ''' Runs apri (which opens a SaveFileDialog or OpenFileDialog, e.g. File > Salva con nome) and, once
+    ''' the dialog is shown, types nomefile in its file name box and clicks its Open/Save button, as a
+    ''' user does (Mono's dialog is a form whose owner field is the FileDialog).
+    ''' </summary>
+    Friend Sub ConFileDialog(ByVal apri As Action, ByVal nomefile As String)
+        Dim fatto As Boolean = False
+        Dim errore As Exception = Nothing
+        Dim cerca As New Timer With {.Interval = 100}
+        AddHandler cerca.Tick, Sub()
+                               If fatto Then Return
+                               Dim d As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = "DialogForm")
+                               If d Is Nothing Then Return
+                               fatto = True
+                               cerca.Stop()
+                               Try
+                                   Const bf As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                                   Dim fd As Object = d.GetType().GetField("owner", bf).GetValue(d)
+                                   CType(GetType(FileDialog).GetField("fileNameComboBox", bf).GetValue(fd), ComboBox).Text = nomefile
+                                   CType(GetType(FileDialog).GetField("openSaveButton", bf).GetValue(fd), Button).PerformClick()
+                               Catch ex As Exception
+                                   errore = ex
+                                   d.Close()
+                               End Try
+                           End Sub
+        Dim guardia As Timer = AvviaChiusuraMessaggi()
+        cerca.Start()
+        Try
+            apri()
+        Finally
+            cerca.Stop()
+            guardia.Stop()
+        End Try
+        If errore IsNot Nothing Then Throw New Exception(errore.Message, errore)
+        If Not fatto Then Throw New Exception("Nessuna finestra di scelta file aperta.")
+    End Sub
+
     ''' <summary>Closes every message box that opens while the returned timer runs.</summary>
     Friend Function AvviaChiusuraMessaggi() As Timer
         Dim g As New Timer With {.Interval = 200}
@@ -69,8 +108,8 @@ Friend Module Finestre
                                For Each fm As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                    If fm.GetType().Name.Contains("MessageBox") Then
                                        MessaggiChiusi.Add(TestoMessaggio(fm))
-                                       ' A question is answered No (do not save, do not go on); anything else is closed.
-                                       Dim no As Button = fm.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "No")
+                                       ' A question is answered No (do not save, do not go on) or as Risposta says; anything else is closed.
+                                       Dim no As Button = fm.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = Risposta)
                                        If no IsNot Nothing Then no.PerformClick() Else fm.Close()
                                    End If
                                Next

@@ -43,6 +43,8 @@ Namespace OmniaIS
         ''' <summary>Writes one value under a key, with 0 to 3 (or more) array indices.</summary>
         Public Shared Sub SalvaValore(ByVal nome As String, ByVal valore As Object, ByVal ParamArray indici() As Integer)
             If s_scrittore Is Nothing Then Throw New InvalidOperationException("SalvaValore senza IniziaSalvataggio.")
+            ' Callers align their keys with blanks ("qs2_gener_k1_pi  "): the key is the name without them.
+            If nome IsNot Nothing Then nome = nome.Trim()
             If String.IsNullOrEmpty(nome) OrElse nome.IndexOfAny({ControlChars.Tab, ControlChars.Cr, ControlChars.Lf}) >= 0 OrElse nome.StartsWith("#") Then
                 Throw New ArgumentException("Nome di dato non valido: '" & nome & "'.", NameOf(nome))
             End If
