@@ -81,6 +81,73 @@ Public Class FileStrumentiTests
     End Sub
 
     <Fact>
+    Public Sub Salva_scrive_il_file_corrente_senza_chiedere_il_nome()
+        Dim nf As String = Path.Combine(m_dir, "corrente.pe")
+        g_dp.NomeFile = nf
+        g_dp.DatiModificati = True
+        g_db.gr2_desc = "Salvata dal menu"
+        Esegui(New Principale(), Sub(f) CType(f, Principale).m_file_salva.PerformClick())
+        Assert.Contains("gr2_desc" & vbTab & vbTab & "S" & vbTab & "Salvata dal menu", File.ReadAllLines(nf))
+        Assert.False(g_dp.DatiModificati)
+    End Sub
+
+    <Fact>
+    Public Sub Aggiorna_sollecitazioni_rilegge_casi_e_reazioni_dei_nodi_di_Dolmen()
+        Dim casi As String = Path.Combine(g_dp.DirLavoro, "casi.cas")
+        Dim rea As String() = {Path.Combine(g_dp.DirLavoro, "TST_SLU.rea"), Path.Combine(g_dp.DirLavoro, "TST_RARA.rea")}
+        File.WriteAllLines(casi, {"approccio=2", "caso;TST_SLU;slu;2;1;Carico SLU", "caso;TST_RARA;rara;1;1;Rara"})
+        File.WriteAllLines(rea(0), {"reazione;101;1;0;0;-20;0;0;0", "reazione;101;0;1.5;-2;123.456;4;5;6"})
+        File.WriteAllLines(rea(1), {"reazione;101;0;0;0;77;0;0;0", "reazione;101;1;0;0;88;0;0;0"})
+        Try
+            ' Not imported from Dolmen: the menu item is off.
+            Esegui(New Principale(), Sub(f) Assert.False(CType(f, Principale).m_file_aggsol.Enabled))
+
+            g_db.gr2_orda = OrigineDati.VincoliDolmen
+            g_db.pm2_nodo3d(0) = 101
+            Finestre.Risposta = "Yes"
+            Esegui(New Principale(), Sub(f)
+                                         Try
+                                             CType(f, Principale).m_file_aggsol.PerformClick()
+                                         Finally
+                                             Finestre.Risposta = "No"
+                                         End Try
+                                     End Sub)
+        Finally
+            File.Delete(casi)
+            Array.ForEach(rea, AddressOf File.Delete)
+        End Try
+        Assert.Contains(MessaggiChiusi, Function(m) m.Contains("Importazione eseguita correttamente."))
+        Assert.Equal(2, g_db.cc2_nro)
+        Assert.Equal({"TST_SLU", "TST_RARA"}, {g_db.cc2_nome(0), g_db.cc2_nome(1)})
+        Assert.Equal({TipoCaso.SLU, TipoCaso.Rara}, {g_db.cc2_tipo(0), g_db.cc2_tipo(1)})
+        Assert.Equal({True, False}, {g_db.cc2_sism(0), g_db.cc2_sism(1)})
+        ' Reaction by sextet, sign changed, rounded to two decimals; a count that does not match gives zeros.
+        Assert.Equal({-123.46, 20.0}, {g_db.cc3_soll_pm_Nz_(0, 0, 0), g_db.cc3_soll_pm_Nz_(0, 1, 0)})
+        Assert.Equal(-1.5, g_db.cc3_soll_pm_Nx_(0, 0, 0))
+        Assert.Equal(0.0, g_db.cc3_soll_pm_Nz_(1, 0, 0))
+        Assert.Equal(0.0, g_db.cc3_soll_pm_Nz_(0, 0, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Un_valore_scritto_in_un_campo_con_unita_va_nella_unita_interna_secondo_le_convenzioni()
+        ' Structure height: stored in cm, shown in the user's length unit (m by the conventions).
+        g_db.eo2_hstr = 50
+        g_db.pm2_xpm(1) = 275
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     Assert.Equal(1, g_dp.UnitaMisura.IndiceTipologia(OmniaIS.UMisConvenzioni.Tipologia.ConvenzionaleDiUtente))
+                                     Assert.Equal(0.5, Double.Parse(p.c_eos_hstr.Text))
+                                     p.c_eos_hstr.Text = "1,25"
+                                     Assert.Equal(125.0, g_db.eo2_hstr, 9)
+                                     ' A negative height is refused and the stored value stays.
+                                     p.c_eos_hstr.Text = "-2"
+                                     Assert.Equal(125.0, g_db.eo2_hstr, 9)
+                                     ' A table shows its lengths the same way: the X column of the mesh points.
+                                     Assert.Equal(2.75, Double.Parse(p.c_pma.GriValoreStringa(1, 0)))
+                                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Esci_con_modifiche_salva_se_si_risponde_Si_e_chiude()
         Dim nf As String = Path.Combine(m_dir, "esci.pe")
         g_dp.NomeFile = nf

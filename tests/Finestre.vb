@@ -6,7 +6,7 @@ Imports System.Windows.Forms
 ''' </summary>
 Friend Module Finestre
     Friend MessaggiChiusi As New List(Of String)
-    ''' <summary>The button a question is answered with ("No" unless a test needs "Yes").</summary>
+    ''' <summary>The button pressed on a question box: "No" unless a test sets "Yes" (and puts "No" back).</summary>
     Friend Risposta As String = "No"
 
     ''' <summary>Shows f, runs azione on it inside the loop, closes it; an exception of azione is thrown again.</summary>
@@ -108,7 +108,7 @@ Friend Module Finestre
                                For Each fm As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                    If fm.GetType().Name.Contains("MessageBox") Then
                                        MessaggiChiusi.Add(TestoMessaggio(fm))
-                                       ' A question is answered No (do not save, do not go on) or as Risposta says; anything else is closed.
+                                       ' A question is answered Risposta (No: do not save, do not go on); anything else is closed.
                                        Dim no As Button = fm.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = Risposta)
                                        If no IsNot Nothing Then no.PerformClick() Else fm.Close()
                                    End If

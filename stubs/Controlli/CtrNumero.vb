@@ -2,6 +2,8 @@
 ' A TextBox holds the text; each change is parsed, offered to ISNumTextChanging (the form may refuse
 ' it) and, when accepted, stored in NumValore and announced by ISNumTextChanged. Text that is no
 ' number, or that the form refuses, leaves NumValore unchanged and is put back when the field is left.
+' NumValore is the stored value (the internal unit of NumGrandezza, e.g. cm); the field shows and reads
+' it in the unit NumIndiceUnita of that quantity (e.g. m), the one the program takes from g_dp.UnitaMisura.
 Imports System.Globalization
 
 Namespace OmniaIS
@@ -68,7 +70,7 @@ Namespace OmniaIS
             AddHandler m_txt.Leave, AddressOf Txt_Leave
         End Sub
 
-        ''' <summary>The value shown, in the unit NumIndiceUnita of NumGrandezza.</summary>
+        ''' <summary>The stored value, in the internal unit of NumGrandezza (shown in unit NumIndiceUnita).</summary>
         Public Property NumValore As Double
             Get
                 Return m_valore
@@ -87,10 +89,11 @@ Namespace OmniaIS
             Set(ByVal value As UMisGrandezza)
                 m_grandezza = value
                 AggiornaUnita()
+                MostraValore()
             End Set
         End Property
 
-        ''' <summary>Index of the unit of NumGrandezza in which NumValore is given.</summary>
+        ''' <summary>Index of the unit of NumGrandezza in which the value is shown and typed.</summary>
         Public Property NumIndiceUnita As Integer
             Get
                 Return m_indUnita
@@ -98,6 +101,7 @@ Namespace OmniaIS
             Set(ByVal value As Integer)
                 m_indUnita = value
                 AggiornaUnita()
+                MostraValore()
             End Set
         End Property
 
@@ -183,7 +187,7 @@ Namespace OmniaIS
 
         Private Sub MostraValore()
             m_interno = True
-            m_txt.Text = TestoValore(m_valore)
+            m_txt.Text = TestoValore(If(m_grandezza Is Nothing, m_valore, m_grandezza.ValoreInUnita(m_valore, m_indUnita)))
             m_interno = False
             SegnaErrore(False)
         End Sub
@@ -246,6 +250,8 @@ Namespace OmniaIS
                 SegnaErrore(True)
                 Return
             End If
+            ' Typed in the unit shown: brought back to the stored unit.
+            If m_grandezza IsNot Nothing Then v = m_grandezza.ValoreBase(v, m_indUnita)
             Dim a As New ISNumTextChangingEventArgs(v)
             RaiseEvent ISNumTextChanging(Me, a)
             If Not a.ConsentiModifica Then
