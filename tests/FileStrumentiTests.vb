@@ -147,6 +147,48 @@ Public Class FileStrumentiTests
                                  End Sub)
     End Sub
 
+    ''' <summary>Runs ProcessaRigaComando as Main does, with g_dp started on the given command line.</summary>
+    Private Shared Function RigaComando(ByVal cmd As String) As Boolean
+        Dim dp As OmniaIS.EstDatiProgramma = g_dp
+        g_dp = New OmniaIS.EstDatiProgramma(cmd, OmniaIS.Est.LivelloProtezione.Nessuna, dp.TitoloProg, "pe", "ple", dp.Release,
+                                            {OmniaIS03.Chiave.IndiceModulo.ObteRo}, "CHIAVE_PROGRAMMA", Nothing, Nothing, Nothing, Nothing)
+        Dim guardia As Timer = AvviaChiusuraMessaggi()
+        Try
+            Return ImportaEsporta.ProcessaRigaComando(g_db)
+        Finally
+            guardia.Stop()
+            g_dp = dp
+        End Try
+    End Function
+
+    <Theory>
+    <InlineData("obtero_3d.tmp")>
+    <InlineData("obtero_mr.tmp")>
+    <InlineData("obtero_pt.tmp")>
+    Public Sub Riga_di_comando_fileinp_arriva_all_importazione_che_la_demo_ferma(nome As String)
+        Dim nf As String = Path.Combine(g_dp.DirProgra, nome)
+        File.WriteAllText(nf, "ObteRo = 1.0")
+        Dim n As Integer = MessaggiChiusi.Count
+        Try
+            Assert.False(RigaComando("fileinp=" & nome))
+        Finally
+            File.Delete(nf)
+        End Try
+        Assert.Equal({"IS Palificate: Operazione non eseguibile in modalità DEMO."}, MessaggiChiusi.Skip(n).ToArray())
+        ' Without the file, the import stops before the demo check.
+        Assert.False(RigaComando("fileinp=" & nome))
+        Assert.Contains("Parametro filinp inesistente: " & nf & ".", MessaggiChiusi.Last())
+        Assert.Equal(4, g_db.pm2_nro)
+    End Sub
+
+    <Fact>
+    Public Sub Riga_di_comando_senza_fileinp_avvio_normale()
+        Dim n As Integer = MessaggiChiusi.Count
+        Assert.True(RigaComando("/altro=1 fileinp"))
+        Assert.True(RigaComando("fileinp=progetto.pe"))
+        Assert.Equal(n, MessaggiChiusi.Count)
+    End Sub
+
     <Fact>
     Public Sub Esci_con_modifiche_salva_se_si_risponde_Si_e_chiude()
         Dim nf As String = Path.Combine(m_dir, "esci.pe")
