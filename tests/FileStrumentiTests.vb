@@ -190,6 +190,184 @@ Public Class FileStrumentiTests
     End Sub
 
     <Fact>
+    Public Sub Interrompi_ultimo_e_tutti_tolgono_i_comandi_in_corso()
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     p.m_calc_porsin.PerformClick()
+                                     Assert.Equal(1, p.c_cmd_coda.Numero)
+                                     Assert.Equal("Portata Palo", p.c_status_cmdtitolo.Text)
+                                     p.m_stru_cmdannult.PerformClick()
+                                     Assert.Equal(0, p.c_cmd_coda.Numero)
+                                     Assert.Equal("Nessun comando attivo.", p.c_status_cmdtitolo.Text)
+                                     p.m_calc_porsin.PerformClick()
+                                     p.m_stru_cmdanntut.PerformClick()
+                                     Assert.Equal(0, p.c_cmd_coda.Numero)
+                                     Assert.Equal("Nessun comando attivo.", p.c_status_cmdtitolo.Text)
+                                     ' With nothing running both do nothing.
+                                     p.m_stru_cmdannult.PerformClick()
+                                     p.m_stru_cmdanntut.PerformClick()
+                                     Assert.Equal(0, p.c_cmd_coda.Numero)
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Disponi_callout_in_cerchio_e_sui_pali()
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     p.m_stru_discalpol.PerformClick()
+                                     ' Each callout on the ray from the centre of the piles' extent (their circles included)
+                                     ' through the pile, one diagonal of that extent away from the centre.
+                                     Dim xs As Double() = Enumerable.Range(0, 4).Select(Function(i) g_db.pm2_xpm(i)).ToArray()
+                                     Dim ys As Double() = Enumerable.Range(0, 4).Select(Function(i) g_db.pm2_ypm(i)).ToArray()
+                                     Dim cx As Double = (xs.Min() + xs.Max()) / 2, cy As Double = (ys.Min() + ys.Max()) / 2
+                                     Dim d As Double = g_db.tc2_db0(0)
+                                     Dim diag As Double = Math.Sqrt((xs.Max() - xs.Min() + d) ^ 2 + (ys.Max() - ys.Min() + d) ^ 2)
+                                     For i As Integer = 0 To 3
+                                         Dim ux As Double = xs(i) - cx, uy As Double = ys(i) - cy, l As Double = Math.Sqrt(ux * ux + uy * uy)
+                                         Assert.Equal(cx + ux / l * diag, xs(i) + g_db.pm2_ig_dx(i), 6)
+                                         Assert.Equal(cy + uy / l * diag, ys(i) + g_db.pm2_ig_dy(i), 6)
+                                     Next
+                                     p.m_stru_discalpm.PerformClick()
+                                     For i As Integer = 0 To 3
+                                         Assert.Equal({0.0, -g_dp.ParGlo(0).ParDouble(19)}, {g_db.pm2_ig_dx(i), g_db.pm2_ig_dy(i)})
+                                     Next
+                                 End Sub)
+    End Sub
+
+    ''' <summary>Runs azione and puts back the global options and their files as they were.</summary>
+    Private Shared Sub ConOpzioniRipristinate(ByVal azione As Action)
+        Dim copie As OmniaIS.PrmParametri() = Enumerable.Range(0, 3).Select(Function(i) g_dp.ParGlo(i).Clone()).ToArray()
+        Dim files As String() = Directory.GetFiles(g_dp.DirDati, "*.prm")
+        Dim salvati As Dictionary(Of String, Byte()) = files.ToDictionary(Function(nf) nf, Function(nf) File.ReadAllBytes(nf))
+        Try
+            azione()
+        Finally
+            For i As Integer = 0 To 2
+                g_dp.ParGlo(i).Copia(copie(i))
+            Next
+            For Each nf As String In Directory.GetFiles(g_dp.DirDati, "*.prm")
+                If Not salvati.ContainsKey(nf) Then File.Delete(nf)
+            Next
+            For Each kv As KeyValuePair(Of String, Byte()) In salvati
+                File.WriteAllBytes(kv.Key, kv.Value)
+            Next
+        End Try
+    End Sub
+
+    Private Shared Function Controlli(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Controlli(x)))
+    End Function
+
+    ''' <summary>In the options window: the value of a parameter of folder Interfaccia Utente > Generale, then OK or Annulla.</summary>
+    Private Shared Sub ScriviOpzione(ByVal d As OmniaIS.FrmParametri, ByVal descrizione As String, ByVal valore As String, ByVal pulsante As String)
+        Dim albero As TreeView = Controlli(d).OfType(Of TreeView)().First()
+        Dim griglia As DataGridView = Controlli(d).OfType(Of DataGridView)().First()
+        albero.SelectedNode = albero.Nodes(0).Nodes(0)
+        griglia.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = descrizione).Cells(1).Value = valore
+        Controlli(d).OfType(Of Button)().First(Function(b) b.Text = pulsante).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub Opzioni_mostra_l_albero_delle_opzioni_e_tiene_i_valori_dati_con_OK()
+        Const TRASP As String = "Percentuale di trasparenza per elementi non opachi."
+        Dim nf As String = Path.Combine(g_dp.DirDati, "ple_ObteRo.prm")
+        ConOpzioniRipristinate(Sub()
+                                   Esegui(New Principale(), Sub(f)
+                                                                Dim p As Principale = CType(f, Principale)
+                                                                ConDialogo(Of OmniaIS.FrmParametri)(Sub() p.m_stru_opz.PerformClick(),
+                                                                    Sub(d)
+                                                                        Dim albero As TreeView = Controlli(d).OfType(Of TreeView)().First()
+                                                                        Assert.Equal("Opzioni IS Palificate", d.Text)
+                                                                        Assert.Equal({"Interfaccia Utente", "Generale"}, {albero.Nodes(0).Text, albero.Nodes(0).Nodes(0).Text})
+                                                                        ScriviOpzione(d, TRASP, "70", "OK")
+                                                                    End Sub)
+                                                                Assert.Equal(70, g_dp.ParGlo(0).ParInteger(0))
+                                                                Assert.True(File.Exists(nf))
+                                                                ConDialogo(Of OmniaIS.FrmParametri)(Sub() p.m_stru_opz.PerformClick(), Sub(d) ScriviOpzione(d, TRASP, "20", "Annulla"))
+                                                                Assert.Equal(70, g_dp.ParGlo(0).ParInteger(0))
+                                                            End Sub)
+                                   ' What was saved is read back at the next start.
+                                   Dim letti As OmniaIS.PrmParametri = g_dp.ParGlo(0).Clone()
+                                   letti.Reimposta()
+                                   letti.Leggi(nf)
+                                   Assert.Equal(70, letti.ParInteger(0))
+                               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Opzioni_relazione_OK_tiene_Annulla_rimette_e_con_la_modifica_diretta_apre_l_albero()
+        ConOpzioniRipristinate(Sub()
+                                   Dim b0 As Boolean = g_dp.ParGlo(1).ParBoolean(0)
+                                   Esegui(New Principale(), Sub(f)
+                                                                Dim p As Principale = CType(f, Principale)
+                                                                ConDialogo(Of DlgOpzioniRelazione)(Sub() p.m_stru_opzrel.PerformClick(),
+                                                                    Sub(d)
+                                                                        d.c_b3.Checked = Not b0
+                                                                        d.c_bt_ok.PerformClick()
+                                                                    End Sub)
+                                                                Assert.Equal(Not b0, g_dp.ParGlo(1).ParBoolean(0))
+                                                                ' The mode buttons write the options at once: Annulla puts them back.
+                                                                ConDialogo(Of DlgOpzioniRelazione)(Sub() p.m_stru_opzrel.PerformClick(),
+                                                                    Sub(d)
+                                                                        d.c_i0_1.Checked = True
+                                                                        Assert.Equal(1, g_dp.ParGlo(1).ParInteger(0))
+                                                                        d.c_bt_canc.PerformClick()
+                                                                    End Sub)
+                                                                Assert.Equal(0, g_dp.ParGlo(1).ParInteger(0))
+                                                                g_dp.ParGlo(0).ParBoolean(5) = True
+                                                                ConDialogo(Of OmniaIS.FrmParametri)(Sub() p.m_stru_opzrel.PerformClick(), Sub(d) Assert.Equal("Opzioni IS Palificate - Relazione", d.Text))
+                                                            End Sub)
+                               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Opzioni_calcolo_OK_tiene_Annulla_rimette_anche_dopo_Reimposta()
+        ConOpzioniRipristinate(Sub()
+                                   Esegui(New Principale(), Sub(f)
+                                                                Dim p As Principale = CType(f, Principale)
+                                                                ConDialogo(Of DlgOpzioniCalcolo)(Sub() p.m_stru_opzcal.PerformClick(),
+                                                                    Sub(d)
+                                                                        d.c_dzmax_por.Text = "12"
+                                                                        d.c_bt_ok.PerformClick()
+                                                                    End Sub)
+                                                                Assert.Equal(12.0, g_dp.ParGlo(2).ParDouble(0))
+                                                                ConDialogo(Of DlgOpzioniCalcolo)(Sub() p.m_stru_opzcal.PerformClick(),
+                                                                    Sub(d)
+                                                                        d.c_bt_re.PerformClick()
+                                                                        Assert.NotEqual(12.0, g_dp.ParGlo(2).ParDouble(0))
+                                                                        d.c_bt_canc.PerformClick()
+                                                                    End Sub)
+                                                                Assert.Equal(12.0, g_dp.ParGlo(2).ParDouble(0))
+                                                            End Sub)
+                               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Voci_di_aiuto_fanno_quel_che_dicono()
+        Dim nf As String = Path.Combine(g_dp.DirLavoro, "assistenza.pe")
+        Dim n As Integer = MessaggiChiusi.Count
+        Try
+            Esegui(New Principale(), Sub(f)
+                                         Dim p As Principale = CType(f, Principale)
+                                         p.m_info_manu.PerformClick()
+                                         p.m_info_tuto.PerformClick()
+                                         p.m_info_cont.PerformClick()
+                                         p.m_info_ifas.PerformClick()
+                                     End Sub)
+            Dim m As String() = MessaggiChiusi.Skip(n).ToArray()
+            Assert.Contains("Impossibile aprire il manuale", m(0))
+            Assert.Contains("Errore nell'apertura del file ""Tut_Palificate.pdf""", m(1))
+            Assert.Contains("Calcolo di palificate.", m(2))
+            Assert.Contains("Versione dimostrativa", m(2))
+            ' The support request saves the project for the user to attach.
+            Assert.Contains(nf, m(3))
+            Assert.Contains("gr2_desc", File.ReadAllText(nf))
+        Finally
+            File.Delete(nf)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Esci_con_modifiche_salva_se_si_risponde_Si_e_chiude()
         Dim nf As String = Path.Combine(m_dir, "esci.pe")
         g_dp.NomeFile = nf
