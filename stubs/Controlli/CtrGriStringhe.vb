@@ -3,6 +3,8 @@
 ' column (text, number, list index, yes/no, colour). A cell edited by the user is read, offered to
 ' ISGriTextChanging (the form may refuse it), stored and announced by ISGriTextChanged; text that is
 ' no number in a number column is refused. Ctrl+V hands the clipboard's table to ISGriPaste.
+' A number column with a quantity (TipoDatoGrandezza) keeps its values in the program's internal unit
+' and shows them, and reads what is typed, in unit TipoDatoIndiceUnita.
 Imports System.Collections.ObjectModel
 Imports System.Globalization
 
@@ -791,18 +793,6 @@ Namespace OmniaIS
             End Select
         End Function
 
-        ''' <summary>A stored value of column c in the unit the column shows (TipoDatoIndiceUnita of TipoDatoGrandezza).</summary>
-        Private Shared Function ValoreInUnita(ByVal c As TabColonna, ByVal v As Double) As Double
-            If c.TipoDatoGrandezza Is Nothing Then Return v
-            Return c.TipoDatoGrandezza.ValoreInUnita(v, c.TipoDatoIndiceUnita)
-        End Function
-
-        ''' <summary>A value typed in the unit column c shows, brought back to the stored unit.</summary>
-        Private Shared Function ValoreBase(ByVal c As TabColonna, ByVal v As Double) As Double
-            If c.TipoDatoGrandezza Is Nothing Then Return v
-            Return c.TipoDatoGrandezza.ValoreBase(v, c.TipoDatoIndiceUnita)
-        End Function
-
         Private Shared Function TestoNumero(ByVal v As Double) As String
             Dim a As Double = Math.Abs(v)
             If a <> 0 AndAlso (a >= 1.0E+15 OrElse a < 0.000001) Then Return v.ToString("0.#####E+0", CultureInfo.CurrentCulture)
@@ -815,9 +805,10 @@ Namespace OmniaIS
             Dim c As TabColonna = m_colonne(j)
             Select Case Categoria(c.TipoDato)
                 Case TabTipoDato.Numero
-                    Return TestoNumero(ValoreInUnita(c, CDbl(v)))
+                    If c.TipoDatoGrandezza IsNot Nothing Then Return TestoNumero(c.TipoDatoGrandezza.ValoreInUnita(CDbl(v), c.TipoDatoIndiceUnita))
+                    Return TestoNumero(CDbl(v))
                 Case TabTipoDato.Intero
-                    Return Math.Round(ValoreInUnita(c, CDbl(v))).ToString(CultureInfo.CurrentCulture)
+                    Return Math.Round(CDbl(v)).ToString(CultureInfo.CurrentCulture)
                 Case TabTipoDato.Booleano
                     Return If(CBool(v), "Sì", "No")
                 Case TabTipoDato.ELENCO
@@ -1066,14 +1057,15 @@ Namespace OmniaIS
                         v = CDbl(grezzo)
                     ElseIf Not CtrNumero.LeggiNumero(testo, v) Then
                         Return False
-                    Else
-                        ' Typed in the column's unit: brought back to the stored unit.
-                        v = ValoreBase(c, v)
                     End If
                     If Categoria(c.TipoDato) = TabTipoDato.Intero Then v = Math.Round(v)
                     If c.Intervallo IsNot Nothing AndAlso Not c.Intervallo.Contiene(v) Then Return False
+                    testo = TestoNumero(v)
+                    ' typed text is in the unit shown
+                    If Categoria(c.TipoDato) = TabTipoDato.Numero AndAlso c.TipoDatoGrandezza IsNot Nothing AndAlso Not TypeOf grezzo Is Double Then
+                        v = c.TipoDatoGrandezza.ValoreBase(v, c.TipoDatoIndiceUnita)
+                    End If
                     nuovo = v
-                    testo = TestoNumero(ValoreInUnita(c, v))
                 Case TabTipoDato.Booleano
                     Dim b As Boolean
                     If TypeOf grezzo Is Boolean Then

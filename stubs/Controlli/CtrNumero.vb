@@ -1,9 +1,8 @@
 ' Stand-in for the maker's library (OmniaIS): CtrNumero, the numeric field with a unit label.
 ' A TextBox holds the text; each change is parsed, offered to ISNumTextChanging (the form may refuse
-' it) and, when accepted, stored in NumValore and announced by ISNumTextChanged. Text that is no
+' it) and, when accepted, stored in NumValore and announced by ISNumTextChanged. NumValore is in the
+' program's internal unit of NumGrandezza; the text shows it, and is typed, in unit NumIndiceUnita. Text that is no
 ' number, or that the form refuses, leaves NumValore unchanged and is put back when the field is left.
-' NumValore is the stored value (the internal unit of NumGrandezza, e.g. cm); the field shows and reads
-' it in the unit NumIndiceUnita of that quantity (e.g. m), the one the program takes from g_dp.UnitaMisura.
 Imports System.Globalization
 
 Namespace OmniaIS
@@ -70,13 +69,16 @@ Namespace OmniaIS
             AddHandler m_txt.Leave, AddressOf Txt_Leave
         End Sub
 
-        ''' <summary>The stored value, in the internal unit of NumGrandezza (shown in unit NumIndiceUnita).</summary>
+        ''' <summary>The value, in the internal unit of NumGrandezza (shown in unit NumIndiceUnita).</summary>
         Public Property NumValore As Double
             Get
                 Return m_valore
             End Get
             Set(ByVal value As Double)
                 m_valore = value
+                ' While the user types, text that already reads as this value is left as typed ("2." stays "2.").
+                Dim u As Double
+                If m_txt.Focused AndAlso Not m_errore AndAlso LeggiNumero(m_txt.Text, u) AndAlso DaUnita(u) = value Then Return
                 MostraValore()
             End Set
         End Property
@@ -93,7 +95,7 @@ Namespace OmniaIS
             End Set
         End Property
 
-        ''' <summary>Index of the unit of NumGrandezza in which the value is shown and typed.</summary>
+        ''' <summary>Index of the unit of NumGrandezza in which NumValore is given.</summary>
         Public Property NumIndiceUnita As Integer
             Get
                 Return m_indUnita
@@ -185,9 +187,21 @@ Namespace OmniaIS
             Return Double.TryParse(t, NumberStyles.Float, CultureInfo.InvariantCulture, v) AndAlso Not Double.IsNaN(v) AndAlso Not Double.IsInfinity(v)
         End Function
 
+        ''' <summary>An internal value in the unit shown (unchanged without a quantity).</summary>
+        Private Function InUnita(ByVal v As Double) As Double
+            If m_grandezza Is Nothing Then Return v
+            Return m_grandezza.ValoreInUnita(v, m_indUnita)
+        End Function
+
+        ''' <summary>A value typed in the unit shown, back in the internal unit.</summary>
+        Private Function DaUnita(ByVal u As Double) As Double
+            If m_grandezza Is Nothing Then Return u
+            Return m_grandezza.ValoreBase(u, m_indUnita)
+        End Function
+
         Private Sub MostraValore()
             m_interno = True
-            m_txt.Text = TestoValore(If(m_grandezza Is Nothing, m_valore, m_grandezza.ValoreInUnita(m_valore, m_indUnita)))
+            m_txt.Text = TestoValore(InUnita(m_valore))
             m_interno = False
             SegnaErrore(False)
         End Sub
@@ -250,8 +264,7 @@ Namespace OmniaIS
                 SegnaErrore(True)
                 Return
             End If
-            ' Typed in the unit shown: brought back to the stored unit.
-            If m_grandezza IsNot Nothing Then v = m_grandezza.ValoreBase(v, m_indUnita)
+            v = DaUnita(v)
             Dim a As New ISNumTextChangingEventArgs(v)
             RaiseEvent ISNumTextChanging(Me, a)
             If Not a.ConsentiModifica Then
