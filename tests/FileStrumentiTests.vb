@@ -22,7 +22,7 @@ Public Class FileStrumentiTests
         Directory.Delete(m_dir, True)
     End Sub
 
-    ''' <summary>A project with a fifth pile on a second stratigraphy and two load cases.</summary>
+    ''' <summary>The default project with a fifth pile on a second stratigraphy and a load case of two sextets.</summary>
     Private Shared Sub PreparaProgetto()
         Assert.Equal(0, g_db.db3_aggiungi_puntomaglia(250.5, -120.25))
         Dim ipm As Integer = g_db.pm2_nro - 1
@@ -78,6 +78,21 @@ Public Class FileStrumentiTests
         ApriSalva.file_salva(f2)
         Dim a As String() = File.ReadAllLines(f1), b As String() = File.ReadAllLines(f2)
         Assert.Equal(a, b)
+    End Sub
+
+    <Fact>
+    Public Sub Apri_un_file_che_non_e_un_progetto_lo_dice_e_resta_senza_nome()
+        Dim nf As String = Path.Combine(m_dir, "altro.pe")
+        File.WriteAllText(nf, "gr2_desc" & vbTab & vbTab & "S" & vbTab & "Non un progetto")
+        Dim n As Integer = MessaggiChiusi.Count
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     ConFileDialog(Sub() p.m_file_apri.PerformClick(), nf)
+                                     Assert.Contains("Senza nome", p.Text)
+                                 End Sub)
+        Assert.Contains(MessaggiChiusi.Skip(n), Function(m) m.Contains("non è un file dati del programma"))
+        Assert.Equal(String.Empty, g_dp.NomeFile)
+        Assert.NotEqual("Non un progetto", g_db.gr2_desc)
     End Sub
 
     <Fact>
