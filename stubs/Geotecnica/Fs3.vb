@@ -49,7 +49,9 @@ Namespace OmniaIS
             L = Math.Sqrt(dx(0) ^ 2 + dx(1) ^ 2 + dx(2) ^ 2)
             If L <= 0 Then L = 0.000001
             Dim ex() As Double = {dx(0) / L, dx(1) / L, dx(2) / L}
-            Dim rf() As Double = If(Math.Abs(ex(2)) > 0.9, {1.0, 0, 0}, {0, 0, 1.0})
+            ' A vertical element has z along global X and y along -Y (the callers read the pile's
+            ' x shear from local z); any other has z horizontal (ex x Z) and y in the vertical plane.
+            Dim rf() As Double = If(Math.Abs(ex(0)) + Math.Abs(ex(1)) < 0.000000001, {0, -1.0, 0}, {0, 0, 1.0})
             ' ez0 = ex x ref normalised, ey0 = ez0 x ex, then the roll about ex.
             Dim ez() As Double = Vett(ex, rf) : Norm(ez)
             Dim ey() As Double = Vett(ez, ex)
@@ -126,14 +128,16 @@ Namespace OmniaIS
 
         Friend Overrides Sub Locale(ByVal k As Double(,), ByVal f As Double())
             Dim lu As Double = L
-            Dim ea As Double = m_e * m_a / lu, gj As Double = m_g * m_jx / lu
+            ' The inertias are the section's: jx and jy about its axes (local z and y), jz the
+            ' torsional one about the element's axis.
+            Dim ea As Double = m_e * m_a / lu, gj As Double = m_g * m_jz / lu
             Dim s = Sub(i As Integer, j As Integer, v As Double)
                         k(i, j) += v : If i <> j Then k(j, i) += v
                     End Sub
             s(0, 0, ea) : s(6, 6, ea) : s(0, 6, -ea)
             s(3, 3, gj) : s(9, 9, gj) : s(3, 9, -gj)
-            ' Bending in the xy plane (v, rotation z) with EJz, in the xz plane (w, rotation y) with EJy.
-            Dim ez As Double = m_e * m_jz, ey As Double = m_e * m_jy
+            ' Bending in the xy plane (v, rotation z) with EJx, in the xz plane (w, rotation y) with EJy.
+            Dim ez As Double = m_e * m_jx, ey As Double = m_e * m_jy
             s(1, 1, 12 * ez / l ^ 3) : s(7, 7, 12 * ez / l ^ 3) : s(1, 7, -12 * ez / l ^ 3)
             s(1, 5, 6 * ez / l ^ 2) : s(1, 11, 6 * ez / l ^ 2) : s(7, 5, -6 * ez / l ^ 2) : s(7, 11, -6 * ez / l ^ 2)
             s(5, 5, 4 * ez / l) : s(11, 11, 4 * ez / l) : s(5, 11, 2 * ez / l)
@@ -229,7 +233,7 @@ Namespace OmniaIS
                 Return m_nodi.Count
             End Get
         End Property
-        ''' <summary>Beam on springs: elastic and shear moduli, area, torsion and bending inertias,
+        ''' <summary>Beam on springs: elastic and shear moduli, area, the section's bending inertias (jx, jy) and torsional one (jz),
         ''' axial and transverse soil springs per unit length, roll angle (degrees).</summary>
         Public Function AggiungiEleTraveWinkler(ByVal e As Double, ByVal g As Double, ByVal a As Double, ByVal jx As Double, ByVal jy As Double, ByVal jz As Double,
                                                 ByVal kx As Double, ByVal ky As Double, ByVal kz As Double, ByVal rollio As Double, ByVal nome As String,
@@ -331,7 +335,7 @@ Namespace OmniaIS
                     If kg(d, d) = 0 Then kg(d, d) = 1
                 Next
             Next
-            Dim u = ProGeo.Risolvi(kg, fg)
+            Dim u = ProGeo.Risolvi(kg, fg, True)
             If u Is Nothing Then Return False
             For Each nd In m_nodi
                 For i = 0 To 5 : nd.U(i) = u(nd.Indice * 6 + i) : Next

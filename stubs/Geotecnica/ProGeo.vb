@@ -436,8 +436,10 @@ Namespace OmniaIS
             End Function
         End Class
 
-        ''' <summary>Gauss elimination with partial pivoting; Nothing when singular.</summary>
-        Friend Shared Function Risolvi(ByVal k As Double(,), ByVal f As Double()) As Double()
+        ''' <summary>Gauss elimination with partial pivoting; Nothing when singular, unless bloccaLiberi:
+        ''' then an unknown left without stiffness (a mechanism, such as the free twist of a pile on
+        ''' springs) is held at zero.</summary>
+        Friend Shared Function Risolvi(ByVal k As Double(,), ByVal f As Double(), Optional ByVal bloccaLiberi As Boolean = False) As Double()
             Dim n As Integer = f.Length
             Dim a(n - 1, n) As Double
             For i = 0 To n - 1
@@ -449,6 +451,11 @@ Namespace OmniaIS
                 For r = c + 1 To n - 1
                     If Math.Abs(a(r, c)) > Math.Abs(a(p, c)) Then p = r
                 Next
+                If bloccaLiberi AndAlso Math.Abs(a(p, c)) <= 0.000000000001 * Math.Abs(k(c, c)) Then
+                    For j = 0 To n : a(c, j) = 0 : Next
+                    a(c, c) = 1
+                    Continue For
+                End If
                 If Math.Abs(a(p, c)) < 1.0E-300 Then Return Nothing
                 If p <> c Then
                     For j = 0 To n : Dim t As Double = a(c, j) : a(c, j) = a(p, j) : a(p, j) = t : Next

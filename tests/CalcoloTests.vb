@@ -1,0 +1,153 @@
+Imports System.Windows.Forms
+Imports ObteRo
+
+''' <summary>The Calcolo jobs: the calculation, the results tree and its diagrams, the reports.</summary>
+<Collection("Programma")>
+Public Class CalcoloTests
+
+    ''' <summary>Piles 1 and 2 of the default project on one stratigraphy of two layers: sand from 0 to
+    ''' -500, clay below; the 800 long piles cross both. Two load cases, SLU and SLE (rara): Nz down and Nx on each head.</summary>
+    Private Shared Sub ProgettoDuePali()
+        g_db.db3_db_reset()
+        g_db.db3_elimina_puntomaglia(3)
+        g_db.db3_elimina_puntomaglia(2)
+        g_db.tt3_aggiungi_terreno(CategoriaTerreno.Coesivo)
+        g_db.db3_taglia_strato(0, 0)
+        g_db.st3_strato_z0(0, 1, -500.0)
+        g_db.db3_assegna_strato(0, 1, 1)
+        g_db.db3_aggiungi_caso(1)
+        g_db.db3_aggiungi_caso(1)
+        g_db.cc2_tipo(1) = TipoCaso.Rara
+        For ipm As Integer = 0 To g_db.pm2_nro - 1
+            For ica As Integer = 0 To 1
+                g_db.cc3_soll_pm_Nz(ica, 0, ipm, -50000.0 + 15000.0 * ica)
+                g_db.cc3_soll_pm_Nx(ica, 0, ipm, 2000.0)
+            Next
+        Next
+    End Sub
+
+    ''' <summary>Clicks an item of the main window that runs the calculation, waits for the execution
+    ''' window to end, closes it and returns the lines it listed.</summary>
+    Private Shared Function Calcola(ByVal voce As ToolStripItem) As List(Of String)
+        Dim righe As New List(Of String)
+        ConDialogo(Of OmniaIS.FrmMsgEsecuzioneBgt)(Sub() voce.PerformClick(),
+            Sub(d)
+                Dim chiudi As Button = d.Controls.OfType(Of Panel)().SelectMany(Function(c) c.Controls.OfType(Of Button)()).First()
+                Dim t0 As DateTime = DateTime.Now
+                While Not chiudi.Enabled AndAlso (DateTime.Now - t0).TotalSeconds < 120
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(20)
+                End While
+                Application.DoEvents()
+                righe.AddRange(d.Controls.OfType(Of ListBox)().First().Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+                chiudi.PerformClick()
+            End Sub)
+        Return righe
+    End Function
+
+    ''' <summary>The texts of a drawing, read through its DXF export.</summary>
+    Private Class TestiDisegnati
+        Implements OmniaIS.ICadDxfDisegno
+        Private ReadOnly m_testi As New List(Of String)
+        Public Property Livello As String = "0" Implements OmniaIS.ICadDxfDisegno.Livello
+        Public Sub Linea(x0 As Double, y0 As Double, x1 As Double, y1 As Double, col As System.Drawing.Color) Implements OmniaIS.ICadDxfDisegno.Linea
+        End Sub
+        Public Sub Cerchio(x As Double, y As Double, r As Double, col As System.Drawing.Color) Implements OmniaIS.ICadDxfDisegno.Cerchio
+        End Sub
+        Public Sub Polilinea(pts() As OmniaIS.G2dPunto, chiusa As Boolean, col As System.Drawing.Color) Implements OmniaIS.ICadDxfDisegno.Polilinea
+        End Sub
+        Public Sub Testo(x As Double, y As Double, h As Double, txt As String, rot As Double, all As OmniaIS.G2d.Allineamento, col As System.Drawing.Color) Implements OmniaIS.ICadDxfDisegno.Testo
+            m_testi.Add(txt)
+        End Sub
+        Public Sub Retino(pts() As OmniaIS.G2dPunto, col As System.Drawing.Color) Implements OmniaIS.ICadDxfDisegno.Retino
+        End Sub
+        Friend Shared Function Di(ByVal cad As OmniaIS.CtrMiniCad) As List(Of String)
+            Dim t As New TestiDisegnati
+            cad.CadDisegno.Esporta(t, New OmniaIS.Cad.OpzEsportaDxf)
+            Return t.m_testi
+        End Function
+    End Class
+
+    Private Shared Function Errori(ByVal righe As List(Of String)) As IEnumerable(Of String)
+        Return righe.Where(Function(r) r.StartsWith("Errore") OrElse r.StartsWith("Avviso"))
+    End Function
+
+    <Fact>
+    Public Sub Calcola_solo_geotecnica_da_portate_che_seguono_i_parametri_dello_strato()
+        ProgettoDuePali()
+        Esegui(New Principale(),
+            Sub(f)
+                Dim p As Principale = CType(f, Principale)
+                Dim righe As List(Of String) = Calcola(p.m_calc_calcolageo)
+                Assert.Empty(Errori(righe))
+                Assert.Equal("*** ANALISI TERMINATA ***", righe.Last())
+                Assert.DoesNotContain("Verifiche strutturali.", righe)
+                Dim qs0 As Double = g_ri.pm3_ver_por_QscParz_(0, 0, 0), qs1 As Double = g_ri.pm3_ver_por_QscParz_(0, 0, 1)
+                Dim qb As Double = g_ri.pm3_ver_por_Qbc_(0, 0)
+                Assert.True(qs0 > 0 AndAlso qs1 > 0 AndAlso qb > 0)
+                For ipm As Integer = 0 To 1
+                    Dim iv As Integer = g_ri.pm3_ver_ind_(0, ipm, TipoVerificaPalo.GeoCapacitaPortante)
+                    Assert.Equal(qs0 + qs1 + qb, g_ri.pm3_ver_rd_(0, 0, ipm, iv), 6)
+                Next
+                Assert.Equal(RisultatoVerificaPalo.Nessuno, g_ri.pm3_ver_ok_(0, 0, 0, TipoVerificaPalo.CaSluMom, RisultatoVerificaPalo.Nessuno))
+
+                ' A stiffer clay carries more on the shaft in its layer and at the base; the sand does not change.
+                g_db.tt2_su(1, 0) *= 2
+                Assert.Empty(Errori(Calcola(p.m_calc_calcolageo)))
+                Assert.Equal(qs0, g_ri.pm3_ver_por_QscParz_(0, 0, 0), 6)
+                Assert.True(g_ri.pm3_ver_por_QscParz_(0, 0, 1) > qs1)
+                Assert.True(g_ri.pm3_ver_por_Qbc_(0, 0) > qb)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Calcola_tutto_dalla_barra_carica_i_pali_e_li_verifica()
+        ProgettoDuePali()
+        Esegui(New Principale(),
+            Sub(f)
+                Dim p As Principale = CType(f, Principale)
+                Dim righe As List(Of String) = Calcola(p.c_tool_calcola)
+                Assert.Empty(Errori(righe))
+                Assert.Contains("Verifiche strutturali lungo il fusto.", righe)
+                ' The head takes the applied load; the shaft sheds it down to the tip, and the
+                ' horizontal force bends the pile below the head.
+                Dim n As Integer = g_ri.tp2_prn(0)
+                Dim nz = Function(k As Integer) g_ri.pm3_soll_val(g_db, 0, k, 0, 0, TipoSollecitazionePalo.NorZ)
+                Assert.InRange(nz(0), -50500.0, -49500.0)
+                Assert.InRange(nz(n - 1), -25000.0, 0.0)
+                Assert.InRange(g_ri.pm3_soll_val(g_db, 0, 0, 0, 0, TipoSollecitazionePalo.TagX), 1500.0, 2000.0)
+                Dim mmax As Double = Enumerable.Range(0, n).Max(Function(k) g_ri.pm3_soll_val(g_db, 0, k, 0, 0, TipoSollecitazionePalo.MomYAss))
+                Assert.True(mmax > 2000.0 * 50)
+                Dim iv As Integer = g_ri.pm3_ver_ind_(0, 0, TipoVerificaPalo.CaSluMom)
+                Assert.Equal(mmax, g_ri.pm3_ver_sd_(0, 0, 0, iv), 2)
+                Assert.Equal(g_ri.pm3_ver_rd_(0, 0, 0, iv) / mmax, g_ri.pm3_ver_fs_(0, 0, 0, iv), 6)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Albero_dei_risultati_disegna_nella_vista_di_dettaglio_ogni_diagramma_che_nomina()
+        ProgettoDuePali()
+        Esegui(New Principale(),
+            Sub(f)
+                Dim p As Principale = CType(f, Principale)
+                Calcola(p.m_calc_calcola)
+                p.c_tab1.SelectedTab = p.c_tab1_cad
+                Dim scelte As New Dictionary(Of Button, String()) From {
+                    {p.c_od_alb_geo, {"Pressioni verticali"}},
+                    {p.c_od_alb_sol, {"Sforzo Normale (asse Z)"}},
+                    {p.c_od_alb_mob, {"Curva di mobilitazione (caso 2 Rara)", "Interazione cedimenti (caso 2 Rara)"}},
+                    {p.c_od_alb_ver, {"C.A.: pressoflessione - Fattore di sicurezza", "C.A.: pressoflessione - Valore agente e resistente"}},
+                    {p.c_od_alb_ver_fs, {"C.A.: pressoflessione - Fattore di sicurezza"}}}
+                Dim titoli As String() = scelte.Values.SelectMany(Function(v) v).Distinct().ToArray()
+                For Each kv In scelte
+                    kv.Key.PerformClick()
+                    Dim testi As List(Of String) = TestiDisegnati.Di(p.c_cad_det)
+                    Assert.Equal(kv.Value, titoli.Where(Function(t) testi.Contains(t)).ToArray())
+                Next
+                ' Unticking a branch of the options tree takes its diagram away.
+                p.c_od_alb_geo.PerformClick()
+                p.c_od_alb.Nodes.Find("c_od_nod_geo", True)(0).Checked = False
+                Assert.DoesNotContain("Pressioni verticali", TestiDisegnati.Di(p.c_cad_det))
+            End Sub)
+    End Sub
+End Class
