@@ -1553,6 +1553,7 @@ Module WinCtr
         Next
     End Sub
 
+    ' The art of these icons is not among the sources: a missing resource gives a blank 16 x 16 image.
     'PALLA VERDE-GRIGIO
     Friend Function RisPallaVerde() As Image
         'risorse e inserimento img
@@ -1567,7 +1568,7 @@ Module WinCtr
         Dim imstream As System.IO.Stream = Asb.GetManifestResourceStream(nomefile)
 
         'ritorna immagine
-        RisPallaVerde = Image.FromStream(imstream, True)
+        RisPallaVerde = If(imstream Is Nothing, New Bitmap(16, 16), Image.FromStream(imstream, True))
 
     End Function
     'PALLA BLU-SCURO
@@ -1580,7 +1581,7 @@ Module WinCtr
         Dim imstream As System.IO.Stream = Asb.GetManifestResourceStream(nomefile)
 
         'ritorna immagine
-        RisPallaBlu = Image.FromStream(imstream, True)
+        RisPallaBlu = If(imstream Is Nothing, New Bitmap(16, 16), Image.FromStream(imstream, True))
 
     End Function
     'PALLA GRIGIA
@@ -1593,7 +1594,7 @@ Module WinCtr
         Dim imstream As System.IO.Stream = Asb.GetManifestResourceStream(nomefile)
 
         'ritorna immagine
-        RisPallaGrigia = Image.FromStream(imstream, True)
+        RisPallaGrigia = If(imstream Is Nothing, New Bitmap(16, 16), Image.FromStream(imstream, True))
 
 
     End Function
@@ -1609,7 +1610,7 @@ Module WinCtr
         Dim imstream As System.IO.Stream = Asb.GetManifestResourceStream(nomefile)
 
         'ritorna immagine
-        RisPaloInfisso16 = Image.FromStream(imstream, True)
+        RisPaloInfisso16 = If(imstream Is Nothing, New Bitmap(16, 16), Image.FromStream(imstream, True))
 
     End Function
     'TIPO DI PALO
@@ -1622,7 +1623,7 @@ Module WinCtr
         Dim imstream As System.IO.Stream = Asb.GetManifestResourceStream(nomefile)
 
         'ritorna immagine
-        RisPaloTrivellato16 = Image.FromStream(imstream, True)
+        RisPaloTrivellato16 = If(imstream Is Nothing, New Bitmap(16, 16), Image.FromStream(imstream, True))
 
     End Function
     'TIPO DI PALO
@@ -1635,7 +1636,7 @@ Module WinCtr
         Dim imstream As System.IO.Stream = Asb.GetManifestResourceStream(nomefile)
 
         'ritorna immagine
-        RisPaloElicaContinua16 = Image.FromStream(imstream, True)
+        RisPaloElicaContinua16 = If(imstream Is Nothing, New Bitmap(16, 16), Image.FromStream(imstream, True))
 
     End Function
     'TIPO DI PALO
@@ -1648,7 +1649,7 @@ Module WinCtr
         Dim imstream As System.IO.Stream = Asb.GetManifestResourceStream(nomefile)
 
         'ritorna immagine
-        RisMicropalo16 = Image.FromStream(imstream, True)
+        RisMicropalo16 = If(imstream Is Nothing, New Bitmap(16, 16), Image.FromStream(imstream, True))
 
     End Function
     'TIPO DI TERRENO
@@ -1663,7 +1664,7 @@ Module WinCtr
         Dim imstream As System.IO.Stream = Asb.GetManifestResourceStream(nomefile)
 
         'ritorna immagine
-        RisTerrenoNonCoesivo16 = Image.FromStream(imstream, True)
+        RisTerrenoNonCoesivo16 = If(imstream Is Nothing, New Bitmap(16, 16), Image.FromStream(imstream, True))
 
     End Function
     'TIPO DI TERRENO
@@ -1676,7 +1677,7 @@ Module WinCtr
         Dim imstream As System.IO.Stream = Asb.GetManifestResourceStream(nomefile)
 
         'ritorna immagine
-        RisTerrenoCoesivo16 = Image.FromStream(imstream, True)
+        RisTerrenoCoesivo16 = If(imstream Is Nothing, New Bitmap(16, 16), Image.FromStream(imstream, True))
 
     End Function
     'TIPO FONDAZIONE
@@ -1689,7 +1690,7 @@ Module WinCtr
         Dim imstream As System.IO.Stream = Asb.GetManifestResourceStream(nomefile)
 
         'ritorna immagine
-        RisRoccia16 = Image.FromStream(imstream, True)
+        RisRoccia16 = If(imstream Is Nothing, New Bitmap(16, 16), Image.FromStream(imstream, True))
 
     End Function
 

@@ -125,6 +125,72 @@ Public Class CalcoloTests
     End Sub
 
     <Fact>
+    Public Sub Crea_relazione_scrive_un_file_con_i_titoli_i_dati_e_i_risultati()
+        ProgettoDuePali()
+        g_db.gr2_desc = "Palificata di prova"
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "obtero_calcolo_" & Guid.NewGuid().ToString("N") & ".rtf")
+        Esegui(New Principale(),
+            Sub(f)
+                Assert.Empty(Errori(Calcola(CType(f, Principale).m_calc_calcola)))
+                ' What Crea relazione runs once the file is chosen.
+                Assert.True(g_dp.SalvaRelazione(file, AddressOf Relazione.rel_crea, False, g_dp.DemoAttiva))
+            End Sub)
+        Dim testo As String = IO.File.ReadAllText(file)
+        IO.File.Delete(file)
+        Assert.StartsWith("{\rtf1", testo)
+        Assert.Contains("Dati del progetto.", testo)
+        Assert.Contains("Palificata di prova", testo)
+        Assert.Contains("Argilla", testo)
+        Assert.Contains("Verifiche strutturali.", testo)
+    End Sub
+
+    <Fact>
+    Public Sub Ricalcola_tutto_e_crea_relazione_calcola_e_poi_chiede_dove_salvare()
+        ProgettoDuePali()
+        g_ri.db3_db_azzera()
+        Dim chiesto As String = Nothing
+        Esegui(New Principale(),
+            Sub(f)
+                Dim p As Principale = CType(f, Principale)
+                ' The save dialog is answered Cancel (Mono shows it in a form of CommonDialog).
+                Dim campo As Reflection.FieldInfo = GetType(CommonDialog).GetField("form", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Dim annulla As New Timer With {.Interval = 100}
+                AddHandler annulla.Tick, Sub()
+                                             Dim d As Form = TryCast(campo.GetValue(p.c_salvafile), Form)
+                                             If d Is Nothing OrElse Not d.Visible Then Return
+                                             chiesto = d.Text
+                                             d.DialogResult = DialogResult.Cancel
+                                         End Sub
+                annulla.Start()
+                Calcola(p.m_file_crearelcal)
+                annulla.Stop()
+            End Sub)
+        Assert.Equal("Salva relazione", chiesto)
+        Assert.True(g_ri.pm3_ver_por_Qbc_(0, 0) > 0)
+    End Sub
+
+    <Fact>
+    Public Sub Relazione_portata_singolo_palo_scrive_la_relazione_del_palo_cliccato()
+        ProgettoDuePali()
+        Dim t0 As DateTime = DateTime.Now
+        Esegui(New Principale(),
+            Sub(f)
+                Dim p As Principale = CType(f, Principale)
+                p.m_calc_porsin.PerformClick()
+                p.c_cmd_coda.DatiKeyDown(p.c_tool_inp_txt, New KeyEventArgs(Keys.Enter), "2")
+                Dim pr As New OmniaIS.G2dPunto(g_db.pm2_xpm(1), g_db.pm2_ypm(1))
+                p.c_cmd_coda.DatiCadMouseClick(p.c_cad, New OmniaIS.CtrMiniCad.ISCadMouseEventArgs(pr, pr, p.c_cad.CadPuntoFormDaReale(pr.x, pr.y), MouseButtons.Left, 1))
+            End Sub)
+        Dim scritte = New IO.DirectoryInfo(IO.Path.GetTempPath()).GetFiles("Relazione_*.htm").Where(Function(x) x.LastWriteTime >= t0.AddSeconds(-1)).ToList()
+        Assert.Single(scritte)
+        Dim testo As String = IO.File.ReadAllText(scritte(0).FullName)
+        scritte(0).Delete()
+        Assert.Contains("Caso 2", testo)
+        Assert.DoesNotContain("Caso 1", testo)
+        Assert.Contains("Capacit", testo)
+    End Sub
+
+    <Fact>
     Public Sub Albero_dei_risultati_disegna_nella_vista_di_dettaglio_ogni_diagramma_che_nomina()
         ProgettoDuePali()
         Esegui(New Principale(),
