@@ -209,7 +209,9 @@ Namespace OmniaIS
                 Dim c As Object = Leggi(m_metodi, "Met" & NomeMembro(m_nomi(i)) & "Coef")
                 m_coef.Enabled = c IsNot Nothing
                 m_coef.Text = If(c Is Nothing, String.Empty, Convert.ToDouble(c).ToString(CultureInfo.CurrentCulture))
-                m_dati.SelectedObject = Leggi(m_metodi, "Met" & NomeMembro(m_nomi(i)) & "Dati")
+                ' The method's data are public fields, which a PropertyGrid does not list by itself.
+                Dim d As Object = Leggi(m_metodi, "Met" & NomeMembro(m_nomi(i)) & "Dati")
+                m_dati.SelectedObject = If(d Is Nothing, Nothing, New VistaCampi(d, AddressOf Cambiato))
             Finally
                 m_interno = was
             End Try
@@ -254,6 +256,8 @@ Namespace OmniaIS
         End Sub
 
         Private Sub Dati_PropertyValueChanged(ByVal s As Object, ByVal e As PropertyValueChangedEventArgs)
+            ' A field written through VistaCampi has already announced itself.
+            If e.ChangedItem IsNot Nothing AndAlso TypeOf e.ChangedItem.PropertyDescriptor Is VistaCampi.Campo Then Return
             Cambiato()
         End Sub
 
@@ -270,8 +274,16 @@ Namespace OmniaIS
                 Dim mi As MethodInfo = GetType(GeoPalo).GetMethod("CalcolaPortate", BindingFlags.Public Or BindingFlags.Static)
                 If mi Is Nothing Then Throw New MissingMethodException("GeoPalo", "CalcolaPortate")
                 Dim args(mi.GetParameters().Length - 1) As Object
-                args(0) = DatiPalo
-                If m_posizione < args.Length Then args(m_posizione) = m_metodi
+                Dim dp As GeoDatiPalo = CType(DatiPalo, GeoDatiPalo)
+                ' A sample pile comes with its soil but not yet its points along the axis.
+                If dp.P.Count = 0 Then dp.Calcola(CType(OpzioniCalcolo, GeoPalo.OpzCalcolo), Err.PattumieraErroriEsteso)
+                args(0) = dp
+                ' The calculation takes a set for each layer: this one in every layer.
+                Dim insiemi As IList = CType(Activator.CreateInstance(GetType(List(Of )).MakeGenericType(m_metodi.GetType())), IList)
+                For k As Integer = 0 To Math.Max(IndiceStrato, If(dp.Sond Is Nothing, 1, dp.Sond.StrNumero) - 1)
+                    insiemi.Add(m_metodi)
+                Next
+                If m_posizione < args.Length Then args(m_posizione) = insiemi
                 If args.Length > 6 Then args(6) = OpzioniCalcolo
                 mi.Invoke(Nothing, args)
                 Dim portate As Object = Leggi(DatiPalo, "Portate")
@@ -291,6 +303,83 @@ Namespace OmniaIS
                 m_risultato.Text = "Risultato non calcolabile: " & x.Message
             End Try
         End Sub
+    End Class
+
+    ''' <summary>Shows the public fields (and properties) of an object in a PropertyGrid, editable;
+    ''' each field written calls cambiato.</summary>
+    Friend NotInheritable Class VistaCampi
+        Inherits ComponentModel.CustomTypeDescriptor
+
+        Private ReadOnly m_oggetto As Object
+        Private ReadOnly m_cambiato As Action
+
+        Friend Sub New(ByVal o As Object, ByVal cambiato As Action)
+            MyBase.New(ComponentModel.TypeDescriptor.GetProvider(o).GetTypeDescriptor(o))
+            m_oggetto = o
+            m_cambiato = cambiato
+        End Sub
+
+        Public Overrides Function GetProperties() As ComponentModel.PropertyDescriptorCollection
+            Return GetProperties(Nothing)
+        End Function
+
+        Public Overrides Function GetProperties(ByVal attributes() As Attribute) As ComponentModel.PropertyDescriptorCollection
+            Dim l As New List(Of ComponentModel.PropertyDescriptor)
+            For Each f As FieldInfo In m_oggetto.GetType().GetFields(BindingFlags.Public Or BindingFlags.Instance)
+                l.Add(New Campo(f, Me))
+            Next
+            For Each p As ComponentModel.PropertyDescriptor In ComponentModel.TypeDescriptor.GetProperties(m_oggetto)
+                l.Add(p)
+            Next
+            Return New ComponentModel.PropertyDescriptorCollection(l.ToArray())
+        End Function
+
+        Public Overrides Function GetPropertyOwner(ByVal pd As ComponentModel.PropertyDescriptor) As Object
+            Return m_oggetto
+        End Function
+
+        Friend NotInheritable Class Campo
+            Inherits ComponentModel.PropertyDescriptor
+            Private ReadOnly m_f As FieldInfo
+            Private ReadOnly m_vista As VistaCampi
+            Friend Sub New(ByVal f As FieldInfo, ByVal vista As VistaCampi)
+                MyBase.New(f.Name, Nothing)
+                m_f = f
+                m_vista = vista
+            End Sub
+            Public Overrides ReadOnly Property ComponentType As Type
+                Get
+                    Return m_f.DeclaringType
+                End Get
+            End Property
+            Public Overrides ReadOnly Property PropertyType As Type
+                Get
+                    Return m_f.FieldType
+                End Get
+            End Property
+            Public Overrides ReadOnly Property IsReadOnly As Boolean
+                Get
+                    Return m_f.IsInitOnly
+                End Get
+            End Property
+            ' The grid passes the object shown or the view itself, as the platform's grid does.
+            Public Overrides Function GetValue(ByVal component As Object) As Object
+                Return m_f.GetValue(m_vista.m_oggetto)
+            End Function
+            Public Overrides Sub SetValue(ByVal component As Object, ByVal value As Object)
+                m_f.SetValue(m_vista.m_oggetto, value)
+                OnValueChanged(m_vista.m_oggetto, EventArgs.Empty)
+                If m_vista.m_cambiato IsNot Nothing Then m_vista.m_cambiato()
+            End Sub
+            Public Overrides Function CanResetValue(ByVal component As Object) As Boolean
+                Return False
+            End Function
+            Public Overrides Sub ResetValue(ByVal component As Object)
+            End Sub
+            Public Overrides Function ShouldSerializeValue(ByVal component As Object) As Boolean
+                Return False
+            End Function
+        End Class
     End Class
 
     Public Class CtrPaloQb

@@ -354,10 +354,12 @@ Namespace OmniaIS
         Friend Fsc(), Fst(), Plc(), Kso_() As Double
         Friend QscP(), QstP(), SDcP(), SDtP(), TrcP(), KsoM() As Double
         Public Qsc, Qst, Qbc, QbSDc, Qtc, Qtt, TrcTrasl, TrcRotaz, Kso, Rat As Double
+        ''' <summary>Displacement that fully mobilises Rat.</summary>
+        Friend RatS As Double
         Friend Sub Azzera(ByVal nst As Integer, ByVal np As Integer)
             ReDim Fsc(np - 1) : ReDim Fst(np - 1) : ReDim Plc(np - 1) : ReDim Kso_(np - 1)
             ReDim QscP(nst - 1) : ReDim QstP(nst - 1) : ReDim SDcP(nst - 1) : ReDim SDtP(nst - 1) : ReDim TrcP(nst - 1) : ReDim KsoM(nst - 1)
-            Qsc = 0 : Qst = 0 : Qbc = 0 : QbSDc = 0 : Qtc = 0 : Qtt = 0 : TrcTrasl = 0 : TrcRotaz = 0 : Kso = 0 : Rat = 0
+            Qsc = 0 : Qst = 0 : Qbc = 0 : QbSDc = 0 : Qtc = 0 : Qtt = 0 : TrcTrasl = 0 : TrcRotaz = 0 : Kso = 0 : Rat = 0 : RatS = 0
         End Sub
         Public ReadOnly Property StNumero As Integer
             Get

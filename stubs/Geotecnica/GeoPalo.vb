@@ -462,8 +462,10 @@ Namespace OmniaIS
                         Return (2 + (nc - 2) * Math.Min(1, zd / zc)) * If(r.Su > 0, r.Su, r.C)
                     End With
                 Case Geo.MCalPaloTr.ATM_broms
-                    ' Broms: 9 su below 1.5 D in clay, 3 Kp sigma'v in sand.
+                    ' Broms: 9 su below 1.5 D in clay, 3 Kp sigma'v in sand; with MetPl = Kp3 the
+                    ' drained value 3 Kp sigma'v in every soil.
                     If r.Roc Then Return r.Qu
+                    If imt.MetBromsDati.MetPl = GeoPaloMetTrBroms.MetodoPl.Kp3 Then Return 3 * Kp(r.Fi) * r.S1v
                     If r.Coe AndAlso r.Su > 0 Then Return If(zd < 1.5, 0, 9 * r.Su)
                     Return 3 * Kp(r.Fi) * r.S1v
                 Case Geo.MCalPaloTr.ATM_brinch_hansen
@@ -697,6 +699,11 @@ Namespace OmniaIS
                 Dim imr = Elem(imra, dp.P(iq).Strato)
                 If imr Is Nothing Then Continue For
                 po.Rat += Sollevamento(imr, dp, dp.P(iq), pars(iq), dp.Palo.QaatDe(k), dp.Palo.QaatDi(k)) / (ganc * csia)
+                ' Displacement that mobilises the uplift: the assigned ratio of the plate diameter, or
+                ' that of the base.
+                Dim sda As Double = If(imr.MetAttivo = Geo.MCalPaloRa.ALL_assegnato AndAlso imr.MetAssegnatoDati.RapportoSDLim > 0,
+                                       imr.MetAssegnatoDati.RapportoSDLim * dp.Palo.QaatDe(k), po.QbSDc * db)
+                po.RatS = Math.Max(po.RatS, sda)
             Next
 
             po.Qtc = po.Qbc + po.Qsc
@@ -741,16 +748,33 @@ Namespace OmniaIS
                 Case Geo.MCalPaloRa.Coesivo
                     Return (Math.Min(9, 1.2 * h / Math.Max(de, 0.0001)) * r.Su + r.Sv) * area
                 Case Geo.MCalPaloRa.ALL_meyerhof_adams
-                    ' Meyerhof and Adams (1968): Qu = pi c D H + s pi/2 g D H^2 Ku tan(fi) + W.
-                    Dim ku As Double = If(imr.MetMeyerhofAdamsDati.MetNu0Coeff > 0, imr.MetMeyerhofAdamsDati.MetNu0Coeff, 0.9)
-                    Dim sf As Double = Math.Min(1 + 0.2 * h / Math.Max(de, 0.0001), 3)
-                    Return Math.PI * r.C * de * h + sf * Math.PI / 2 * g * de * h * h * ku * Math.Tan(r.Fi) + g * area * h
+                    ' Meyerhof and Adams (1968), Ku = 0.9: Qu = pi c D H + s pi/2 g D H^2 Ku tan(fi) + W
+                    ' down to the critical depth Hc = MetNu0Coeff D; deeper, the friction term
+                    ' takes (2 H - Hc) Hc in place of H^2 and s = 1 + 0.2 Hc/D.
+                    Dim hc As Double = If(imr.MetMeyerhofAdamsDati.MetNu0Coeff > 0, Math.Min(h, imr.MetMeyerhofAdamsDati.MetNu0Coeff * de), h)
+                    Dim sf As Double = Math.Min(1 + 0.2 * hc / Math.Max(de, 0.0001), 3)
+                    Return Math.PI * r.C * de * h + sf * Math.PI / 2 * g * de * (2 * h - hc) * hc * 0.9 * Math.Tan(r.Fi) + g * area * h
                 Case Geo.MCalPaloRa.ALL_ghaly_hanna
                     ' Ghaly and Hanna: weight of the truncated cone of soil lifted, with its side at fi/2.
                     With imr.MetGhalyDati
                         Dim fi As Double = r.Fi
                         If .MetFi = GeoPaloMetRaGhaly.MetodoFi.Assegna AndAlso .MetFi0Fi > 0 Then fi = .MetFi0Fi * Math.PI / 180
                         If .MetFi = GeoPaloMetRaGhaly.MetodoFi.Nspt_meyerhof AndAlso r.N > 0 Then fi = (27.1 + 0.3 * r.N - 0.00054 * r.N * r.N) * Math.PI / 180
+                        If .MetFi = GeoPaloMetRaGhaly.MetodoFi.Schmertmann Then
+                            ' Schmertmann: fi = 28 + 0.14 Dr(%), Dr the assigned density class or,
+                            ' with MetDr = NSPT_meyerhof, Dr = 21 sqrt(N / (sigma'v + 0.7)) (kg/cm2).
+                            Dim dr As Double
+                            If .MetDr = GeoPaloMetRaGhaly.MetodoDr.NSPT_meyerhof Then
+                                dr = If(r.N > 0, Math.Min(100, 21 * Math.Sqrt(r.N / (r.S1v + 0.7))), 0)
+                            Else
+                                Select Case .MetDr0Addensamento
+                                    Case Geo.DrAddensamento.addensamento_poco : dr = 25
+                                    Case Geo.DrAddensamento.addensamento_medio : dr = 50
+                                    Case Geo.DrAddensamento.addensamento_molto : dr = 80
+                                End Select
+                            End If
+                            If dr > 0 Then fi = (28 + 0.14 * dr) * Math.PI / 180
+                        End If
                         Dim gg As Double = If(.MetGd = GeoPaloMetRaGhaly.MetodoGd.Nulla AndAlso .MetGd0Gd > 0, .MetGd0Gd, g)
                         Dim r1 As Double = de / 2, r2 As Double = de / 2 + h * Math.Tan(fi / 2)
                         Return gg * Math.PI * h / 3 * (r1 * r1 + r1 * r2 + r2 * r2)
@@ -806,14 +830,15 @@ Namespace OmniaIS
                                                     Return n
                                                 End Function
             Dim nt As Func(Of Double, Double) = Function(w)
-                                                    Dim n As Double = po.Rat * Math.Min(1, w / Math.Max(sdb, 0.000001))
+                                                    Dim n As Double = po.Rat * Math.Min(1, w / Math.Max(If(po.RatS > 0, po.RatS, sdb), 0.000001))
                                                     For ist = 0 To po.StNumero - 1
                                                         Dim sd As Double = Math.Max(po.SDtP(ist) * d, 0.000001)
                                                         n += po.QstP(ist) * Math.Min(1, w / sd)
                                                     Next
                                                     Return n
                                                 End Function
-            Dim ws As New List(Of Double) From {wmax, sdb, sdsMax, 0.5 * Math.Min(sdb, If(sdsMax > 0, sdsMax, sdb)), 0.25 * sdb, 0.75 * sdb}
+            If po.RatS > 0 Then wmax = Math.Max(wmax, 1.5 * po.RatS)
+            Dim ws As New List(Of Double) From {wmax, sdb, sdsMax, po.RatS, 0.5 * Math.Min(sdb, If(sdsMax > 0, sdsMax, sdb)), 0.25 * sdb, 0.75 * sdb}
             ws = ws.Where(Function(w) w > 0).Distinct().OrderByDescending(Function(w) w).Take(8).ToList()
             For Each w In ws
                 c.PuntoAggiungi(-w, -nc(w))
