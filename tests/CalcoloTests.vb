@@ -118,9 +118,14 @@ Public Class CalcoloTests
                 Assert.InRange(g_ri.pm3_soll_val(g_db, 0, 0, 0, 0, TipoSollecitazionePalo.TagX), 1500.0, 2000.0)
                 Dim mmax As Double = Enumerable.Range(0, n).Max(Function(k) g_ri.pm3_soll_val(g_db, 0, k, 0, 0, TipoSollecitazionePalo.MomYAss))
                 Assert.True(mmax > 2000.0 * 50)
+                ' The pile's check is that of its section with the least resistance over moment (the
+                ' resistance follows the axial force, so it need not be the section of largest moment).
                 Dim iv As Integer = g_ri.pm3_ver_ind_(0, 0, TipoVerificaPalo.CaSluMom)
-                Assert.Equal(mmax, g_ri.pm3_ver_sd_(0, 0, 0, iv), 2)
-                Assert.Equal(g_ri.pm3_ver_rd_(0, 0, 0, iv) / mmax, g_ri.pm3_ver_fs_(0, 0, 0, iv), 6)
+                Dim fs = Function(k As Integer) g_ri.dv3_rd_(0, 0, iv, 0, k) / g_ri.pm3_soll_val(g_db, 0, k, 0, 0, TipoSollecitazionePalo.MomYAss)
+                Dim kmin As Integer = Enumerable.Range(0, n).OrderBy(fs).First()
+                Assert.True(g_ri.dv3_rd_(0, 0, iv, 0, kmin) > 0)
+                Assert.Equal(g_ri.pm3_soll_val(g_db, 0, kmin, 0, 0, TipoSollecitazionePalo.MomYAss), g_ri.pm3_ver_sd_(0, 0, 0, iv), 2)
+                Assert.Equal(fs(kmin), g_ri.pm3_ver_fs_(0, 0, 0, iv), 6)
             End Sub)
     End Sub
 
@@ -198,6 +203,8 @@ Public Class CalcoloTests
                 Dim p As Principale = CType(f, Principale)
                 Calcola(p.m_calc_calcola)
                 p.c_tab1.SelectedTab = p.c_tab1_cad
+                ' The detail view shows the pile chosen in the grid.
+                p.c_pma.GriAttivaRiga(0)
                 Dim scelte As New Dictionary(Of Button, String()) From {
                     {p.c_od_alb_geo, {"Pressioni verticali"}},
                     {p.c_od_alb_sol, {"Sforzo Normale (asse Z)"}},
