@@ -19,6 +19,7 @@ Partial Module Disegni
             ' The new layer's index is read as the last position in the layer list.
             ilvp = dis.Livelli.Numero - 1
         End If
+        dis.Livelli.Attiva(ilvp)
         Dim lartes As Double = db.tp3_lunghezza_str_(db.pm2_tpa(ipm), db.pm2_ipa(ipm))
         ' lrif is the chart width across the pile, never less than 1.0, even for a zero-length
         ' pile. For example, lartes=1000 and ParDouble(110)=0.3 give lrif=300 and lmaxtes=650.

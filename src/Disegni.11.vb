@@ -25,6 +25,7 @@ Partial Module Disegni
       dis.Livelli.StatoLeggibile("MobilitazionePalo") = False
       ilay = dis.Livelli.Numero - 1
     End If
+    dis.Livelli.Attiva(ilay)
     '
     ' dati
     ' ----------------------------------------------------------------------------------------------------------------------------
@@ -371,6 +372,7 @@ Partial Module Disegni
       dis.Livelli.StatoLeggibile("InterazioneCedimentoPalo") = False
       ilay = dis.Livelli.Numero - 1
     End If
+    dis.Livelli.Attiva(ilay)
     '
     ' dati
     ' ----------------------------------------------------------------------------------------------------------------------------

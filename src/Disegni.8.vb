@@ -30,8 +30,8 @@ Partial Module Disegni
 
         Dim bp0, bp1 As Integer
 
-        ' The layer is created hidden, not selectable and not snappable. Crea appends it, so its
-        ' index is the last one.
+        ' The charts go on their own layer, made when missing (not readable, not selectable, not
+        ' snappable). Crea appends it, so its index is the last one.
         ilvgeot = dis.Livelli.IndiceDi("GeotecnicaPalo")
         If ilvgeot < 0 Then
             dis.Livelli.Crea("GeotecnicaPalo", False)
@@ -40,6 +40,7 @@ Partial Module Disegni
             dis.Livelli.StatoLeggibile("GeotecnicaPalo") = False
             ilvgeot = dis.Livelli.Numero - 1
         End If
+        dis.Livelli.Attiva(ilvgeot)
 
         ' d is the pile length and sets the length of the depth axis. c is the chart width across
         ' the pile, at least 1.0. scordrif is their mean and scales all text heights. Example:

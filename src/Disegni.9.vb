@@ -63,6 +63,7 @@ Partial Module Disegni
             ' expected at the end of the list.
             ilsoll = dis.Livelli.Numero - 1
         End If
+        dis.Livelli.Attiva(ilsoll)
         '
         'Lunghezza palo
         Dim lpal As Double = db.tp3_lunghezza_str_(db.pm2_tpa(ipm), db.pm2_ipa(ipm))

@@ -49,6 +49,7 @@ Public Class CalcoloTests
     Private Class TestiDisegnati
         Implements OmniaIS.ICadDxfDisegno
         Private ReadOnly m_testi As New List(Of String)
+        Private ReadOnly m_livelli As New List(Of String)
         Public Property Livello As String = "0" Implements OmniaIS.ICadDxfDisegno.Livello
         Public Sub Linea(x0 As Double, y0 As Double, x1 As Double, y1 As Double, col As System.Drawing.Color) Implements OmniaIS.ICadDxfDisegno.Linea
         End Sub
@@ -58,6 +59,7 @@ Public Class CalcoloTests
         End Sub
         Public Sub Testo(x As Double, y As Double, h As Double, txt As String, rot As Double, all As OmniaIS.G2d.Allineamento, col As System.Drawing.Color) Implements OmniaIS.ICadDxfDisegno.Testo
             m_testi.Add(txt)
+            m_livelli.Add(Livello)
         End Sub
         Public Sub Retino(pts() As OmniaIS.G2dPunto, col As System.Drawing.Color) Implements OmniaIS.ICadDxfDisegno.Retino
         End Sub
@@ -65,6 +67,12 @@ Public Class CalcoloTests
             Dim t As New TestiDisegnati
             cad.CadDisegno.Esporta(t, New OmniaIS.Cad.OpzEsportaDxf)
             Return t.m_testi
+        End Function
+        ''' <summary>The layer that holds the text testo.</summary>
+        Friend Shared Function LivelloDi(ByVal cad As OmniaIS.CtrMiniCad, ByVal testo As String) As String
+            Dim t As New TestiDisegnati
+            cad.CadDisegno.Esporta(t, New OmniaIS.Cad.OpzEsportaDxf)
+            Return t.m_livelli(t.m_testi.IndexOf(testo))
         End Function
     End Class
 
@@ -217,6 +225,9 @@ Public Class CalcoloTests
                     Dim testi As List(Of String) = TestiDisegnati.Di(p.c_cad_det)
                     Assert.Equal(kv.Value, titoli.Where(Function(t) testi.Contains(t)).ToArray())
                 Next
+                ' Each diagram goes on its own layer, also after the pile's reinforcement is drawn.
+                p.c_od_alb.Nodes.Find("c_od_nod_arm", True)(0).Checked = True
+                Assert.Equal("VerifichePalo", TestiDisegnati.LivelloDi(p.c_cad_det, "C.A.: pressoflessione - Fattore di sicurezza"))
                 ' Unticking a branch of the options tree takes its diagram away.
                 p.c_od_alb_geo.PerformClick()
                 p.c_od_alb.Nodes.Find("c_od_nod_geo", True)(0).Checked = False
