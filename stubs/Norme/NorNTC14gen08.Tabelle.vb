@@ -9,14 +9,24 @@ Namespace OmniaIS
             Protected ReadOnly m_v As New List(Of Double())
             ''' <summary>Code edition whose values are the defaults (2008 or 2018).</summary>
             Public ReadOnly Anno As Integer
-            Protected Sub New(ByVal anno As Integer)
+            Private ReadOnly m_titolo As String, m_colonne As String(), m_righe As String()
+            Protected Sub New(ByVal anno As Integer, ByVal titolo As String, ByVal colonne As String(), ByVal righe As String())
                 Me.Anno = anno
+                m_titolo = titolo : m_colonne = colonne : m_righe = righe
                 Predefiniti()
             End Sub
-            Public MustOverride ReadOnly Property Titolo As String
-            Public MustOverride Function Colonne() As String()
+            Public ReadOnly Property Titolo As String
+                Get
+                    Return m_titolo
+                End Get
+            End Property
+            Public Function Colonne() As String()
+                Return m_colonne
+            End Function
             ''' <summary>Row labels (fixed tables) or Nothing (tables of pairs).</summary>
-            Public MustOverride Function Righe() As String()
+            Public Function Righe() As String()
+                Return m_righe
+            End Function
             Public ReadOnly Property Variabile As Boolean
                 Get
                     Return Righe() Is Nothing
@@ -68,23 +78,10 @@ Namespace OmniaIS
         ''' <summary>Table 6.2.I: partial factors of the actions (EQU, A1 = STR, A2 = GEO).</summary>
         Public Class TabellaCap6p2pI
             Inherits TabellaNorma
-            Public Sub New()
-                MyBase.New(2008)
+            Public Sub New(Optional ByVal anno As Integer = 2008)
+                MyBase.New(anno, "Tab. 6.2.I - Coefficienti parziali per le azioni", {"EQU", "A1 (STR)", "A2 (GEO)"},
+                           {"γG1 favorevole", "γG1 sfavorevole", "γG2 favorevole", "γG2 sfavorevole", "γQi favorevole", "γQi sfavorevole"})
             End Sub
-            Public Sub New(ByVal anno As Integer)
-                MyBase.New(anno)
-            End Sub
-            Public Overrides ReadOnly Property Titolo As String
-                Get
-                    Return "Tab. 6.2.I - Coefficienti parziali per le azioni"
-                End Get
-            End Property
-            Public Overrides Function Colonne() As String()
-                Return {"EQU", "A1 (STR)", "A2 (GEO)"}
-            End Function
-            Public Overrides Function Righe() As String()
-                Return {"γG1 favorevole", "γG1 sfavorevole", "γG2 favorevole", "γG2 sfavorevole", "γQi favorevole", "γQi sfavorevole"}
-            End Function
             Protected Overrides Sub Predefiniti()
                 Riga(0.9, 1.0, 1.0) : Riga(1.1, 1.3, 1.0)
                 If Anno >= 2018 Then Riga(0.8, 0.8, 0.8) Else Riga(0.0, 0.0, 0.0)
@@ -120,23 +117,10 @@ Namespace OmniaIS
         ''' <summary>Table 6.2.II: partial factors of the soil parameters (M1, M2).</summary>
         Public Class TabellaCap6p2pII
             Inherits TabellaNorma
-            Public Sub New()
-                MyBase.New(2008)
+            Public Sub New(Optional ByVal anno As Integer = 2008)
+                MyBase.New(anno, "Tab. 6.2.II - Coefficienti parziali per i parametri geotecnici del terreno", {"M1", "M2"},
+                           {"γφ' (tan φ'k)", "γc' (c'k)", "γcu (cuk)", "γqu (qu)", "γγ (peso unità di volume)"})
             End Sub
-            Public Sub New(ByVal anno As Integer)
-                MyBase.New(anno)
-            End Sub
-            Public Overrides ReadOnly Property Titolo As String
-                Get
-                    Return "Tab. 6.2.II - Coefficienti parziali per i parametri geotecnici del terreno"
-                End Get
-            End Property
-            Public Overrides Function Colonne() As String()
-                Return {"M1", "M2"}
-            End Function
-            Public Overrides Function Righe() As String()
-                Return {"γφ' (tan φ'k)", "γc' (c'k)", "γcu (cuk)", "γqu (qu)", "γγ (peso unità di volume)"}
-            End Function
             Protected Overrides Sub Predefiniti()
                 Riga(1.0, 1.25) : Riga(1.0, 1.25) : Riga(1.0, 1.4) : Riga(1.0, 1.6) : Riga(1.0, 1.0)
             End Sub
@@ -188,25 +172,12 @@ Namespace OmniaIS
         ''' </summary>
         Public Class TabellaCap6p4pII
             Inherits TabellaNorma
-            Public Sub New()
-                MyBase.New(2008)
+            Public Sub New(Optional ByVal anno As Integer = 2008)
+                MyBase.New(anno, "Tab. 6.4.II - Coefficienti parziali per le resistenze di pali soggetti a carichi assiali", {"R1", "R2", "R3"},
+                           {"γb base - infissi", "γs laterale compr. - infissi", "γt totale - infissi", "γst laterale traz. - infissi",
+                            "γb base - trivellati", "γs laterale compr. - trivellati", "γt totale - trivellati", "γst laterale traz. - trivellati",
+                            "γb base - elica continua", "γs laterale compr. - elica continua", "γt totale - elica continua", "γst laterale traz. - elica continua"})
             End Sub
-            Public Sub New(ByVal anno As Integer)
-                MyBase.New(anno)
-            End Sub
-            Public Overrides ReadOnly Property Titolo As String
-                Get
-                    Return "Tab. 6.4.II - Coefficienti parziali per le resistenze di pali soggetti a carichi assiali"
-                End Get
-            End Property
-            Public Overrides Function Colonne() As String()
-                Return {"R1", "R2", "R3"}
-            End Function
-            Public Overrides Function Righe() As String()
-                Return {"γb base - infissi", "γs laterale compr. - infissi", "γt totale - infissi", "γst laterale traz. - infissi",
-                        "γb base - trivellati", "γs laterale compr. - trivellati", "γt totale - trivellati", "γst laterale traz. - trivellati",
-                        "γb base - elica continua", "γs laterale compr. - elica continua", "γt totale - elica continua", "γst laterale traz. - elica continua"}
-            End Function
             Protected Overrides Sub Predefiniti()
                 ' infissi, trivellati, elica continua: R1, R2, R3 (2018: R3 in every column)
                 Dim t As Double(,) = {{1.0, 1.45, 1.15}, {1.0, 1.45, 1.15}, {1.0, 1.45, 1.15}, {1.0, 1.6, 1.25},
@@ -325,12 +296,9 @@ Namespace OmniaIS
         ''' <summary>A table of (n, factor, factor) rows: number of verticals and two correlation factors.</summary>
         Public MustInherit Class TabellaCoppie
             Inherits TabellaNorma
-            Protected Sub New(ByVal anno As Integer)
-                MyBase.New(anno)
+            Protected Sub New(ByVal anno As Integer, ByVal titolo As String, ByVal colonne As String())
+                MyBase.New(anno, titolo, colonne, Nothing)
             End Sub
-            Public Overrides Function Righe() As String()
-                Return Nothing
-            End Function
             Public Property NumeroCoppie As Integer
                 Get
                     Return NumeroRighe
@@ -352,20 +320,9 @@ Namespace OmniaIS
         ''' <summary>Table 6.4.IV: correlation factors xi3 (mean) and xi4 (minimum) by number of verticals.</summary>
         Public Class TabellaCap6p4pIV
             Inherits TabellaCoppie
-            Public Sub New()
-                MyBase.New(2008)
+            Public Sub New(Optional ByVal anno As Integer = 2008)
+                MyBase.New(anno, "Tab. 6.4.IV - Fattori di correlazione ξ per il numero di verticali indagate", {"n", "ξ3", "ξ4"})
             End Sub
-            Public Sub New(ByVal anno As Integer)
-                MyBase.New(anno)
-            End Sub
-            Public Overrides ReadOnly Property Titolo As String
-                Get
-                    Return "Tab. 6.4.IV - Fattori di correlazione ξ per il numero di verticali indagate"
-                End Get
-            End Property
-            Public Overrides Function Colonne() As String()
-                Return {"n", "ξ3", "ξ4"}
-            End Function
             Protected Overrides Sub Predefiniti()
                 Riga(1, 1.7, 1.7) : Riga(2, 1.65, 1.55) : Riga(3, 1.6, 1.48) : Riga(4, 1.55, 1.42)
                 Riga(5, 1.5, 1.34) : Riga(7, 1.45, 1.28) : Riga(10, 1.4, 1.21)
@@ -391,23 +348,10 @@ Namespace OmniaIS
         ''' <summary>Table 6.4.VI: partial factor of the transverse resistance of piles.</summary>
         Public Class TabellaCap6p4pVI
             Inherits TabellaNorma
-            Public Sub New()
-                MyBase.New(2008)
+            Public Sub New(Optional ByVal anno As Integer = 2008)
+                MyBase.New(anno, "Tab. 6.4.VI - Coefficiente parziale γT per pali soggetti a carichi trasversali", {"R1", "R2", "R3"},
+                           {"γT"})
             End Sub
-            Public Sub New(ByVal anno As Integer)
-                MyBase.New(anno)
-            End Sub
-            Public Overrides ReadOnly Property Titolo As String
-                Get
-                    Return "Tab. 6.4.VI - Coefficiente parziale γT per pali soggetti a carichi trasversali"
-                End Get
-            End Property
-            Public Overrides Function Colonne() As String()
-                Return {"R1", "R2", "R3"}
-            End Function
-            Public Overrides Function Righe() As String()
-                Return {"γT"}
-            End Function
             Protected Overrides Sub Predefiniti()
                 If Anno >= 2018 Then Riga(1.3, 1.3, 1.3) Else Riga(1.0, 1.6, 1.3)
             End Sub
@@ -424,23 +368,10 @@ Namespace OmniaIS
         ''' <summary>Table 6.6.I: partial factors of the resistance of ground anchors (temporary, permanent).</summary>
         Public Class TabellaCap6p6pI
             Inherits TabellaNorma
-            Public Sub New()
-                MyBase.New(2008)
+            Public Sub New(Optional ByVal anno As Integer = 2008)
+                MyBase.New(anno, "Tab. 6.6.I - Coefficienti parziali per la resistenza degli ancoraggi", {"R3"},
+                           {"γRa,t temporanei", "γRa,p permanenti"})
             End Sub
-            Public Sub New(ByVal anno As Integer)
-                MyBase.New(anno)
-            End Sub
-            Public Overrides ReadOnly Property Titolo As String
-                Get
-                    Return "Tab. 6.6.I - Coefficienti parziali per la resistenza degli ancoraggi"
-                End Get
-            End Property
-            Public Overrides Function Colonne() As String()
-                Return {"R3"}
-            End Function
-            Public Overrides Function Righe() As String()
-                Return {"γRa,t temporanei", "γRa,p permanenti"}
-            End Function
             Protected Overrides Sub Predefiniti()
                 Riga(1.1) : Riga(1.2)
             End Sub
@@ -465,20 +396,9 @@ Namespace OmniaIS
         ''' <summary>Table 6.6.III: correlation factors xia3 (mean) and xia4 (minimum) for anchors.</summary>
         Public Class TabellaCap6p6pIII
             Inherits TabellaCoppie
-            Public Sub New()
-                MyBase.New(2008)
+            Public Sub New(Optional ByVal anno As Integer = 2008)
+                MyBase.New(anno, "Tab. 6.6.III - Fattori di correlazione ξa per gli ancoraggi", {"n", "ξa3", "ξa4"})
             End Sub
-            Public Sub New(ByVal anno As Integer)
-                MyBase.New(anno)
-            End Sub
-            Public Overrides ReadOnly Property Titolo As String
-                Get
-                    Return "Tab. 6.6.III - Fattori di correlazione ξa per gli ancoraggi"
-                End Get
-            End Property
-            Public Overrides Function Colonne() As String()
-                Return {"n", "ξa3", "ξa4"}
-            End Function
             Protected Overrides Sub Predefiniti()
                 Riga(1, 1.8, 1.8) : Riga(2, 1.75, 1.7) : Riga(3, 1.7, 1.65) : Riga(4, 1.65, 1.6) : Riga(5, 1.6, 1.55)
             End Sub
