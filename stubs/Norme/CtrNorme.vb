@@ -73,160 +73,103 @@ Namespace OmniaIS
         End Sub
     End Class
 
-    Public Class CtrNorNTC14gen08TabCap6p2pI
+    ''' <summary>Grid editor of a code table of type T, given back as TabDati.</summary>
+    Public Class CtrNorTabella(Of T As NorNTC14gen08.TabellaNorma)
         Inherits CtrNorTabella
-        Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p2pI(2008))
+        Protected Sub New(ByVal tab As T)
+            MyBase.New(tab)
         End Sub
-        Public ReadOnly Property TabDati As NorNTC14gen08.TabellaCap6p2pI
+        Public ReadOnly Property TabDati As T
             Get
-                Return CType(m_tab, NorNTC14gen08.TabellaCap6p2pI)
-            End Get
-        End Property
-    End Class
-    Public Class CtrNorNTC14gen08TabCap6p2pII
-        Inherits CtrNorTabella
-        Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p2pII(2008))
-        End Sub
-        Public ReadOnly Property TabDati As NorNTC14gen08.TabellaCap6p2pII
-            Get
-                Return CType(m_tab, NorNTC14gen08.TabellaCap6p2pII)
-            End Get
-        End Property
-    End Class
-    Public Class CtrNorNTC14gen08TabCap6p4pII
-        Inherits CtrNorTabella
-        Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p4pII(2008))
-        End Sub
-        Public ReadOnly Property TabDati As NorNTC14gen08.TabellaCap6p4pII
-            Get
-                Return CType(m_tab, NorNTC14gen08.TabellaCap6p4pII)
-            End Get
-        End Property
-    End Class
-    Public Class CtrNorNTC14gen08TabCap6p4pIV
-        Inherits CtrNorTabella
-        Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p4pIV(2008))
-        End Sub
-        Public ReadOnly Property TabDati As NorNTC14gen08.TabellaCap6p4pIV
-            Get
-                Return CType(m_tab, NorNTC14gen08.TabellaCap6p4pIV)
-            End Get
-        End Property
-    End Class
-    Public Class CtrNorNTC14gen08TabCap6p4pVI
-        Inherits CtrNorTabella
-        Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p4pVI(2008))
-        End Sub
-        Public ReadOnly Property TabDati As NorNTC14gen08.TabellaCap6p4pVI
-            Get
-                Return CType(m_tab, NorNTC14gen08.TabellaCap6p4pVI)
-            End Get
-        End Property
-    End Class
-    Public Class CtrNorNTC14gen08TabCap6p6pI
-        Inherits CtrNorTabella
-        Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p6pI(2008))
-        End Sub
-        Public ReadOnly Property TabDati As NorNTC14gen08.TabellaCap6p6pI
-            Get
-                Return CType(m_tab, NorNTC14gen08.TabellaCap6p6pI)
-            End Get
-        End Property
-    End Class
-    Public Class CtrNorNTC14gen08TabCap6p6pIII
-        Inherits CtrNorTabella
-        Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p6pIII(2008))
-        End Sub
-        Public ReadOnly Property TabDati As NorNTC14gen08.TabellaCap6p6pIII
-            Get
-                Return CType(m_tab, NorNTC14gen08.TabellaCap6p6pIII)
+                Return CType(m_tab, T)
             End Get
         End Property
     End Class
 
+    Public Class CtrNorNTC14gen08TabCap6p2pI
+        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p2pI)
+        Public Sub New()
+            MyBase.New(New NorNTC14gen08.TabellaCap6p2pI(2008))
+        End Sub
+    End Class
+    Public Class CtrNorNTC14gen08TabCap6p2pII
+        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p2pII)
+        Public Sub New()
+            MyBase.New(New NorNTC14gen08.TabellaCap6p2pII(2008))
+        End Sub
+    End Class
+    Public Class CtrNorNTC14gen08TabCap6p4pII
+        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p4pII)
+        Public Sub New()
+            MyBase.New(New NorNTC14gen08.TabellaCap6p4pII(2008))
+        End Sub
+    End Class
+    Public Class CtrNorNTC14gen08TabCap6p4pIV
+        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p4pIV)
+        Public Sub New()
+            MyBase.New(New NorNTC14gen08.TabellaCap6p4pIV(2008))
+        End Sub
+    End Class
+    Public Class CtrNorNTC14gen08TabCap6p4pVI
+        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p4pVI)
+        Public Sub New()
+            MyBase.New(New NorNTC14gen08.TabellaCap6p4pVI(2008))
+        End Sub
+    End Class
+    Public Class CtrNorNTC14gen08TabCap6p6pI
+        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p6pI)
+        Public Sub New()
+            MyBase.New(New NorNTC14gen08.TabellaCap6p6pI(2008))
+        End Sub
+    End Class
+    Public Class CtrNorNTC14gen08TabCap6p6pIII
+        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p6pIII)
+        Public Sub New()
+            MyBase.New(New NorNTC14gen08.TabellaCap6p6pIII(2008))
+        End Sub
+    End Class
+
     Public Class CtrNorNTC17gen18TabCap6p2pI
-        Inherits CtrNorTabella
+        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p2pI)
         Public Sub New()
             MyBase.New(New NorNTC14gen08.TabellaCap6p2pI(2018))
         End Sub
-        Public ReadOnly Property TabDati As NorNTC17gen18.TabellaCap6p2pI
-            Get
-                Return CType(m_tab, NorNTC14gen08.TabellaCap6p2pI)
-            End Get
-        End Property
     End Class
     Public Class CtrNorNTC17gen18TabCap6p2pII
-        Inherits CtrNorTabella
+        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p2pII)
         Public Sub New()
             MyBase.New(New NorNTC14gen08.TabellaCap6p2pII(2018))
         End Sub
-        Public ReadOnly Property TabDati As NorNTC17gen18.TabellaCap6p2pII
-            Get
-                Return CType(m_tab, NorNTC14gen08.TabellaCap6p2pII)
-            End Get
-        End Property
     End Class
     Public Class CtrNorNTC17gen18TabCap6p4pII
-        Inherits CtrNorTabella
+        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p4pII)
         Public Sub New()
             MyBase.New(New NorNTC14gen08.TabellaCap6p4pII(2018))
         End Sub
-        Public ReadOnly Property TabDati As NorNTC17gen18.TabellaCap6p4pII
-            Get
-                Return CType(m_tab, NorNTC14gen08.TabellaCap6p4pII)
-            End Get
-        End Property
     End Class
     Public Class CtrNorNTC17gen18TabCap6p4pIV
-        Inherits CtrNorTabella
+        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p4pIV)
         Public Sub New()
             MyBase.New(New NorNTC14gen08.TabellaCap6p4pIV(2018))
         End Sub
-        Public ReadOnly Property TabDati As NorNTC17gen18.TabellaCap6p4pIV
-            Get
-                Return CType(m_tab, NorNTC14gen08.TabellaCap6p4pIV)
-            End Get
-        End Property
     End Class
     Public Class CtrNorNTC17gen18TabCap6p4pVI
-        Inherits CtrNorTabella
+        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p4pVI)
         Public Sub New()
             MyBase.New(New NorNTC14gen08.TabellaCap6p4pVI(2018))
         End Sub
-        Public ReadOnly Property TabDati As NorNTC17gen18.TabellaCap6p4pVI
-            Get
-                Return CType(m_tab, NorNTC14gen08.TabellaCap6p4pVI)
-            End Get
-        End Property
     End Class
     Public Class CtrNorNTC17gen18TabCap6p6pI
-        Inherits CtrNorTabella
+        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p6pI)
         Public Sub New()
             MyBase.New(New NorNTC14gen08.TabellaCap6p6pI(2018))
         End Sub
-        Public ReadOnly Property TabDati As NorNTC17gen18.TabellaCap6p6pI
-            Get
-                Return CType(m_tab, NorNTC14gen08.TabellaCap6p6pI)
-            End Get
-        End Property
     End Class
     Public Class CtrNorNTC17gen18TabCap6p6pIII
-        Inherits CtrNorTabella
+        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p6pIII)
         Public Sub New()
             MyBase.New(New NorNTC14gen08.TabellaCap6p6pIII(2018))
         End Sub
-        Public ReadOnly Property TabDati As NorNTC17gen18.TabellaCap6p6pIII
-            Get
-                Return CType(m_tab, NorNTC14gen08.TabellaCap6p6pIII)
-            End Get
-        End Property
     End Class
 
     ''' <summary>Editor of a material record: class, name and numeric fields in display units.</summary>
@@ -342,47 +285,15 @@ Namespace OmniaIS
             Aggiorna()
         End Sub
     End Class
+    ' NTC 2018 records are the NTC 2008 types (NorNTC17gen18 inherits them): same editors.
     Public Class CtrNorNTC17gen18MatCls
-        Inherits CtrNorMateriale
-        Public Sub New()
-            MyBase.New(New NorNTC17gen18.DatiCls)
-        End Sub
-        Public ReadOnly Property ClsDati As NorNTC17gen18.DatiCls
-            Get
-                Return CType(m_dati, NorNTC17gen18.DatiCls)
-            End Get
-        End Property
-        Public Sub ClsAggiorna()
-            Aggiorna()
-        End Sub
+        Inherits CtrNorNTC14gen08MatCls
     End Class
     Public Class CtrNorNTC17gen18MatBar
-        Inherits CtrNorMateriale
-        Public Sub New()
-            MyBase.New(New NorNTC17gen18.DatiBar)
-        End Sub
-        Public ReadOnly Property BarDati As NorNTC17gen18.DatiBar
-            Get
-                Return CType(m_dati, NorNTC17gen18.DatiBar)
-            End Get
-        End Property
-        Public Sub BarAggiorna()
-            Aggiorna()
-        End Sub
+        Inherits CtrNorNTC14gen08MatBar
     End Class
     Public Class CtrNorNTC17gen18MatAcc
-        Inherits CtrNorMateriale
-        Public Sub New()
-            MyBase.New(New NorNTC17gen18.DatiAcc)
-        End Sub
-        Public ReadOnly Property AccDati As NorNTC17gen18.DatiAcc
-            Get
-                Return CType(m_dati, NorNTC17gen18.DatiAcc)
-            End Get
-        End Property
-        Public Sub AccAggiorna()
-            Aggiorna()
-        End Sub
+        Inherits CtrNorNTC14gen08MatAcc
     End Class
 
 End Namespace
