@@ -11,9 +11,19 @@ Namespace OmniaIS
             Public MustOverride Function NomiClassi() As String()
             Public MustOverride Property IndiceClasse As Integer
             ''' <summary>Label, unit and scale (stored value / shown value) of each numeric field.</summary>
-            Public MustOverride Function Campi() As String()
-            Public MustOverride Function Unita() As String()
-            Public MustOverride Function Scala() As Double()
+            Private ReadOnly m_campi As String(), m_unita As String(), m_scala As Double()
+            Protected Sub New(ByVal campi As String(), ByVal unita As String(), ByVal scala As Double())
+                m_campi = campi : m_unita = unita : m_scala = scala
+            End Sub
+            Public Function Campi() As String()
+                Return m_campi
+            End Function
+            Public Function Unita() As String()
+                Return m_unita
+            End Function
+            Public Function Scala() As Double()
+                Return m_scala
+            End Function
             Public MustOverride Property Campo(ByVal i As Integer) As Double
             ''' <summary>Fields set by the class (read-only when a class is chosen).</summary>
             Public MustOverride Function CampoDaClasse(ByVal i As Integer) As Boolean
@@ -22,6 +32,11 @@ Namespace OmniaIS
         ''' <summary>Concrete: Fck [daN/cm2], strains in percent, partial factor, long-term coefficient, unit weight [daN/cm3].</summary>
         Public Class DatiCls
             Inherits DatiMateriale
+            Public Sub New()
+                MyBase.New({"fck", "εc2", "εcu", "ν", "γc", "αcc", "Peso vol."},
+                           {"MPa", "%", "%", "", "", "", "kN/m³"},
+                           {10, 1, 1, 1, 1, 1, 0.0001})
+            End Sub
             Private m_classe As ClasseCLS = ClasseCLS.C25_30
             Public Fck As Double = 250, Epsc2 As Double = 0.2, Epscu As Double = 0.35, Nu As Double = 0.2
             Public Gammac As Double = 1.5, Alfacc As Double = 0.85, PesoVol As Double = 0.0025
@@ -48,15 +63,6 @@ Namespace OmniaIS
                     Classe = CType(value, ClasseCLS)
                 End Set
             End Property
-            Public Overrides Function Campi() As String()
-                Return {"fck", "εc2", "εcu", "ν", "γc", "αcc", "Peso vol."}
-            End Function
-            Public Overrides Function Unita() As String()
-                Return {"MPa", "%", "%", "", "", "", "kN/m³"}
-            End Function
-            Public Overrides Function Scala() As Double()
-                Return {10, 1, 1, 1, 1, 1, 0.0001}
-            End Function
             Public Overrides Property Campo(ByVal i As Integer) As Double
                 Get
                     Select Case i
@@ -89,6 +95,11 @@ Namespace OmniaIS
         ''' <summary>Reinforcing bars: Fyk and Es [daN/cm2], Epsuk as a fraction, (ft/fy)k, partial factor, unit weight [daN/cm3].</summary>
         Public Class DatiBar
             Inherits DatiMateriale
+            Public Sub New()
+                MyBase.New({"fyk", "εuk", "(ft/fy)k", "Es", "γs", "Peso vol."},
+                           {"MPa", "", "", "MPa", "", "kN/m³"},
+                           {10, 1, 1, 10, 1, 0.0001})
+            End Sub
             Private m_classe As ClasseBar = ClasseBar.ACQ
             Public TipoLeggeCostitutiva As TipoLeggeCostitutivaBar = TipoLeggeCostitutivaBar.ElasticoPerfettamentePlastico
             Public Fyk As Double = 4500, Epsuk As Double = 0.075, FtFyk As Double = 1.15, Es As Double = 2000000
@@ -115,15 +126,6 @@ Namespace OmniaIS
                     Classe = CType(value, ClasseBar)
                 End Set
             End Property
-            Public Overrides Function Campi() As String()
-                Return {"fyk", "εuk", "(ft/fy)k", "Es", "γs", "Peso vol."}
-            End Function
-            Public Overrides Function Unita() As String()
-                Return {"MPa", "", "", "MPa", "", "kN/m³"}
-            End Function
-            Public Overrides Function Scala() As Double()
-                Return {10, 1, 1, 10, 1, 0.0001}
-            End Function
             Public Overrides Property Campo(ByVal i As Integer) As Double
                 Get
                     Select Case i
@@ -154,6 +156,11 @@ Namespace OmniaIS
         ''' <summary>Structural steel: Fyk and Ftk per thickness band, E [daN/cm2], partial factors gM0..gM3, unit weight [daN/cm3].</summary>
         Public Class DatiAcc
             Inherits DatiMateriale
+            Public Sub New()
+                MyBase.New({"fyk (t≤40mm)", "fyk (40<t≤80mm)", "ftk (t≤40mm)", "ftk (40<t≤80mm)", "E", "ν", "γM0", "γM1", "γM2", "γM3", "Peso vol."},
+                           {"MPa", "MPa", "MPa", "MPa", "MPa", "", "", "", "", "", "kN/m³"},
+                           {10, 10, 10, 10, 10, 1, 1, 1, 1, 1, 0.0001})
+            End Sub
             Private m_classe As ClasseAcc = ClasseAcc.S355
             Public NomeNorma As String = "UNI EN 10025-2"
             Private ReadOnly m_fyk As Double() = {3550, 3350}
@@ -204,15 +211,6 @@ Namespace OmniaIS
                     Classe = CType(value, ClasseAcc)
                 End Set
             End Property
-            Public Overrides Function Campi() As String()
-                Return {"fyk (t≤40mm)", "fyk (40<t≤80mm)", "ftk (t≤40mm)", "ftk (40<t≤80mm)", "E", "ν", "γM0", "γM1", "γM2", "γM3", "Peso vol."}
-            End Function
-            Public Overrides Function Unita() As String()
-                Return {"MPa", "MPa", "MPa", "MPa", "MPa", "", "", "", "", "", "kN/m³"}
-            End Function
-            Public Overrides Function Scala() As Double()
-                Return {10, 10, 10, 10, 10, 1, 1, 1, 1, 1, 0.0001}
-            End Function
             Public Overrides Property Campo(ByVal i As Integer) As Double
                 Get
                     Select Case i
