@@ -193,19 +193,19 @@ Namespace OmniaIS
         Public Property Valore(ByVal tipo As PrmTipo, ByVal indice As Integer) As Object
             Get
                 Dim v As Object = Nothing
-                If Not m_val(tipo).TryGetValue(indice, v) Then
-                    Throw New ArgumentOutOfRangeException(NameOf(indice), String.Format("Parametro {0} {1} non definito in ""{2}"".", tipo, indice, Titolo))
-                End If
+                If Not m_val(tipo).TryGetValue(indice, v) Then Throw NonDefinito(tipo, indice)
                 Return v
             End Get
             Set(ByVal value As Object)
                 Dim p As PrmParametro = Descrittore(tipo, indice)
-                If p Is Nothing Then
-                    Throw New ArgumentOutOfRangeException(NameOf(indice), String.Format("Parametro {0} {1} non definito in ""{2}"".", tipo, indice, Titolo))
-                End If
+                If p Is Nothing Then Throw NonDefinito(tipo, indice)
                 m_val(tipo)(indice) = p.Converti(value)
             End Set
         End Property
+
+        Private Function NonDefinito(ByVal tipo As PrmTipo, ByVal indice As Integer) As Exception
+            Return New ArgumentOutOfRangeException(NameOf(indice), String.Format("Parametro {0} {1} non definito in ""{2}"".", tipo, indice, Titolo))
+        End Function
 
         Public Property ParBoolean(ByVal indice As Integer) As Boolean
             Get
