@@ -8,11 +8,12 @@ Namespace OmniaIS
         Private m_trappola As Boolean
         Private m_testo As Boolean
         Private m_testoOk As Boolean
+        Private ReadOnly m_richiesti As Integer
         Protected m_punti As New List(Of G2dPunto)
 
-        Protected Sub New(ByVal c As CtrMiniCad, ByVal ripeti As Boolean, ByVal trappola As Boolean, ByVal testo As Boolean)
+        Protected Sub New(ByVal c As CtrMiniCad, ByVal ripeti As Boolean, ByVal trappola As Boolean, ByVal testo As Boolean, ByVal richiesti As Integer)
             MyBase.New(ripeti)
-            m_cad = c : m_trappola = trappola : m_testo = testo
+            m_cad = c : m_trappola = trappola : m_testo = testo : m_richiesti = richiesti
         End Sub
 
         Protected ReadOnly Property Minicad As CtrMiniCad
@@ -22,7 +23,11 @@ Namespace OmniaIS
         End Property
 
         ' Points still needed before the command can run.
-        Protected MustOverride ReadOnly Property PuntiRichiesti As Integer
+        Protected ReadOnly Property PuntiRichiesti As Integer
+            Get
+                Return m_richiesti
+            End Get
+        End Property
         ' Rubber band shown from the last point while more points are needed.
         Friend Overridable ReadOnly Property Elastico As CtrMiniCad.TipoElastico
             Get
@@ -133,13 +138,8 @@ Namespace OmniaIS
     Partial Public MustInherit Class AppComandoPuntoMinicad
         Inherits AppComandoMinicad
         Public Sub New(ByVal c As CtrMiniCad, ByVal ripeti As Boolean, ByVal trappola As Boolean)
-            MyBase.New(c, ripeti, trappola, False)
+            MyBase.New(c, ripeti, trappola, False, 1)
         End Sub
-        Protected Overrides ReadOnly Property PuntiRichiesti As Integer
-            Get
-                Return 1
-            End Get
-        End Property
     End Class
 
     Partial Public MustInherit Class AppComandoSegmentoMinicad
@@ -147,14 +147,9 @@ Namespace OmniaIS
         ' continua: on repetition the next segment starts where the last one ended.
         Private m_continua As Boolean
         Public Sub New(ByVal c As CtrMiniCad, ByVal ripeti As Boolean, ByVal trappola As Boolean, ByVal continua As Boolean)
-            MyBase.New(c, ripeti, trappola, False)
+            MyBase.New(c, ripeti, trappola, False, 2)
             m_continua = continua
         End Sub
-        Protected Overrides ReadOnly Property PuntiRichiesti As Integer
-            Get
-                Return 2
-            End Get
-        End Property
         Protected Overrides Sub RicominciaPunti()
             Dim ultimo As G2dPunto = PuntoRealeFin
             Dim primo As Boolean = m_punti.Count = 0
@@ -169,13 +164,8 @@ Namespace OmniaIS
     Partial Public MustInherit Class AppComandoFinestraMinicad
         Inherits AppComandoMinicad
         Public Sub New(ByVal c As CtrMiniCad, ByVal ripeti As Boolean, ByVal trappola As Boolean)
-            MyBase.New(c, ripeti, trappola, False)
+            MyBase.New(c, ripeti, trappola, False, 2)
         End Sub
-        Protected Overrides ReadOnly Property PuntiRichiesti As Integer
-            Get
-                Return 2
-            End Get
-        End Property
         Friend Overrides ReadOnly Property Elastico As CtrMiniCad.TipoElastico
             Get
                 Return CtrMiniCad.TipoElastico.Finestra
@@ -188,14 +178,9 @@ Namespace OmniaIS
         Inherits AppComandoMinicad
         Private m_ripetiSegmento As Boolean
         Public Sub New(ByVal c As CtrMiniCad, ByVal ripeti As Boolean, ByVal trappolaFinestra As Boolean, ByVal trappola As Boolean, ByVal ripetiSegmento As Boolean)
-            MyBase.New(c, ripeti OrElse ripetiSegmento, trappola OrElse trappolaFinestra, False)
+            MyBase.New(c, ripeti OrElse ripetiSegmento, trappola OrElse trappolaFinestra, False, 4)
             m_ripetiSegmento = ripetiSegmento
         End Sub
-        Protected Overrides ReadOnly Property PuntiRichiesti As Integer
-            Get
-                Return 4
-            End Get
-        End Property
         Friend Overrides ReadOnly Property Elastico As CtrMiniCad.TipoElastico
             Get
                 Return If(m_punti.Count < 2, CtrMiniCad.TipoElastico.Finestra, CtrMiniCad.TipoElastico.Segmento)
@@ -213,25 +198,15 @@ Namespace OmniaIS
     Partial Public MustInherit Class AppComandoTestoPuntoMinicad
         Inherits AppComandoMinicad
         Public Sub New(ByVal c As CtrMiniCad, ByVal ripeti As Boolean, ByVal trappola As Boolean)
-            MyBase.New(c, ripeti, trappola, True)
+            MyBase.New(c, ripeti, trappola, True, 1)
         End Sub
-        Protected Overrides ReadOnly Property PuntiRichiesti As Integer
-            Get
-                Return 1
-            End Get
-        End Property
     End Class
 
     Partial Public MustInherit Class AppComandoTestoSegmentoMinicad
         Inherits AppComandoMinicad
         Public Sub New(ByVal c As CtrMiniCad, ByVal ripeti As Boolean, ByVal trappola As Boolean, ByVal continua As Boolean)
-            MyBase.New(c, ripeti, trappola, True)
+            MyBase.New(c, ripeti, trappola, True, 2)
         End Sub
-        Protected Overrides ReadOnly Property PuntiRichiesti As Integer
-            Get
-                Return 2
-            End Get
-        End Property
     End Class
 
     ' Standard view and edit commands of the CAD control.
