@@ -75,24 +75,23 @@ Namespace OmniaIS
         End Function
     End Class
 
-    ''' <summary>An open 2D polyline.</summary>
-    Public Class G2dPolilinea
-        Implements IG2dLinea
-        Private m_v As New List(Of G2dPunto)
+    ''' <summary>The vertex list of a 2D or 3D polyline or polygon (vertex type T).</summary>
+    Public MustInherit Class GVertici(Of T As Structure)
+        Protected m_v As New List(Of T)
 
-        Public Sub New()
+        Protected Sub New()
         End Sub
-        ''' <summary>A polyline of n vertices, all at the origin until set.</summary>
-        Public Sub New(ByVal n As Integer)
+        ''' <summary>n vertices, all at the origin until set.</summary>
+        Protected Sub New(ByVal n As Integer)
             For i As Integer = 1 To n
-                m_v.Add(G2dPunto.Zero)
+                m_v.Add(New T)
             Next
         End Sub
-        Public Property Vertice(ByVal i As Integer) As G2dPunto
+        Public Property Vertice(ByVal i As Integer) As T
             Get
                 Return m_v(i)
             End Get
-            Set(ByVal value As G2dPunto)
+            Set(ByVal value As T)
                 m_v(i) = value
             End Set
         End Property
@@ -101,15 +100,28 @@ Namespace OmniaIS
                 Return m_v.Count
             End Get
         End Property
-        Public Sub Aggiungi(ByVal p As G2dPunto)
+        Public Sub Aggiungi(ByVal p As T)
             m_v.Add(p)
-        End Sub
-        Public Sub Aggiungi(ByVal x As Double, ByVal y As Double)
-            m_v.Add(New G2dPunto(x, y))
         End Sub
         ''' <summary>Removes the last vertex.</summary>
         Public Sub Rimuovi()
             If m_v.Count > 0 Then m_v.RemoveAt(m_v.Count - 1)
+        End Sub
+    End Class
+
+    ''' <summary>An open 2D polyline.</summary>
+    Public Class G2dPolilinea
+        Inherits GVertici(Of G2dPunto)
+        Implements IG2dLinea
+
+        Public Sub New()
+        End Sub
+        ''' <summary>A polyline of n vertices, all at the origin until set.</summary>
+        Public Sub New(ByVal n As Integer)
+            MyBase.New(n)
+        End Sub
+        Public Overloads Sub Aggiungi(ByVal x As Double, ByVal y As Double)
+            m_v.Add(New G2dPunto(x, y))
         End Sub
     End Class
 End Namespace

@@ -2,40 +2,18 @@
 ' offset, rotation, simplicity test, orientation, convex hull, chaining of segments into outlines).
 Namespace OmniaIS
     Public Class G2dPoligono
+        Inherits GVertici(Of G2dPunto)
         Private Const EPS As Double = 0.000000001
-        Private m_v As New List(Of G2dPunto)
 
         Public Sub New()
         End Sub
         ''' <summary>A polygon of n vertices, all at the origin until set.</summary>
         Public Sub New(ByVal n As Integer)
-            For i As Integer = 1 To n
-                m_v.Add(G2dPunto.Zero)
-            Next
+            MyBase.New(n)
         End Sub
 
-        Public Property Vertice(ByVal i As Integer) As G2dPunto
-            Get
-                Return m_v(i)
-            End Get
-            Set(ByVal value As G2dPunto)
-                m_v(i) = value
-            End Set
-        End Property
-        Public ReadOnly Property NumVertici As Integer
-            Get
-                Return m_v.Count
-            End Get
-        End Property
-        Public Sub Aggiungi(ByVal p As G2dPunto)
-            m_v.Add(p)
-        End Sub
-        Public Sub Aggiungi(ByVal x As Double, ByVal y As Double)
+        Public Overloads Sub Aggiungi(ByVal x As Double, ByVal y As Double)
             m_v.Add(New G2dPunto(x, y))
-        End Sub
-        ''' <summary>Removes the last vertex.</summary>
-        Public Sub Rimuovi()
-            If m_v.Count > 0 Then m_v.RemoveAt(m_v.Count - 1)
         End Sub
         Public Function Clone() As G2dPoligono
             Dim p As New G2dPoligono

@@ -49,37 +49,15 @@ Namespace OmniaIS
     End Structure
 
     Public Class G3dPolilinea
-        Private m_v As New List(Of G3dPunto)
+        Inherits GVertici(Of G3dPunto)
         Public Sub New()
         End Sub
         ''' <summary>A polyline of n vertices, all at the origin until set.</summary>
         Public Sub New(ByVal n As Integer)
-            For i As Integer = 1 To n
-                m_v.Add(G3dPunto.Zero)
-            Next
+            MyBase.New(n)
         End Sub
-        Public Property Vertice(ByVal i As Integer) As G3dPunto
-            Get
-                Return m_v(i)
-            End Get
-            Set(ByVal value As G3dPunto)
-                m_v(i) = value
-            End Set
-        End Property
-        Public ReadOnly Property NumVertici As Integer
-            Get
-                Return m_v.Count
-            End Get
-        End Property
-        Public Sub Aggiungi(ByVal p As G3dPunto)
-            m_v.Add(p)
-        End Sub
-        Public Sub Aggiungi(ByVal x As Double, ByVal y As Double, ByVal z As Double)
+        Public Overloads Sub Aggiungi(ByVal x As Double, ByVal y As Double, ByVal z As Double)
             m_v.Add(New G3dPunto(x, y, z))
-        End Sub
-        ''' <summary>Removes the last vertex.</summary>
-        Public Sub Rimuovi()
-            If m_v.Count > 0 Then m_v.RemoveAt(m_v.Count - 1)
         End Sub
     End Class
 
