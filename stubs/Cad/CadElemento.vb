@@ -147,19 +147,24 @@ Namespace OmniaIS
     End Class
 
     ' ------------------------------------------------------------------ plain shapes of a drawing
-    ' Lines through points: segment, polyline (open) or polygon (closed, may be hatched).
-    Friend Class CadEleLinee
+    ' The name the drawing gave the shape.
+    Friend MustInherit Class CadEleNominato
         Inherits CadElemento
-        Friend Pt As List(Of G2dPunto)
-        Friend Chiusa As Boolean
         Friend NomeEle As String
-        Friend Istr As Integer
-        Friend Isre As Integer = -1
         Public Overrides ReadOnly Property Nome As String
             Get
                 Return NomeEle
             End Get
         End Property
+    End Class
+
+    ' Lines through points: segment, polyline (open) or polygon (closed, may be hatched).
+    Friend Class CadEleLinee
+        Inherits CadEleNominato
+        Friend Pt As List(Of G2dPunto)
+        Friend Chiusa As Boolean
+        Friend Istr As Integer
+        Friend Isre As Integer = -1
         Public Overrides Function Limiti() As G2dRett
             Dim r As G2dRett = G2dRett.Nullo
             For Each p As G2dPunto In Pt
@@ -236,17 +241,11 @@ Namespace OmniaIS
     End Class
 
     Friend Class CadEleCerchio
-        Inherits CadElemento
+        Inherits CadEleNominato
         Friend Centro As G2dPunto
         Friend Raggio As Double
-        Friend NomeEle As String
         Friend Istr As Integer
         Friend Isre As Integer = -1
-        Public Overrides ReadOnly Property Nome As String
-            Get
-                Return NomeEle
-            End Get
-        End Property
         Public Overrides Function Limiti() As G2dRett
             Return New G2dRett(Centro.x - Raggio, Centro.y - Raggio, Centro.x + Raggio, Centro.y + Raggio)
         End Function
@@ -282,22 +281,16 @@ Namespace OmniaIS
 
     ' A text, or a text box when Lb/Ha are set.
     Friend Class CadEleTesto
-        Inherits CadElemento
+        Inherits CadEleNominato
         Friend P As G2dPunto
         Friend Txt As String
         Friend Rot As Double
         Friend All As G2d.Allineamento
-        Friend NomeEle As String
         Friend Iste As Integer
         Friend Casella As Boolean
         Friend Lb, Ha As Double
         Friend Adatt As Cad.MCAdattamento
         Friend Marg As G2d.MarginiRett
-        Public Overrides ReadOnly Property Nome As String
-            Get
-                Return NomeEle
-            End Get
-        End Property
         Public Overrides Function Limiti(ByVal dis As WGdiDisegnatore, ByVal tr_rf As G2dTrasf, ByVal ist As CadInsStili) As G2dRett
             If Casella Then
                 Dim a As G2dPunto = P, b As New G2dPunto(P.x + Lb, P.y + Ha)
@@ -337,18 +330,12 @@ Namespace OmniaIS
     End Class
 
     Friend Class CadEleQuota
-        Inherits CadElemento
+        Inherits CadEleNominato
         Friend P0, P1, Pq As G2dPunto
         Friend Tipo As Cad.TipoQuota
         Friend Txt As String
         Friend All As G2d.Allineamento
-        Friend NomeEle As String
         Friend Istq As Integer
-        Public Overrides ReadOnly Property Nome As String
-            Get
-                Return NomeEle
-            End Get
-        End Property
         Public Overrides Function Limiti(ByVal dis As WGdiDisegnatore, ByVal tr_rf As G2dTrasf, ByVal ist As CadInsStili) As G2dRett
             Return Cad.LimitiQuota(dis, P0, P1, Pq, Tipo, All, Txt, tr_rf, ist.StileQuota(Istq))
         End Function
