@@ -106,34 +106,31 @@ Namespace OmniaIS
         ''' </summary>
         Public Function ProgSalvaJpg(ByVal sfd As SaveFileDialog, ByVal ctl As Control, ByVal dimpix As Integer) As Boolean
             If ctl Is Nothing OrElse ctl.Width <= 0 OrElse ctl.Height <= 0 Then Return False
-            sfd.Filter = "Immagine JPEG (*.jpg)|*.jpg|Tutti i file (*.*)|*.*"
-            sfd.DefaultExt = "jpg"
-            sfd.AddExtension = True
-            sfd.FileName = If(String.IsNullOrEmpty(NomeFile), "disegno", Path.GetFileNameWithoutExtension(NomeFile)) & ".jpg"
-            If sfd.ShowDialog() <> DialogResult.OK Then Return False
-            Try
-                If TypeOf ctl Is CtrMiniCad Then
-                    CType(ctl, CtrMiniCad).CadSalvaImmagine(sfd.FileName, dimpix)
-                Else
-                    SalvaImmagineControllo(ctl, dimpix, sfd.FileName)
-                End If
-                Return True
-            Catch ex As Exception
-                MessageBox.Show(ex.Message, m_titolo, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Return False
-            End Try
+            Return SalvaDisegno(sfd, "Immagine JPEG", "jpg",
+                                Sub(nome)
+                                    If TypeOf ctl Is CtrMiniCad Then
+                                        CType(ctl, CtrMiniCad).CadSalvaImmagine(nome, dimpix)
+                                    Else
+                                        SalvaImmagineControllo(ctl, dimpix, nome)
+                                    End If
+                                End Sub)
         End Function
 
         ''' <summary>Asks where to save and writes the drawing of the CAD control as a DXF file.</summary>
         Public Function ProgSalvaDXF(ByVal sfd As SaveFileDialog, ByVal cad As CtrMiniCad, ByVal opz As Cad.OpzEsportaDxf) As Boolean
             If cad Is Nothing Then Return False
-            sfd.Filter = "Disegno DXF (*.dxf)|*.dxf|Tutti i file (*.*)|*.*"
-            sfd.DefaultExt = "dxf"
+            Return SalvaDisegno(sfd, "Disegno DXF", "dxf", Sub(nome) cad.CadEsportaDxf(nome, opz))
+        End Function
+
+        ''' <summary>Asks for a file name.ext (named after the project) and writes it with scrivi; an error is shown.</summary>
+        Private Function SalvaDisegno(ByVal sfd As SaveFileDialog, ByVal tipo As String, ByVal ext As String, ByVal scrivi As Action(Of String)) As Boolean
+            sfd.Filter = String.Format("{0} (*.{1})|*.{1}|Tutti i file (*.*)|*.*", tipo, ext)
+            sfd.DefaultExt = ext
             sfd.AddExtension = True
-            sfd.FileName = If(String.IsNullOrEmpty(NomeFile), "disegno", Path.GetFileNameWithoutExtension(NomeFile)) & ".dxf"
+            sfd.FileName = If(String.IsNullOrEmpty(NomeFile), "disegno", Path.GetFileNameWithoutExtension(NomeFile)) & "." & ext
             If sfd.ShowDialog() <> DialogResult.OK Then Return False
             Try
-                cad.CadEsportaDxf(sfd.FileName, opz)
+                scrivi(sfd.FileName)
                 Return True
             Catch ex As Exception
                 MessageBox.Show(ex.Message, m_titolo, MessageBoxButtons.OK, MessageBoxIcon.Error)
