@@ -58,8 +58,8 @@ Partial Module ApriSalva
                 Case "pm2_ypm" : g_db.pm2_ypm(iv.Indice(0)) = iv.ValoreDouble
                 Case "pm2_tpa" : g_db.pm2_tpa(iv.Indice(0)) = iv.ValoreInteger
                 Case "pm2_ipa" : g_db.pm2_ipa(iv.Indice(0)) = iv.ValoreInteger
-                Case "pm2_beta" : g_db.pm2_beta(iv.Indice(0)) = iv.ValoreInteger
-                Case "pm2_teta" : g_db.pm2_teta(iv.Indice(0)) = iv.ValoreInteger
+                Case "pm2_beta" : g_db.pm2_beta(iv.Indice(0)) = iv.ValoreDouble
+                Case "pm2_teta" : g_db.pm2_teta(iv.Indice(0)) = iv.ValoreDouble
                 Case "pm2_vtpa" : g_db.pm2_vtpa(iv.Indice(0)) = iv.ValoreInteger
                 Case "pm2_ist" : g_db.pm2_ist(iv.Indice(0)) = iv.ValoreInteger
                 ' Two-subscript entries take Indice(0) and Indice(1), in that order, as the first

@@ -27,6 +27,7 @@ Public Class FileStrumentiTests
         Assert.Equal(0, g_db.db3_aggiungi_puntomaglia(250.5, -120.25))
         Dim ipm As Integer = g_db.pm2_nro - 1
         g_db.pm2_nome(ipm) = "P5 ""nord"""
+        g_db.pm2_beta(ipm) = 12.5
         g_db.st3_aggiungi_stratigrafia()
         Dim ist As Integer = g_db.st2_nro - 1
         g_db.st3_aggiungi_strato(ist)
