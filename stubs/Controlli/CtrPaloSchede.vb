@@ -28,8 +28,8 @@ Namespace OmniaIS
         ' A set that keeps one active method (MetAttivo, an enum) instead of a tick for each: the
         ' enum's type; the items are its non-zero values and ticking one makes it the active method.
         Private m_unico As Type
-        Friend DatiPalo As Object
-        Friend OpzioniCalcolo As Object
+        Friend DatiPalo As GeoDatiPalo
+        Friend OpzioniCalcolo As GeoPalo.OpzCalcolo
         Friend IndiceStrato As Integer
 
         ''' <param name="posizione">Place of this kind of set among the sets of GeoPalo.CalcolaPortate (Qb 1, Qs 2, Ra 3, Ks 4, Tr 5).</param>
@@ -180,6 +180,12 @@ Namespace OmniaIS
             Return n
         End Function
 
+        ''' <summary>Shows the set's current content and, if asked, the result of the calculation.</summary>
+        Friend Sub Aggiorna(ByVal ricalcola As Boolean)
+            Aggiorna()
+            If ricalcola Then VisualizzaResistenza()
+        End Sub
+
         ''' <summary>Shows the set's current content.</summary>
         Friend Sub Aggiorna()
             m_interno = True
@@ -274,9 +280,9 @@ Namespace OmniaIS
                 Dim mi As MethodInfo = GetType(GeoPalo).GetMethod("CalcolaPortate", BindingFlags.Public Or BindingFlags.Static)
                 If mi Is Nothing Then Throw New MissingMethodException("GeoPalo", "CalcolaPortate")
                 Dim args(mi.GetParameters().Length - 1) As Object
-                Dim dp As GeoDatiPalo = CType(DatiPalo, GeoDatiPalo)
+                Dim dp As GeoDatiPalo = DatiPalo
                 ' A sample pile comes with its soil but not yet its points along the axis.
-                If dp.P.Count = 0 Then dp.Calcola(CType(OpzioniCalcolo, GeoPalo.OpzCalcolo), Err.PattumieraErroriEsteso)
+                If dp.P.Count = 0 Then dp.Calcola(OpzioniCalcolo, Err.PattumieraErroriEsteso)
                 args(0) = dp
                 ' The calculation takes a set for each layer: this one in every layer.
                 Dim insiemi As IList = CType(Activator.CreateInstance(GetType(List(Of )).MakeGenericType(m_metodi.GetType())), IList)
@@ -402,7 +408,7 @@ Namespace OmniaIS
         End Property
         Public Property QbDatiPalo As GeoDatiPalo
             Get
-                Return CType(DatiPalo, GeoDatiPalo)
+                Return DatiPalo
             End Get
             Set(ByVal value As GeoDatiPalo)
                 DatiPalo = value
@@ -410,15 +416,14 @@ Namespace OmniaIS
         End Property
         Public Property QbOpzioniCalcolo As GeoPalo.OpzCalcolo
             Get
-                Return CType(OpzioniCalcolo, GeoPalo.OpzCalcolo)
+                Return OpzioniCalcolo
             End Get
             Set(ByVal value As GeoPalo.OpzCalcolo)
                 OpzioniCalcolo = value
             End Set
         End Property
         Public Sub QbAggiorna(ByVal ricalcola As Boolean)
-            Aggiorna()
-            If ricalcola Then VisualizzaResistenza()
+            Aggiorna(ricalcola)
         End Sub
         Public Sub QbVisualizzaResistenza()
             VisualizzaResistenza()
@@ -445,7 +450,7 @@ Namespace OmniaIS
         End Property
         Public Property QsDatiPalo As GeoDatiPalo
             Get
-                Return CType(DatiPalo, GeoDatiPalo)
+                Return DatiPalo
             End Get
             Set(ByVal value As GeoDatiPalo)
                 DatiPalo = value
@@ -453,7 +458,7 @@ Namespace OmniaIS
         End Property
         Public Property QsOpzioniCalcolo As GeoPalo.OpzCalcolo
             Get
-                Return CType(OpzioniCalcolo, GeoPalo.OpzCalcolo)
+                Return OpzioniCalcolo
             End Get
             Set(ByVal value As GeoPalo.OpzCalcolo)
                 OpzioniCalcolo = value
@@ -469,8 +474,7 @@ Namespace OmniaIS
             End Set
         End Property
         Public Sub QsAggiorna(ByVal ricalcola As Boolean)
-            Aggiorna()
-            If ricalcola Then VisualizzaResistenza()
+            Aggiorna(ricalcola)
         End Sub
         Public Sub QsVisualizzaResistenza()
             VisualizzaResistenza()
@@ -497,7 +501,7 @@ Namespace OmniaIS
         End Property
         Public Property RaDatiPalo As GeoDatiPalo
             Get
-                Return CType(DatiPalo, GeoDatiPalo)
+                Return DatiPalo
             End Get
             Set(ByVal value As GeoDatiPalo)
                 DatiPalo = value
@@ -505,7 +509,7 @@ Namespace OmniaIS
         End Property
         Public Property RaOpzioniCalcolo As GeoPalo.OpzCalcolo
             Get
-                Return CType(OpzioniCalcolo, GeoPalo.OpzCalcolo)
+                Return OpzioniCalcolo
             End Get
             Set(ByVal value As GeoPalo.OpzCalcolo)
                 OpzioniCalcolo = value
@@ -520,8 +524,7 @@ Namespace OmniaIS
             End Set
         End Property
         Public Sub RaAggiorna(ByVal ricalcola As Boolean)
-            Aggiorna()
-            If ricalcola Then VisualizzaResistenza()
+            Aggiorna(ricalcola)
         End Sub
         Public Sub RaVisualizzaResistenza()
             VisualizzaResistenza()
@@ -548,7 +551,7 @@ Namespace OmniaIS
         End Property
         Public Property TrDatiPalo As GeoDatiPalo
             Get
-                Return CType(DatiPalo, GeoDatiPalo)
+                Return DatiPalo
             End Get
             Set(ByVal value As GeoDatiPalo)
                 DatiPalo = value
@@ -556,7 +559,7 @@ Namespace OmniaIS
         End Property
         Public Property TrOpzioniCalcolo As GeoPalo.OpzCalcolo
             Get
-                Return CType(OpzioniCalcolo, GeoPalo.OpzCalcolo)
+                Return OpzioniCalcolo
             End Get
             Set(ByVal value As GeoPalo.OpzCalcolo)
                 OpzioniCalcolo = value
@@ -571,8 +574,7 @@ Namespace OmniaIS
             End Set
         End Property
         Public Sub TrAggiorna(ByVal ricalcola As Boolean)
-            Aggiorna()
-            If ricalcola Then VisualizzaResistenza()
+            Aggiorna(ricalcola)
         End Sub
         Public Sub TrVisualizzaResistenza()
             VisualizzaResistenza()
@@ -599,7 +601,7 @@ Namespace OmniaIS
         End Property
         Public Property KsDatiPalo As GeoDatiPalo
             Get
-                Return CType(DatiPalo, GeoDatiPalo)
+                Return DatiPalo
             End Get
             Set(ByVal value As GeoDatiPalo)
                 DatiPalo = value
@@ -607,7 +609,7 @@ Namespace OmniaIS
         End Property
         Public Property KsOpzioniCalcolo As GeoPalo.OpzCalcolo
             Get
-                Return CType(OpzioniCalcolo, GeoPalo.OpzCalcolo)
+                Return OpzioniCalcolo
             End Get
             Set(ByVal value As GeoPalo.OpzCalcolo)
                 OpzioniCalcolo = value
@@ -622,8 +624,7 @@ Namespace OmniaIS
             End Set
         End Property
         Public Sub KsAggiorna(ByVal ricalcola As Boolean)
-            Aggiorna()
-            If ricalcola Then VisualizzaResistenza()
+            Aggiorna(ricalcola)
         End Sub
         Public Sub KsVisualizzaRigidezza()
             VisualizzaResistenza()
