@@ -94,14 +94,16 @@ Namespace OmniaIS
                 End Set
             End Property
             Friend Function SDb(ByVal t As GeoTerreno, ByVal m As Geo.ModEsecPalo) As Double
-                If t Is Nothing Then Return SDbMobilNon(m)
-                If t.IsRoccia Then Return SDbMobilRoc(m)
-                Return If(t.IsCoesivo, SDbMobilCoe(m), SDbMobilNon(m))
+                Return SDMobil(0, t, m)
             End Function
             Friend Function SDs(ByVal t As GeoTerreno, ByVal m As Geo.ModEsecPalo) As Double
-                If t Is Nothing Then Return SDsMobilNon(m)
-                If t.IsRoccia Then Return SDsMobilRoc(m)
-                Return If(t.IsCoesivo, SDsMobilCoe(m), SDsMobilNon(m))
+                Return SDMobil(3, t, m)
+            End Function
+            ''' <summary>Row primo (base 0, shaft 3) for non-cohesive soil (or none), +1 cohesive, +2 rock.</summary>
+            Private Function SDMobil(ByVal primo As Integer, ByVal t As GeoTerreno, ByVal m As Geo.ModEsecPalo) As Double
+                If t Is Nothing Then Return m_sd(primo, m)
+                If t.IsRoccia Then Return m_sd(primo + 2, m)
+                Return m_sd(primo + If(t.IsCoesivo, 1, 0), m)
             End Function
         End Class
 
@@ -821,22 +823,8 @@ Namespace OmniaIS
             For ist = 0 To po.StNumero - 1 : sdsMax = Math.Max(sdsMax, po.SDcP(ist) * d) : Next
             Dim wmax As Double = Math.Max(sdb, sdsMax) * 1.5
             If wmax <= 0 Then wmax = 0.1 * db
-            Dim nc As Func(Of Double, Double) = Function(w)
-                                                    Dim n As Double = po.Qbc * Math.Min(1, w / sdb)
-                                                    For ist = 0 To po.StNumero - 1
-                                                        Dim sd As Double = Math.Max(po.SDcP(ist) * d, 0.000001)
-                                                        n += po.QscP(ist) * Math.Min(1, w / sd)
-                                                    Next
-                                                    Return n
-                                                End Function
-            Dim nt As Func(Of Double, Double) = Function(w)
-                                                    Dim n As Double = po.Rat * Math.Min(1, w / Math.Max(If(po.RatS > 0, po.RatS, sdb), 0.000001))
-                                                    For ist = 0 To po.StNumero - 1
-                                                        Dim sd As Double = Math.Max(po.SDtP(ist) * d, 0.000001)
-                                                        n += po.QstP(ist) * Math.Min(1, w / sd)
-                                                    Next
-                                                    Return n
-                                                End Function
+            Dim nc As Func(Of Double, Double) = Function(w) Fusto(po.Qbc * Math.Min(1, w / sdb), po.QscP, po.SDcP, d, w)
+            Dim nt As Func(Of Double, Double) = Function(w) Fusto(po.Rat * Math.Min(1, w / Math.Max(If(po.RatS > 0, po.RatS, sdb), 0.000001)), po.QstP, po.SDtP, d, w)
             If po.RatS > 0 Then wmax = Math.Max(wmax, 1.5 * po.RatS)
             Dim ws As New List(Of Double) From {wmax, sdb, sdsMax, po.RatS, 0.5 * Math.Min(sdb, If(sdsMax > 0, sdsMax, sdb)), 0.25 * sdb, 0.75 * sdb}
             ws = ws.Where(Function(w) w > 0).Distinct().OrderByDescending(Function(w) w).Take(8).ToList()
@@ -848,6 +836,13 @@ Namespace OmniaIS
                 c.PuntoAggiungi(w, nt(w))
             Next
         End Sub
+        ''' <summary>n plus the layers' shaft resistances qp mobilised at settlement w, each fully at sdp times d.</summary>
+        Private Shared Function Fusto(ByVal n As Double, ByVal qp As Double(), ByVal sdp As Double(), ByVal d As Double, ByVal w As Double) As Double
+            For ist = 0 To qp.Length - 1
+                n += qp(ist) * Math.Min(1, w / Math.Max(sdp(ist) * d, 0.000001))
+            Next
+            Return n
+        End Function
 
         '=== Active methods and their names
         Private Shared Function StratiDelPalo(ByVal dp As GeoDatiPalo, ByVal n As Integer) As List(Of Integer)
@@ -857,20 +852,24 @@ Namespace OmniaIS
             Next
             Return l
         End Function
+        ''' <summary>The methods active (attivi of the set of layer i) in the layers of the pile, each once, in order.</summary>
+        Private Shared Function Elenco(Of M)(ByVal dp As GeoDatiPalo, ByVal n As Integer, ByVal attivi As Func(Of Integer, IEnumerable(Of KeyValuePair(Of M, Double)))) As M()
+            Return StratiDelPalo(dp, n).SelectMany(Function(i) attivi(i).Select(Function(a) a.Key)).Distinct().OrderBy(Function(x) x).ToArray()
+        End Function
         Public Shared Function ElencoMetodiAttivi(ByVal dp As GeoDatiPalo, ByVal im As IList(Of GeoPaloInsMetQb)) As Geo.MCalPaloQb()
-            Return StratiDelPalo(dp, im.Count).SelectMany(Function(i) im(i).Attivi().Select(Function(a) a.Key)).Distinct().OrderBy(Function(m) m).ToArray()
+            Return Elenco(dp, im.Count, Function(i) im(i).Attivi())
         End Function
         Public Shared Function ElencoMetodiAttivi(ByVal dp As GeoDatiPalo, ByVal im As IList(Of GeoPaloInsMetQs)) As Geo.MCalPaloQs()
-            Return StratiDelPalo(dp, im.Count).SelectMany(Function(i) im(i).Attivi().Select(Function(a) a.Key)).Distinct().OrderBy(Function(m) m).ToArray()
+            Return Elenco(dp, im.Count, Function(i) im(i).Attivi())
         End Function
         Public Shared Function ElencoMetodiAttivi(ByVal dp As GeoDatiPalo, ByVal im As IList(Of GeoPaloInsMetRa)) As Geo.MCalPaloRa()
             Return StratiDelPalo(dp, im.Count).Select(Function(i) im(i).MetAttivo).Where(Function(m) m <> Geo.MCalPaloRa.ALL_nessuno).Distinct().OrderBy(Function(m) m).ToArray()
         End Function
         Public Shared Function ElencoMetodiAttivi(ByVal dp As GeoDatiPalo, ByVal im As IList(Of GeoPaloInsMetKs)) As Geo.MCalPaloKs()
-            Return StratiDelPalo(dp, im.Count).SelectMany(Function(i) im(i).Attivi().Select(Function(a) a.Key)).Distinct().OrderBy(Function(m) m).ToArray()
+            Return Elenco(dp, im.Count, Function(i) im(i).Attivi())
         End Function
         Public Shared Function ElencoMetodiAttivi(ByVal dp As GeoDatiPalo, ByVal im As IList(Of GeoPaloInsMetTr)) As Geo.MCalPaloTr()
-            Return StratiDelPalo(dp, im.Count).SelectMany(Function(i) im(i).Attivi().Select(Function(a) a.Key)).Distinct().OrderBy(Function(m) m).ToArray()
+            Return Elenco(dp, im.Count, Function(i) im(i).Attivi())
         End Function
 
         Public Shared Function QbNome(ByVal m As Geo.MCalPaloQb) As String
