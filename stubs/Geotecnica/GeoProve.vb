@@ -109,14 +109,15 @@ Namespace OmniaIS
         End Property
         ''' <summary>Blow count N (second plus third step) at level z.</summary>
         Friend Function NSpt(ByVal z As Double) As Double
-            Dim l As New List(Of Double)
-            For i = 0 To m_z.Count - 1 : l.Add(m_b(i) + m_c(i)) : Next
-            Return Interpola(l, z)
+            Return Interpola(ListaN(), z)
         End Function
         Friend Function NSptMedio(ByVal za As Double, ByVal zb As Double) As Double
+            Return Media(ListaN(), za, zb)
+        End Function
+        Private Function ListaN() As List(Of Double)
             Dim l As New List(Of Double)
             For i = 0 To m_z.Count - 1 : l.Add(m_b(i) + m_c(i)) : Next
-            Return Media(l, za, zb)
+            Return l
         End Function
         ''' <summary>Copies the readings from the SPT control.</summary>
         Public Sub CopiaDatiDaCtl(ByVal ctl As CtlProvaSpt)
