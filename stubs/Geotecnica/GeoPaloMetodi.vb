@@ -322,6 +322,14 @@ Namespace OmniaIS
     End Class
 
     '=== Sets of methods, one per layer
+    ''' <summary>Active methods of a set with their coefficients, listed by Metti.</summary>
+    Friend NotInheritable Class ListaAttivi(Of M)
+        Inherits List(Of KeyValuePair(Of M, Double))
+        Friend Sub Metti(ByVal metodo As M, ByVal attivo As Boolean, ByVal coef As Double)
+            If attivo Then Add(New KeyValuePair(Of M, Double)(metodo, coef))
+        End Sub
+    End Class
+
     Partial Public Class GeoPaloInsMetQb
         Public MetAssegnatoAttivo, MetVesicAttivo, MetProvaSPTAttivo, MetProvaCPTAttivo, MetJamLanAttivo, MetReeseONeillAttivo As Boolean
         Public MetBerezantzevAttivo, MetCoesivoAttivo, MetAgiAttivo, MetRocciaAttivo, MetAvvitatoAttivo As Boolean
@@ -337,21 +345,18 @@ Namespace OmniaIS
         Public ReadOnly MetAvvitatoDati As New GeoPaloMetQbAvvitato
         ''' <summary>Active methods with their coefficients.</summary>
         Friend Function Attivi() As List(Of KeyValuePair(Of Geo.MCalPaloQb, Double))
-            Dim l As New List(Of KeyValuePair(Of Geo.MCalPaloQb, Double))
-            Dim a = Sub(m As Geo.MCalPaloQb, att As Boolean, c As Double)
-                        If att Then l.Add(New KeyValuePair(Of Geo.MCalPaloQb, Double)(m, c))
-                    End Sub
-            a(Geo.MCalPaloQb.Assegnato, MetAssegnatoAttivo, MetAssegnatoCoef)
-            a(Geo.MCalPaloQb.Vesic, MetVesicAttivo, MetVesicCoef)
-            a(Geo.MCalPaloQb.ProvaSPT, MetProvaSPTAttivo, MetProvaSPTCoef)
-            a(Geo.MCalPaloQb.ProvaCPT, MetProvaCPTAttivo, MetProvaCPTCoef)
-            a(Geo.MCalPaloQb.Jalan, MetJamLanAttivo, MetJamLanCoef)
-            a(Geo.MCalPaloQb.Reone, MetReeseONeillAttivo, MetReeseONeillCoef)
-            a(Geo.MCalPaloQb.Berezantsev, MetBerezantzevAttivo, MetBerezantzevCoef)
-            a(Geo.MCalPaloQb.Coesivo, MetCoesivoAttivo, MetCoesivoCoef)
-            a(Geo.MCalPaloQb.AssegnatoIter, MetAgiAttivo, MetAgiCoef)
-            a(Geo.MCalPaloQb.Roccia, MetRocciaAttivo, MetRocciaCoef)
-            a(Geo.MCalPaloQb.Avvitato, MetAvvitatoAttivo, MetAvvitatoCoef)
+            Dim l As New ListaAttivi(Of Geo.MCalPaloQb)
+            l.Metti(Geo.MCalPaloQb.Assegnato, MetAssegnatoAttivo, MetAssegnatoCoef)
+            l.Metti(Geo.MCalPaloQb.Vesic, MetVesicAttivo, MetVesicCoef)
+            l.Metti(Geo.MCalPaloQb.ProvaSPT, MetProvaSPTAttivo, MetProvaSPTCoef)
+            l.Metti(Geo.MCalPaloQb.ProvaCPT, MetProvaCPTAttivo, MetProvaCPTCoef)
+            l.Metti(Geo.MCalPaloQb.Jalan, MetJamLanAttivo, MetJamLanCoef)
+            l.Metti(Geo.MCalPaloQb.Reone, MetReeseONeillAttivo, MetReeseONeillCoef)
+            l.Metti(Geo.MCalPaloQb.Berezantsev, MetBerezantzevAttivo, MetBerezantzevCoef)
+            l.Metti(Geo.MCalPaloQb.Coesivo, MetCoesivoAttivo, MetCoesivoCoef)
+            l.Metti(Geo.MCalPaloQb.AssegnatoIter, MetAgiAttivo, MetAgiCoef)
+            l.Metti(Geo.MCalPaloQb.Roccia, MetRocciaAttivo, MetRocciaCoef)
+            l.Metti(Geo.MCalPaloQb.Avvitato, MetAvvitatoAttivo, MetAvvitatoCoef)
             Return l
         End Function
     End Class
@@ -372,24 +377,21 @@ Namespace OmniaIS
         Public ReadOnly MetRocciaDati As New GeoPaloMetQsRoccia
         Public ReadOnly MetAvvitatoDati As New GeoPaloMetQsAvvitato
         Friend Function Attivi() As List(Of KeyValuePair(Of Geo.MCalPaloQs, Double))
-            Dim l As New List(Of KeyValuePair(Of Geo.MCalPaloQs, Double))
-            Dim a = Sub(m As Geo.MCalPaloQs, att As Boolean, c As Double)
-                        If att Then l.Add(New KeyValuePair(Of Geo.MCalPaloQs, Double)(m, c))
-                    End Sub
-            a(Geo.MCalPaloQs.Assegnato, MetAssegnatoAttivo, MetAssegnatoCoef)
-            a(Geo.MCalPaloQs.Gen, MetGeneraleAttivo, MetGeneraleCoef)
-            a(Geo.MCalPaloQs.Kul, MetKulhavyAttivo, MetKulhavyCoef)
-            a(Geo.MCalPaloQs.Mey, MetMeyerhofAttivo, MetMeyerhofCoef)
-            a(Geo.MCalPaloQs.deB, MetDeBeerAttivo, MetDeBeerCoef)
-            a(Geo.MCalPaloQs.ReSS, MetReeseAttivo, MetReeseCoef)
-            a(Geo.MCalPaloQs.ReON, MetReeseONeillAttivo, MetReeseONeillCoef)
-            a(Geo.MCalPaloQs.Mea, MetMeardiAttivo, MetMeardiCoef)
-            a(Geo.MCalPaloQs.Mal, MetAlfaAttivo, MetAlfaCoef)
-            a(Geo.MCalPaloQs.Mbe, MetBetaAttivo, MetBetaCoef)
-            a(Geo.MCalPaloQs.Bus, MetBustamanteDoixAttivo, MetBustamanteDoixCoef)
-            a(Geo.MCalPaloQs.Terr, MetAgiAttivo, MetAgiCoef)
-            a(Geo.MCalPaloQs.Roc, MetRocciaAttivo, MetRocciaCoef)
-            a(Geo.MCalPaloQs.Avv, MetAvvitatoAttivo, MetAvvitatoCoef)
+            Dim l As New ListaAttivi(Of Geo.MCalPaloQs)
+            l.Metti(Geo.MCalPaloQs.Assegnato, MetAssegnatoAttivo, MetAssegnatoCoef)
+            l.Metti(Geo.MCalPaloQs.Gen, MetGeneraleAttivo, MetGeneraleCoef)
+            l.Metti(Geo.MCalPaloQs.Kul, MetKulhavyAttivo, MetKulhavyCoef)
+            l.Metti(Geo.MCalPaloQs.Mey, MetMeyerhofAttivo, MetMeyerhofCoef)
+            l.Metti(Geo.MCalPaloQs.deB, MetDeBeerAttivo, MetDeBeerCoef)
+            l.Metti(Geo.MCalPaloQs.ReSS, MetReeseAttivo, MetReeseCoef)
+            l.Metti(Geo.MCalPaloQs.ReON, MetReeseONeillAttivo, MetReeseONeillCoef)
+            l.Metti(Geo.MCalPaloQs.Mea, MetMeardiAttivo, MetMeardiCoef)
+            l.Metti(Geo.MCalPaloQs.Mal, MetAlfaAttivo, MetAlfaCoef)
+            l.Metti(Geo.MCalPaloQs.Mbe, MetBetaAttivo, MetBetaCoef)
+            l.Metti(Geo.MCalPaloQs.Bus, MetBustamanteDoixAttivo, MetBustamanteDoixCoef)
+            l.Metti(Geo.MCalPaloQs.Terr, MetAgiAttivo, MetAgiCoef)
+            l.Metti(Geo.MCalPaloQs.Roc, MetRocciaAttivo, MetRocciaCoef)
+            l.Metti(Geo.MCalPaloQs.Avv, MetAvvitatoAttivo, MetAvvitatoCoef)
             Return l
         End Function
     End Class
@@ -409,10 +411,10 @@ Namespace OmniaIS
         Public ReadOnly MetLineareDati As New GeoPaloMetKsLineare
         Public ReadOnly MetPalmerThompsonDati As New GeoPaloMetKsPalmerThompson
         Friend Function Attivi() As List(Of KeyValuePair(Of Geo.MCalPaloKs, Double))
-            Dim l As New List(Of KeyValuePair(Of Geo.MCalPaloKs, Double))
-            If MetAssegnatoAttivo Then l.Add(New KeyValuePair(Of Geo.MCalPaloKs, Double)(Geo.MCalPaloKs.Assegnato, MetAssegnatoCoef))
-            If MetLineareAttivo Then l.Add(New KeyValuePair(Of Geo.MCalPaloKs, Double)(Geo.MCalPaloKs.Lineare, MetLineareCoef))
-            If MetPalmerThompsonAttivo Then l.Add(New KeyValuePair(Of Geo.MCalPaloKs, Double)(Geo.MCalPaloKs.PalmerThompson, MetPalmerThompsonCoef))
+            Dim l As New ListaAttivi(Of Geo.MCalPaloKs)
+            l.Metti(Geo.MCalPaloKs.Assegnato, MetAssegnatoAttivo, MetAssegnatoCoef)
+            l.Metti(Geo.MCalPaloKs.Lineare, MetLineareAttivo, MetLineareCoef)
+            l.Metti(Geo.MCalPaloKs.PalmerThompson, MetPalmerThompsonAttivo, MetPalmerThompsonCoef)
             Return l
         End Function
     End Class
@@ -424,11 +426,11 @@ Namespace OmniaIS
         Public ReadOnly MetCoesivoDati As New GeoPaloMetTrCoesivo
         Public ReadOnly MetBromsDati As New GeoPaloMetTrBroms
         Friend Function Attivi() As List(Of KeyValuePair(Of Geo.MCalPaloTr, Double))
-            Dim l As New List(Of KeyValuePair(Of Geo.MCalPaloTr, Double))
-            If MetAssegnatoAttivo Then l.Add(New KeyValuePair(Of Geo.MCalPaloTr, Double)(Geo.MCalPaloTr.ATM_assegnato, MetAssegnatoCoef))
-            If MetCoesivoAttivo Then l.Add(New KeyValuePair(Of Geo.MCalPaloTr, Double)(Geo.MCalPaloTr.ATM_coesivo, MetCoesivoCoef))
-            If MetBrinchHansenAttivo Then l.Add(New KeyValuePair(Of Geo.MCalPaloTr, Double)(Geo.MCalPaloTr.ATM_brinch_hansen, MetBrinchHansenCoef))
-            If MetBromsAttivo Then l.Add(New KeyValuePair(Of Geo.MCalPaloTr, Double)(Geo.MCalPaloTr.ATM_broms, MetBromsCoef))
+            Dim l As New ListaAttivi(Of Geo.MCalPaloTr)
+            l.Metti(Geo.MCalPaloTr.ATM_assegnato, MetAssegnatoAttivo, MetAssegnatoCoef)
+            l.Metti(Geo.MCalPaloTr.ATM_coesivo, MetCoesivoAttivo, MetCoesivoCoef)
+            l.Metti(Geo.MCalPaloTr.ATM_brinch_hansen, MetBrinchHansenAttivo, MetBrinchHansenCoef)
+            l.Metti(Geo.MCalPaloTr.ATM_broms, MetBromsAttivo, MetBromsCoef)
             Return l
         End Function
     End Class
