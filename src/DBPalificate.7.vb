@@ -253,7 +253,7 @@ Partial Friend Class DBPalificate
         Dim c As Integer = 0
         Do While c < tr2_nro AndAlso tr2_nro > 1
             If Not pm3_schedatr_utilizzata_(c) AndAlso Not sd3_scheda_tr_utilizzata_(c) Then
-                qb3_elimina_scheda(c)
+                tr3_elimina_scheda(c)
                 ' Sheet c has no users, so no reference can equal c. Only references above it drop
                 ' by one: removing sheet 2 of 0..4 turns 3 into 2 and 4 into 3.
                 For d As Integer = 0 To pm2_nro - 1
@@ -641,7 +641,7 @@ Partial Friend Class DBPalificate
         Dim c As Integer = 0
         Do While c < ks2_nro AndAlso ks2_nro > 1
             If Not pm3_schedaks_utilizzata_(c) AndAlso Not sd3_scheda_ks_utilizzata_(c) Then
-                qb3_elimina_scheda(c)
+                ks3_elimina_scheda(c)
                 ' Sheet c has no users, so only references above c need to drop by one.
                 For d As Integer = 0 To pm2_nro - 1
                     For e As Integer = 0 To st2_strnro(pm2_ist(d)) - 1
