@@ -72,19 +72,28 @@ Friend Module Finestre
     Friend Sub ConFileDialog(ByVal apri As Action, ByVal nomefile As String)
         Dim fatto As Boolean = False
         Dim errore As Exception = Nothing
+        Dim attese As Integer = 0
         Dim cerca As New Timer With {.Interval = 100}
         AddHandler cerca.Tick, Sub()
-                               If fatto Then Return
                                Dim d As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = "DialogForm")
                                If d Is Nothing Then Return
+                               If fatto Then
+                                   ' Still open 3 s after the click (the dialog refused the name): cancel it instead of hanging.
+                                   attese += 1
+                                   If attese < 30 Then Return
+                                   cerca.Stop()
+                                   errore = New Exception("La finestra di scelta file non ha accettato " & nomefile & ": " & MessaggiChiusi.LastOrDefault())
+                                   d.Close()
+                                   Return
+                               End If
                                fatto = True
-                               cerca.Stop()
                                Try
                                    Const bf As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
                                    Dim fd As Object = d.GetType().GetField("owner", bf).GetValue(d)
                                    CType(GetType(FileDialog).GetField("fileNameComboBox", bf).GetValue(fd), ComboBox).Text = nomefile
                                    CType(GetType(FileDialog).GetField("openSaveButton", bf).GetValue(fd), Button).PerformClick()
                                Catch ex As Exception
+                                   cerca.Stop()
                                    errore = ex
                                    d.Close()
                                End Try
