@@ -1,5 +1,5 @@
 ' Stand-in for the maker's library (OmniaIS): default material properties of g_dp (concrete, bars,
-' structural steel, NTC 2008 and NTC 2018), read from the user's materials file when there is one,
+' structural steel, NTC 2008), read from the user's materials file when there is one,
 ' and material files (*.mba) the user opens. Units: daN, cm; concrete strains in percent.
 Imports System.IO
 Imports System.Globalization
@@ -17,33 +17,17 @@ Namespace OmniaIS
             Public CaAcciaio As New NorNTC14gen08.DatiBar
             Public AcciaioSezCava As New NorNTC14gen08.DatiAcc
         End Class
-
-        ''' <summary>Concrete, bars and steel for sections (NTC 2018).</summary>
-        Public Class PropMaterialiNTC18
-            Public CaCls As New NorNTC17gen18.DatiCls
-            Public CaAcciaio As New NorNTC17gen18.DatiBar
-            Public AcciaioSezCava As New NorNTC17gen18.DatiAcc
-        End Class
     End Class
 
     Partial Public Class EstDatiProgramma
 
         Private m_mat08 As EstDolmen.PropMaterialiNTC08
-        Private m_mat18 As EstDolmen.PropMaterialiNTC18
 
         ''' <summary>Default materials, NTC 2008.</summary>
         Public ReadOnly Property PropMateriali As EstDolmen.PropMaterialiNTC08
             Get
                 If m_mat08 Is Nothing Then LeggiPropMateriali()
                 Return m_mat08
-            End Get
-        End Property
-
-        ''' <summary>Default materials, NTC 2018.</summary>
-        Public ReadOnly Property PropMateriali18 As EstDolmen.PropMaterialiNTC18
-            Get
-                If m_mat18 Is Nothing Then LeggiPropMateriali()
-                Return m_mat18
             End Get
         End Property
 
@@ -60,19 +44,15 @@ Namespace OmniaIS
         ''' </summary>
         Public Sub LeggiPropMateriali()
             Dim m8 As New EstDolmen.PropMaterialiNTC08
-            Dim m18 As New EstDolmen.PropMaterialiNTC18
             ImpostaCls(m8.CaCls, NorNTC14gen08.ClasseCLS.ND) : ImpostaBar(m8.CaAcciaio, NorNTC14gen08.ClasseBar.ND) : ImpostaAcc(m8.AcciaioSezCava, NorNTC14gen08.ClasseAcc.ND, NorNTC14gen08.SpessoreProfiloAcc.sp0, NorNTC14gen08.SpessoreProfiloAcc.sp1)
-            ImpostaCls(m18.CaCls, NorNTC17gen18.ClasseCLS.ND) : ImpostaBar(m18.CaAcciaio, NorNTC17gen18.ClasseBar.ND) : ImpostaAcc(m18.AcciaioSezCava, NorNTC17gen18.ClasseAcc.ND, NorNTC17gen18.SpessoreProfiloAcc.sp0, NorNTC17gen18.SpessoreProfiloAcc.sp1)
             If File.Exists(NomeFileMateriali) Then
                 Try
                     LeggiFileMateriali(NomeFileMateriali, m8.CaCls, m8.CaAcciaio, m8.AcciaioSezCava)
-                    LeggiFileMateriali(NomeFileMateriali, m18.CaCls, m18.CaAcciaio, m18.AcciaioSezCava)
                 Catch ex As Exception
                     ' A damaged file leaves the built-in defaults.
                 End Try
             End If
             m_mat08 = m8
-            m_mat18 = m18
         End Sub
 
         Private Shared Sub ImpostaCls(ByVal c As Object, ByVal classe As Object)
@@ -148,22 +128,6 @@ Namespace OmniaIS
                 CallByName(cur, nome, CallType.Let, v)
             Next
         End Sub
-
-        ''' <summary>Lets the user open a materials file (*.mba) and reads it into mat (NTC 2018).</summary>
-        Public Function ProgApriMBA(ByVal ofd As OpenFileDialog, ByVal mat As EstDolmen.PropMaterialiNTC18, ByVal mostraErrori As Boolean) As Boolean
-            ofd.Filter = "Materiali (*.mba)|*.mba|Tutti i file (*.*)|*.*"
-            ofd.DefaultExt = "mba"
-            ofd.CheckFileExists = True
-            ofd.FileName = String.Empty
-            If ofd.ShowDialog() <> DialogResult.OK Then Return False
-            Try
-                LeggiFileMateriali(ofd.FileName, mat.CaCls, mat.CaAcciaio, mat.AcciaioSezCava)
-                Return True
-            Catch ex As Exception
-                If mostraErrori Then MessageBox.Show(ex.Message, m_titolo, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Return False
-            End Try
-        End Function
 
     End Class
 

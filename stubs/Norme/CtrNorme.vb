@@ -129,49 +129,6 @@ Namespace OmniaIS
         End Sub
     End Class
 
-    Public Class CtrNorNTC17gen18TabCap6p2pI
-        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p2pI)
-        Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p2pI(2018))
-        End Sub
-    End Class
-    Public Class CtrNorNTC17gen18TabCap6p2pII
-        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p2pII)
-        Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p2pII(2018))
-        End Sub
-    End Class
-    Public Class CtrNorNTC17gen18TabCap6p4pII
-        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p4pII)
-        Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p4pII(2018))
-        End Sub
-    End Class
-    Public Class CtrNorNTC17gen18TabCap6p4pIV
-        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p4pIV)
-        Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p4pIV(2018))
-        End Sub
-    End Class
-    Public Class CtrNorNTC17gen18TabCap6p4pVI
-        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p4pVI)
-        Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p4pVI(2018))
-        End Sub
-    End Class
-    Public Class CtrNorNTC17gen18TabCap6p6pI
-        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p6pI)
-        Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p6pI(2018))
-        End Sub
-    End Class
-    Public Class CtrNorNTC17gen18TabCap6p6pIII
-        Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p6pIII)
-        Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p6pIII(2018))
-        End Sub
-    End Class
-
     ''' <summary>Editor of a material record: class, name and numeric fields in display units.</summary>
     Public Class CtrNorMateriale
         Inherits UserControl
@@ -284,16 +241,6 @@ Namespace OmniaIS
         Public Sub AccAggiorna()
             Aggiorna()
         End Sub
-    End Class
-    ' NTC 2018 records are the NTC 2008 types (NorNTC17gen18 inherits them): same editors.
-    Public Class CtrNorNTC17gen18MatCls
-        Inherits CtrNorNTC14gen08MatCls
-    End Class
-    Public Class CtrNorNTC17gen18MatBar
-        Inherits CtrNorNTC14gen08MatBar
-    End Class
-    Public Class CtrNorNTC17gen18MatAcc
-        Inherits CtrNorNTC14gen08MatAcc
     End Class
 
 End Namespace

@@ -155,36 +155,4 @@ Namespace OmniaIS
         End Property
     End Class
 
-    ''' <summary>NTC 2018: nominal life in seconds, ag in m/s2.</summary>
-    Public Class EstFrmDolmenNTC18ParSpeRet
-        Inherits EstFrmParSpeRet
-        Private Const Anno As Double = 365.25 * 86400.0
-        Public Sub New()
-            MyBase.New("m/s²")
-        End Sub
-        Public Property SpeVitaNominale As Double
-            Get
-                Return m_vnAnni * Anno
-            End Get
-            Set(ByVal v As Double)
-                m_vnAnni = v / Anno
-            End Set
-        End Property
-        Public Property SpeSLUTipo As NorNTC17gen18.TipoSLUSismico = NorNTC17gen18.TipoSLUSismico.SLV
-        Public Property SpeSLETipo As NorNTC17gen18.TipoSLESismico = NorNTC17gen18.TipoSLESismico.SLD
-        Public Property SpeSLUTipoAttivo As Boolean = True
-        Public Property SpeSLETipoAttivo As Boolean = True
-        Public ReadOnly Property SpeSLVDati As ParSpettroSito
-            Get
-                Return Dati(2)
-            End Get
-        End Property
-        Public ReadOnly Property SpeSLDDati As ParSpettroSito
-            Get
-                Return Dati(1)
-            End Get
-        End Property
-    End Class
-
-
 End Namespace

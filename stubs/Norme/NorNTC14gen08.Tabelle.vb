@@ -1,5 +1,5 @@
 ' Stand-in for the maker's library (OmniaIS): the partial-factor tables of NTC chapter 6 (6.2.I, 6.2.II,
-' 6.4.II, 6.4.IV, 6.4.VI, 6.6.I, 6.6.III) with their code values (2008 or 2018 edition), editable.
+' 6.4.II, 6.4.IV, 6.4.VI, 6.6.I, 6.6.III) with their NTC 2008 code values, editable.
 Namespace OmniaIS
 
     Partial Public Class NorNTC14gen08
@@ -7,7 +7,7 @@ Namespace OmniaIS
         ''' <summary>A code table shown as a grid: fixed rows, or rows of pairs that can be added (Variabile).</summary>
         Public MustInherit Class TabellaNorma
             Protected ReadOnly m_v As New List(Of Double())
-            ''' <summary>Code edition whose values are the defaults (2008 or 2018).</summary>
+            ''' <summary>Code edition whose values are the defaults (2008).</summary>
             Public ReadOnly Anno As Integer
             Private ReadOnly m_titolo As String, m_colonne As String(), m_righe As String()
             Protected Sub New(ByVal anno As Integer, ByVal titolo As String, ByVal colonne As String(), ByVal righe As String())
@@ -84,7 +84,7 @@ Namespace OmniaIS
             End Sub
             Protected Overrides Sub Predefiniti()
                 Riga(0.9, 1.0, 1.0) : Riga(1.1, 1.3, 1.0)
-                If Anno >= 2018 Then Riga(0.8, 0.8, 0.8) Else Riga(0.0, 0.0, 0.0)
+                Riga(0.0, 0.0, 0.0)
                 Riga(1.5, 1.5, 1.3)
                 Riga(0.0, 0.0, 0.0) : Riga(1.5, 1.5, 1.3)
             End Sub
@@ -179,12 +179,12 @@ Namespace OmniaIS
                             "γb base - elica continua", "γs laterale compr. - elica continua", "γt totale - elica continua", "γst laterale traz. - elica continua"})
             End Sub
             Protected Overrides Sub Predefiniti()
-                ' infissi, trivellati, elica continua: R1, R2, R3 (2018: R3 in every column)
+                ' infissi, trivellati, elica continua: R1, R2, R3
                 Dim t As Double(,) = {{1.0, 1.45, 1.15}, {1.0, 1.45, 1.15}, {1.0, 1.45, 1.15}, {1.0, 1.6, 1.25},
                                       {1.0, 1.7, 1.35}, {1.0, 1.45, 1.15}, {1.0, 1.6, 1.3}, {1.0, 1.6, 1.25},
                                       {1.0, 1.6, 1.3}, {1.0, 1.45, 1.15}, {1.0, 1.55, 1.25}, {1.0, 1.6, 1.25}}
                 For r As Integer = 0 To 11
-                    If Anno >= 2018 Then Riga(t(r, 2), t(r, 2), t(r, 2)) Else Riga(t(r, 0), t(r, 1), t(r, 2))
+                    Riga(t(r, 0), t(r, 1), t(r, 2))
                 Next
             End Sub
             Private Property G(ByVal r As Integer, ByVal c As ColonnaResistenza) As Double
@@ -353,7 +353,7 @@ Namespace OmniaIS
                            {"γT"})
             End Sub
             Protected Overrides Sub Predefiniti()
-                If Anno >= 2018 Then Riga(1.3, 1.3, 1.3) Else Riga(1.0, 1.6, 1.3)
+                Riga(1.0, 1.6, 1.3)
             End Sub
             Public Property GammaT(ByVal c As ColonnaResistenza) As Double
                 Get
