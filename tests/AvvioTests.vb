@@ -3,7 +3,16 @@ Imports ObteRo
 
 ''' <summary>Runs Module1.Main once, as the program starts, and keeps what the main window showed.</summary>
 Public Class ProgrammaAvviato
+    Implements IDisposable
     Friend ReadOnly Menu As New List(Of String)
+    ''' <summary>
+    ''' At the end of the run the forms that the tests left are finalized here, while the runner still
+    ''' waits, instead of at a random collection in the middle of a later test or at exit.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+    End Sub
 
     Public Sub New()
         Dim chiudi As EventHandler = Nothing

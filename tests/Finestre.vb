@@ -27,6 +27,11 @@ Friend Module Finestre
         t.Start()
         Application.Run(f)
         guardia.Stop()
+        ' Windows left open (an editor whose owner was closed) are disposed here: Mono's finalizer of a
+        ' tool strip combo box of an undisposed form fails and ends the test run.
+        For Each resto As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            resto.Dispose()
+        Next
         If errore IsNot Nothing Then Throw New Exception(errore.Message, errore)
     End Sub
 
