@@ -89,43 +89,43 @@ Namespace OmniaIS
     Public Class CtrNorNTC14gen08TabCap6p2pI
         Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p2pI)
         Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p2pI(2008))
+            MyBase.New(New NorNTC14gen08.TabellaCap6p2pI())
         End Sub
     End Class
     Public Class CtrNorNTC14gen08TabCap6p2pII
         Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p2pII)
         Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p2pII(2008))
+            MyBase.New(New NorNTC14gen08.TabellaCap6p2pII())
         End Sub
     End Class
     Public Class CtrNorNTC14gen08TabCap6p4pII
         Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p4pII)
         Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p4pII(2008))
+            MyBase.New(New NorNTC14gen08.TabellaCap6p4pII())
         End Sub
     End Class
     Public Class CtrNorNTC14gen08TabCap6p4pIV
         Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p4pIV)
         Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p4pIV(2008))
+            MyBase.New(New NorNTC14gen08.TabellaCap6p4pIV())
         End Sub
     End Class
     Public Class CtrNorNTC14gen08TabCap6p4pVI
         Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p4pVI)
         Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p4pVI(2008))
+            MyBase.New(New NorNTC14gen08.TabellaCap6p4pVI())
         End Sub
     End Class
     Public Class CtrNorNTC14gen08TabCap6p6pI
         Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p6pI)
         Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p6pI(2008))
+            MyBase.New(New NorNTC14gen08.TabellaCap6p6pI())
         End Sub
     End Class
     Public Class CtrNorNTC14gen08TabCap6p6pIII
         Inherits CtrNorTabella(Of NorNTC14gen08.TabellaCap6p6pIII)
         Public Sub New()
-            MyBase.New(New NorNTC14gen08.TabellaCap6p6pIII(2008))
+            MyBase.New(New NorNTC14gen08.TabellaCap6p6pIII())
         End Sub
     End Class
 

@@ -7,11 +7,8 @@ Namespace OmniaIS
         ''' <summary>A code table shown as a grid: fixed rows, or rows of pairs that can be added (Variabile).</summary>
         Public MustInherit Class TabellaNorma
             Protected ReadOnly m_v As New List(Of Double())
-            ''' <summary>Code edition whose values are the defaults (2008).</summary>
-            Public ReadOnly Anno As Integer
             Private ReadOnly m_titolo As String, m_colonne As String(), m_righe As String()
-            Protected Sub New(ByVal anno As Integer, ByVal titolo As String, ByVal colonne As String(), ByVal righe As String())
-                Me.Anno = anno
+            Protected Sub New(ByVal titolo As String, ByVal colonne As String(), ByVal righe As String())
                 m_titolo = titolo : m_colonne = colonne : m_righe = righe
                 Predefiniti()
             End Sub
@@ -78,8 +75,8 @@ Namespace OmniaIS
         ''' <summary>Table 6.2.I: partial factors of the actions (EQU, A1 = STR, A2 = GEO).</summary>
         Public Class TabellaCap6p2pI
             Inherits TabellaNorma
-            Public Sub New(Optional ByVal anno As Integer = 2008)
-                MyBase.New(anno, "Tab. 6.2.I - Coefficienti parziali per le azioni", {"EQU", "A1 (STR)", "A2 (GEO)"},
+            Public Sub New()
+                MyBase.New("Tab. 6.2.I - Coefficienti parziali per le azioni", {"EQU", "A1 (STR)", "A2 (GEO)"},
                            {"γG1 favorevole", "γG1 sfavorevole", "γG2 favorevole", "γG2 sfavorevole", "γQi favorevole", "γQi sfavorevole"})
             End Sub
             Protected Overrides Sub Predefiniti()
@@ -117,8 +114,8 @@ Namespace OmniaIS
         ''' <summary>Table 6.2.II: partial factors of the soil parameters (M1, M2).</summary>
         Public Class TabellaCap6p2pII
             Inherits TabellaNorma
-            Public Sub New(Optional ByVal anno As Integer = 2008)
-                MyBase.New(anno, "Tab. 6.2.II - Coefficienti parziali per i parametri geotecnici del terreno", {"M1", "M2"},
+            Public Sub New()
+                MyBase.New("Tab. 6.2.II - Coefficienti parziali per i parametri geotecnici del terreno", {"M1", "M2"},
                            {"γφ' (tan φ'k)", "γc' (c'k)", "γcu (cuk)", "γqu (qu)", "γγ (peso unità di volume)"})
             End Sub
             Protected Overrides Sub Predefiniti()
@@ -172,8 +169,8 @@ Namespace OmniaIS
         ''' </summary>
         Public Class TabellaCap6p4pII
             Inherits TabellaNorma
-            Public Sub New(Optional ByVal anno As Integer = 2008)
-                MyBase.New(anno, "Tab. 6.4.II - Coefficienti parziali per le resistenze di pali soggetti a carichi assiali", {"R1", "R2", "R3"},
+            Public Sub New()
+                MyBase.New("Tab. 6.4.II - Coefficienti parziali per le resistenze di pali soggetti a carichi assiali", {"R1", "R2", "R3"},
                            {"γb base - infissi", "γs laterale compr. - infissi", "γt totale - infissi", "γst laterale traz. - infissi",
                             "γb base - trivellati", "γs laterale compr. - trivellati", "γt totale - trivellati", "γst laterale traz. - trivellati",
                             "γb base - elica continua", "γs laterale compr. - elica continua", "γt totale - elica continua", "γst laterale traz. - elica continua"})
@@ -296,8 +293,8 @@ Namespace OmniaIS
         ''' <summary>A table of (n, factor, factor) rows: number of verticals and two correlation factors.</summary>
         Public MustInherit Class TabellaCoppie
             Inherits TabellaNorma
-            Protected Sub New(ByVal anno As Integer, ByVal titolo As String, ByVal colonne As String())
-                MyBase.New(anno, titolo, colonne, Nothing)
+            Protected Sub New(ByVal titolo As String, ByVal colonne As String())
+                MyBase.New(titolo, colonne, Nothing)
             End Sub
             Public Property NumeroCoppie As Integer
                 Get
@@ -320,8 +317,8 @@ Namespace OmniaIS
         ''' <summary>Table 6.4.IV: correlation factors xi3 (mean) and xi4 (minimum) by number of verticals.</summary>
         Public Class TabellaCap6p4pIV
             Inherits TabellaCoppie
-            Public Sub New(Optional ByVal anno As Integer = 2008)
-                MyBase.New(anno, "Tab. 6.4.IV - Fattori di correlazione ξ per il numero di verticali indagate", {"n", "ξ3", "ξ4"})
+            Public Sub New()
+                MyBase.New("Tab. 6.4.IV - Fattori di correlazione ξ per il numero di verticali indagate", {"n", "ξ3", "ξ4"})
             End Sub
             Protected Overrides Sub Predefiniti()
                 Riga(1, 1.7, 1.7) : Riga(2, 1.65, 1.55) : Riga(3, 1.6, 1.48) : Riga(4, 1.55, 1.42)
@@ -348,8 +345,8 @@ Namespace OmniaIS
         ''' <summary>Table 6.4.VI: partial factor of the transverse resistance of piles.</summary>
         Public Class TabellaCap6p4pVI
             Inherits TabellaNorma
-            Public Sub New(Optional ByVal anno As Integer = 2008)
-                MyBase.New(anno, "Tab. 6.4.VI - Coefficiente parziale γT per pali soggetti a carichi trasversali", {"R1", "R2", "R3"},
+            Public Sub New()
+                MyBase.New("Tab. 6.4.VI - Coefficiente parziale γT per pali soggetti a carichi trasversali", {"R1", "R2", "R3"},
                            {"γT"})
             End Sub
             Protected Overrides Sub Predefiniti()
@@ -368,8 +365,8 @@ Namespace OmniaIS
         ''' <summary>Table 6.6.I: partial factors of the resistance of ground anchors (temporary, permanent).</summary>
         Public Class TabellaCap6p6pI
             Inherits TabellaNorma
-            Public Sub New(Optional ByVal anno As Integer = 2008)
-                MyBase.New(anno, "Tab. 6.6.I - Coefficienti parziali per la resistenza degli ancoraggi", {"R3"},
+            Public Sub New()
+                MyBase.New("Tab. 6.6.I - Coefficienti parziali per la resistenza degli ancoraggi", {"R3"},
                            {"γRa,t temporanei", "γRa,p permanenti"})
             End Sub
             Protected Overrides Sub Predefiniti()
@@ -396,8 +393,8 @@ Namespace OmniaIS
         ''' <summary>Table 6.6.III: correlation factors xia3 (mean) and xia4 (minimum) for anchors.</summary>
         Public Class TabellaCap6p6pIII
             Inherits TabellaCoppie
-            Public Sub New(Optional ByVal anno As Integer = 2008)
-                MyBase.New(anno, "Tab. 6.6.III - Fattori di correlazione ξa per gli ancoraggi", {"n", "ξa3", "ξa4"})
+            Public Sub New()
+                MyBase.New("Tab. 6.6.III - Fattori di correlazione ξa per gli ancoraggi", {"n", "ξa3", "ξa4"})
             End Sub
             Protected Overrides Sub Predefiniti()
                 Riga(1, 1.8, 1.8) : Riga(2, 1.75, 1.7) : Riga(3, 1.7, 1.65) : Riga(4, 1.65, 1.6) : Riga(5, 1.6, 1.55)
@@ -423,37 +420,37 @@ Namespace OmniaIS
         ' Code tables with the values of this edition (a new copy each time).
         Public Shared ReadOnly Property TabCap6p2pI As TabellaCap6p2pI
             Get
-                Return New TabellaCap6p2pI(2008)
+                Return New TabellaCap6p2pI()
             End Get
         End Property
         Public Shared ReadOnly Property TabCap6p2pII As TabellaCap6p2pII
             Get
-                Return New TabellaCap6p2pII(2008)
+                Return New TabellaCap6p2pII()
             End Get
         End Property
         Public Shared ReadOnly Property TabCap6p4pII As TabellaCap6p4pII
             Get
-                Return New TabellaCap6p4pII(2008)
+                Return New TabellaCap6p4pII()
             End Get
         End Property
         Public Shared ReadOnly Property TabCap6p4pIV As TabellaCap6p4pIV
             Get
-                Return New TabellaCap6p4pIV(2008)
+                Return New TabellaCap6p4pIV()
             End Get
         End Property
         Public Shared ReadOnly Property TabCap6p4pVI As TabellaCap6p4pVI
             Get
-                Return New TabellaCap6p4pVI(2008)
+                Return New TabellaCap6p4pVI()
             End Get
         End Property
         Public Shared ReadOnly Property TabCap6p6pI As TabellaCap6p6pI
             Get
-                Return New TabellaCap6p6pI(2008)
+                Return New TabellaCap6p6pI()
             End Get
         End Property
         Public Shared ReadOnly Property TabCap6p6pIII As TabellaCap6p6pIII
             Get
-                Return New TabellaCap6p6pIII(2008)
+                Return New TabellaCap6p6pIII()
             End Get
         End Property
 
