@@ -1,6 +1,7 @@
-' Stand-in for the maker's library p_leggi3D: readers of the files of a 3D structural model (written by the
-' structural program in the working folder) used by ImportaEsporta's command-line import and the seismic
-' dialogs. Each file is plain text, one record a line: "key=value" for single values and
+' Stand-in for the maker's library p_leggi3D: readers of the files of a 3D structural model in the working
+' folder, used by File > Aggiorna sollecitazioni, the seismic import of the code dialog and ImportaEsporta's
+' command-line import. The names and format below are this stand-in's own (the structural program's are not
+' known). Each file is plain text, one record a line: "key=value" for single values and
 ' "record;field;field..." for table rows (decimal point, '#' starts a comment line):
 '   casi.cas       approccio=1 | caso;name;type(slu, slu_fon, slu_geo, rara, freq, qperm);sextets;seismic(0/1);description
 '   struttur.str   localita=..., latitudine, longitudine, VN, ST, suolo, PVRprogetto, PVResercizio, ag_progetto,
