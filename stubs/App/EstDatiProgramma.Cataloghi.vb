@@ -72,7 +72,7 @@ Namespace OmniaIS
             Return Nothing
         End Function
 
-        ''' <summary>Lets the user choose an entry of a library (may delete entries); Nothing when none is chosen.</summary>
+        ''' <summary>Lets the user choose an entry of a library; Nothing when none is chosen.</summary>
         Private Function LibreriaScegli(ByVal libr As String, ByVal titolo As String) As Object
             Dim voci As New List(Of KeyValuePair(Of String, Object))
             For Each nf As String In FileLibreria(libr)
@@ -99,18 +99,8 @@ Namespace OmniaIS
                 Dim basso As New FlowLayoutPanel() With {.Dock = DockStyle.Bottom, .Height = 36, .FlowDirection = FlowDirection.RightToLeft}
                 Dim annulla As New Button() With {.Text = "Annulla", .DialogResult = DialogResult.Cancel}
                 Dim ok As New Button() With {.Text = "OK", .DialogResult = DialogResult.OK}
-                Dim elimina As New Button() With {.Text = "Elimina"}
-                AddHandler elimina.Click, Sub(s, e)
-                                              Dim i As Integer = lst.SelectedIndex
-                                              If i < 0 Then Return
-                                              If MessageBox.Show(f, "Eliminare """ & CStr(lst.Items(i)) & """ dalla libreria?", m_titolo, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return
-                                              File.Delete(voci(i).Key)
-                                              voci.RemoveAt(i)
-                                              lst.Items.RemoveAt(i)
-                                              If lst.Items.Count > 0 Then lst.SelectedIndex = Math.Min(i, lst.Items.Count - 1)
-                                          End Sub
                 AddHandler lst.DoubleClick, Sub(s, e) If lst.SelectedIndex >= 0 Then f.DialogResult = DialogResult.OK
-                basso.Controls.AddRange(New Control() {annulla, ok, elimina})
+                basso.Controls.AddRange(New Control() {annulla, ok})
                 f.Controls.Add(lst)
                 f.Controls.Add(basso)
                 f.AcceptButton = ok : f.CancelButton = annulla

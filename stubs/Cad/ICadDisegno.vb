@@ -284,15 +284,10 @@ Namespace OmniaIS
             sc.Salva(nomefile)
         End Sub
 
-        ' Saves a picture of the drawing (JPEG, or PNG/BMP by extension) whose longer side is dimpix pixels.
+        ' Saves a JPEG picture of the drawing whose longer side is dimpix pixels.
         Public Sub SalvaImmagine(ByVal nomefile As String, ByVal dimpix As Integer)
             Using b As Bitmap = Cad.ImmagineBitmap(Me, dimpix)
-                Dim fmt As Imaging.ImageFormat = Imaging.ImageFormat.Jpeg
-                Select Case IO.Path.GetExtension(nomefile).ToLowerInvariant()
-                    Case ".png" : fmt = Imaging.ImageFormat.Png
-                    Case ".bmp" : fmt = Imaging.ImageFormat.Bmp
-                End Select
-                b.Save(nomefile, fmt)
+                b.Save(nomefile, Imaging.ImageFormat.Jpeg)
             End Using
         End Sub
     End Class
