@@ -76,6 +76,13 @@ Public Class CalcoloTests
         End Function
     End Class
 
+    ''' <summary>Base resistance of pile 1 in case 2 (SLE: no partial factors): qb = 9 su + sigma_v in the clay at
+    ''' -800 (500 of sand, 300 of clay above, the water table off) on the base area.</summary>
+    Private Shared Function QbcAttesa() As Double
+        Dim sv As Double = 500 * g_db.tt2_gd(0) + 300 * g_db.tt2_gd(1)
+        Return (9 * g_db.tt2_su(1, 0) + sv) * Math.PI * g_db.tc2_db0(0) ^ 2 / 4
+    End Function
+
     Private Shared Function Errori(ByVal righe As List(Of String)) As IEnumerable(Of String)
         Return righe.Where(Function(r) r.StartsWith("Errore") OrElse r.StartsWith("Avviso"))
     End Function
@@ -92,7 +99,8 @@ Public Class CalcoloTests
                 Assert.DoesNotContain("Verifiche strutturali.", righe)
                 Dim qs0 As Double = g_ri.pm3_ver_por_QscParz_(0, 0, 0), qs1 As Double = g_ri.pm3_ver_por_QscParz_(0, 0, 1)
                 Dim qb As Double = g_ri.pm3_ver_por_Qbc_(0, 0)
-                Assert.True(qs0 > 0 AndAlso qs1 > 0 AndAlso qb > 0)
+                Assert.True(qs0 > 0 AndAlso qs1 > 0)
+                Assert.Equal(QbcAttesa(), g_ri.pm3_ver_por_Qbc_(1, 0), 6)
                 For ipm As Integer = 0 To 1
                     Dim iv As Integer = g_ri.pm3_ver_ind_(0, ipm, TipoVerificaPalo.GeoCapacitaPortante)
                     Assert.Equal(qs0 + qs1 + qb, g_ri.pm3_ver_rd_(0, 0, ipm, iv), 6)
@@ -104,13 +112,14 @@ Public Class CalcoloTests
                 Assert.Empty(Errori(Calcola(p.m_calc_calcolageo)))
                 Assert.Equal(qs0, g_ri.pm3_ver_por_QscParz_(0, 0, 0), 6)
                 Assert.True(g_ri.pm3_ver_por_QscParz_(0, 0, 1) > qs1)
-                Assert.True(g_ri.pm3_ver_por_Qbc_(0, 0) > qb)
+                Assert.Equal(QbcAttesa(), g_ri.pm3_ver_por_Qbc_(1, 0), 6)
             End Sub)
     End Sub
 
     <Fact>
     Public Sub Calcola_tutto_dalla_barra_carica_i_pali_e_li_verifica()
         ProgettoDuePali()
+        g_db.cc3_soll_pm_Nz(0, 0, 1, 50000.0)
         Esegui(New Principale(),
             Sub(f)
                 Dim p As Principale = CType(f, Principale)
@@ -134,6 +143,8 @@ Public Class CalcoloTests
                 Assert.True(g_ri.dv3_rd_(0, 0, iv, 0, kmin) > 0)
                 Assert.Equal(g_ri.pm3_soll_val(g_db, 0, kmin, 0, 0, TipoSollecitazionePalo.MomYAss), g_ri.pm3_ver_sd_(0, 0, 0, iv), 2)
                 Assert.Equal(fs(kmin), g_ri.pm3_ver_fs_(0, 0, 0, iv), 6)
+                ' Pile 2 pulled by 500 kN: its 8 bars of 14 mm carry As fyk / 1.15 = 482 kN, so its check fails.
+                Assert.Equal(0.0, g_ri.pm3_ver_fs_(0, 0, 1, g_ri.pm3_ver_ind_(0, 1, TipoVerificaPalo.CaSluMom)))
             End Sub)
     End Sub
 
@@ -179,7 +190,7 @@ Public Class CalcoloTests
                 annulla.Stop()
             End Sub)
         Assert.Equal("Salva relazione", chiesto)
-        Assert.True(g_ri.pm3_ver_por_Qbc_(0, 0) > 0)
+        Assert.Equal(QbcAttesa(), g_ri.pm3_ver_por_Qbc_(1, 0), 6)
     End Sub
 
     <Fact>

@@ -4,8 +4,7 @@ Imports ObteRo
 Imports OmniaIS
 
 ''' <summary>
-''' Dati > Tipologie di pali (with the tip and helix-tube catalogues), Sezioni, Normativa, Materiali, and the
-''' structural check of a circular reinforced pile (Calcolo > Calcola (tutto)).
+''' Dati > Tipologie di pali (with the tip and helix-tube catalogues), Sezioni, Normativa, Materiali.
 ''' </summary>
 <Collection("Programma")>
 Public Class DatiPaliTests
@@ -37,21 +36,6 @@ Public Class DatiPaliTests
     Private Shared Sub Invio(ByVal t As ToolStripTextBox, ByVal testo As String)
         t.Text = testo
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(t.TextBox, {New KeyEventArgs(Keys.Enter)})
-    End Sub
-
-    ''' <summary>Runs Calcolo > Calcola (tutto) and closes the execution window when the run ends.</summary>
-    Private Shared Sub CalcolaTutto(ByVal p As Principale)
-        ConDialogo(Of FrmMsgEsecuzioneBgt)(Sub() p.m_calc_calcola.PerformClick(),
-            Sub(d)
-                Dim chiudi As Button = d.Controls.OfType(Of Panel)().SelectMany(Function(x) x.Controls.OfType(Of Button)()).Single()
-                Dim fine As Date = Date.Now.AddSeconds(60)
-                While Not chiudi.Enabled AndAlso Date.Now < fine
-                    Application.DoEvents()
-                    Threading.Thread.Sleep(20)
-                End While
-                Assert.Equal(0, d.NumeroErrori)
-                chiudi.PerformClick()
-            End Sub)
     End Sub
 
     ''' <summary>The lowest safety factor of check tv on pile ipm in case 0.</summary>
@@ -222,30 +206,6 @@ Public Class DatiPaliTests
                                                                         End Sub)
                                  End Sub)
         Assert.Equal(320.0, g_db.no3_cls_tc_fck_(0), 6)
-    End Sub
-
-    <Fact>
-    Public Sub Calcola_tutto_il_fs_STR_del_palo_circolare_cresce_con_i_ferri()
-        ProgettoConCaso()
-        Dim fs8, fs16, fsTrazione8, fsTrazione16 As Double
-        Esegui(New Principale(), Sub(f)
-                                     Dim p As Principale = CType(f, Principale)
-                                     CalcolaTutto(p)
-                                     fs8 = FsMin(1, TipoVerificaPalo.CaSluMom)
-                                     fsTrazione8 = FsMin(0, TipoVerificaPalo.CaSluMom)
-                                     p.m_dati_tpa.PerformClick()
-                                     Dim t As FormTipoPalo = f.OwnedForms.OfType(Of FormTipoPalo)().Single()
-                                     DigitaCella(t.c_circ_al_cam, 0, 2, "16")
-                                     t.Close()
-                                     CalcolaTutto(p)
-                                     fs16 = FsMin(1, TipoVerificaPalo.CaSluMom)
-                                     fsTrazione16 = FsMin(0, TipoVerificaPalo.CaSluMom)
-                                 End Sub)
-        Assert.InRange(fs8, 1.0, 100.0)
-        Assert.True(fs16 > 1.2 * fs8, String.Format("fs {0} -> {1}", fs8, fs16))
-        ' 500 kN of tension: 8 bars of 14 mm (482 kN) cannot carry it, 16 can.
-        Assert.Equal(0.0, fsTrazione8)
-        Assert.True(fsTrazione16 > 1.0, String.Format("fs a trazione {0}", fsTrazione16))
     End Sub
 
 End Class

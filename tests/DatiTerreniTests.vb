@@ -142,6 +142,8 @@ Public Class DatiTerreniTests
                                          Dim s As FormProveSpt = Apri(Of FormProveSpt)(p, p.m_dati_pro_spt)
                                          s.c_bt_agg.PerformClick()
                                          Dim ipr As Integer = g_db.ps2_nro - 1
+                                         ' Two readings, so that the diagram spans a depth.
+                                         s.c_spt_agg.PerformClick()
                                          s.c_spt_agg.PerformClick()
                                          Dim ipt As Integer = g_db.ps2_ptnro(ipr) - 1
                                          Digita(s.c_spt, ipt, 1, "23")
@@ -150,8 +152,27 @@ Public Class DatiTerreniTests
                                          ConFileDialog(Sub() s.c_cmcad_espjpg.PerformClick(), Path.Combine(cartella, "spt.jpg"))
                                          ConFileDialog(Sub() s.c_cmcad_espdxf.PerformClick(), Path.Combine(cartella, "spt.dxf"))
                                      End Sub)
-            Assert.True(New FileInfo(Path.Combine(cartella, "spt.jpg")).Length > 0)
-            Assert.Contains("EOF", File.ReadAllText(Path.Combine(cartella, "spt.dxf")))
+            ' The red line of the readings runs from N = 0 on the axis at the top to N = 23 at the foot, as wide
+            ' as the diagram (ParDouble(15) times its depth): in the drawing, and in the picture at its scale.
+            Dim ip As Integer = g_db.ps2_nro - 1
+            Dim z0 As Double = g_db.ps2_ptz(ip, 0), z1 As Double = g_db.ps2_ptz(ip, 1)
+            Dim largo As Double = g_dp.ParGlo(0).ParDouble(15) * (z0 - z1)
+            Dim r As New DXFLettoreGeometria
+            Using s As New StreamReader(Path.Combine(cartella, "spt.dxf"))
+                r.Leggi(s)
+            End Using
+            Assert.Contains(r.Segmenti2D, Function(l) l.p0.x = 0 AndAlso l.p0.y = z0 AndAlso Math.Abs(l.p1.x - largo) < 0.01 AndAlso l.p1.y = z1)
+            Using bm As New Drawing.Bitmap(Path.Combine(cartella, "spt.jpg"))
+                Assert.Equal(1000, Math.Max(bm.Width, bm.Height))
+                Dim xs As New List(Of Integer), ys As New List(Of Integer)
+                For x As Integer = 0 To bm.Width - 1
+                    For y As Integer = 0 To bm.Height - 1
+                        Dim c As Drawing.Color = bm.GetPixel(x, y)
+                        If c.R > 200 AndAlso c.G < 60 AndAlso c.B < 60 Then xs.Add(x) : ys.Add(y)
+                    Next
+                Next
+                Assert.Equal(largo / (z0 - z1), (xs.Max() - xs.Min()) / (ys.Max() - ys.Min()), 1)
+            End Using
         Finally
             Directory.Delete(cartella, True)
         End Try
@@ -203,6 +224,52 @@ Public Class DatiTerreniTests
                                      Assert.Equal(attivo, Dentro(Of CheckedListBox)(scheda).GetItemChecked(0))
                                      If conCoef Then Assert.Equal(1.25, Double.Parse(Coefficiente(scheda).Text), 9)
                                  End Sub)
+    End Sub
+
+    ''' <summary>Picks a value for the data item nome of the method shown, as the property grid writes it.</summary>
+    Private Shared Sub Imposta(ByVal g As PropertyGrid, ByVal nome As String, ByVal valore As Object)
+        Dim pd As System.ComponentModel.PropertyDescriptor = System.ComponentModel.TypeDescriptor.GetProperties(g.SelectedObject)(nome)
+        If pd Is Nothing Then
+            ' The grid may hold the object shown; its items carry the descriptors it edits with.
+            Dim gi As GridItem = g.SelectedGridItem
+            While gi.Parent IsNot Nothing : gi = gi.Parent : End While
+            pd = gi.GridItems.Cast(Of GridItem)().SelectMany(Function(c) c.GridItems.Cast(Of GridItem)()).Single(Function(c) c.Label = nome).PropertyDescriptor
+        End If
+        pd.SetValue(g.SelectedObject, valore)
+    End Sub
+
+    ''' <summary>
+    ''' Dati > Schede Tr: Broms' limit-load rule, edited in the sheet editor, is kept in the sheet, and the
+    ''' preview of the sample pile in clay (800 long, 60 wide; su 0.4, phi 20, gamma 0.0015) follows it:
+    ''' 9 su below 1.5 D, then 3 Kp sigma'v over the whole length.
+    ''' </summary>
+    <Fact>
+    Public Sub Scheda_Tr_Broms_3_Kp_da_al_palo_di_esempio_in_argilla_la_resistenza_drenata_al_posto_di_9_su()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                          Dim fo As FormSchedeTr = Apri(Of FormSchedeTr)(p, p.m_dati_rtr_tr)
+                          Dim s As CtrPaloScheda = Dentro(Of CtrPaloScheda)(fo)
+                          Dim lista As CheckedListBox = Dentro(Of CheckedListBox)(s)
+                          Dim i As Integer = lista.Items.IndexOf("Broms")
+                          lista.SelectedIndex = i
+                          lista.SetItemChecked(i, True)
+                          Dim risultato = Function() As Double
+                                              ' Choosing the sample soil refreshes the preview.
+                                              fo.c_tool_tipostr.SelectedIndex = 0
+                                              fo.c_tool_tipostr.SelectedIndex = 1
+                                              Dim t As String = s.Controls.OfType(Of Label)().Single().Text
+                                              Dim m = Text.RegularExpressions.Regex.Match(t, "TrcTrasl = (\S+)")
+                                              Assert.True(m.Success, t)
+                                              Return Double.Parse(m.Groups(1).Value, Globalization.CultureInfo.CurrentCulture)
+                                          End Function
+                          Dim argilla As Double = risultato()
+                          Imposta(Dentro(Of PropertyGrid)(s), "MetPl", GeoPaloMetTrBroms.MetodoPl.Kp3)
+                          Assert.Equal(GeoPaloMetTrBroms.MetodoPl.Kp3, g_db.tr2_broms_mpl(0))
+                          Dim drenato As Double = risultato()
+                          ' 9 su D (L - 1.5 D), then 3 Kp gamma D L^2 / 2 with Kp = tan^2(45 + phi / 2).
+                          Assert.InRange(argilla / (9 * 0.4 * 60 * (800 - 1.5 * 60)), 0.99, 1.01)
+                          Assert.InRange(drenato / (3 * Math.Tan(Math.PI * 55 / 180) ^ 2 * 0.0015 * 60 * 800 ^ 2 / 2), 0.99, 1.01)
+                      End Sub)
     End Sub
 
     <Fact>
@@ -372,20 +439,27 @@ Public Class DatiTerreniTests
         Assert.Equal(-1, g_db.pm2_isqs(0, 0))
     End Sub
 
-    ''' <summary>A sheet dropped on a pile of the plan opens DlgAssegnaSchedaPunto set up for that pile and sheet.</summary>
+    ''' <summary>
+    ''' A sheet of Dati > Schede Ks dropped on pile 2 of the plan (the data the list's drag carries, let go
+    ''' over the pile) opens DlgAssegnaSchedaPunto for that pile and sheet; OK gives it to the ticked layer.
+    ''' </summary>
     <Fact>
     Public Sub Scheda_trascinata_su_un_palo_va_agli_strati_spuntati()
         g_db.db3_db_reset()
-        Dim d As New DlgAssegnaSchedaPunto
-        d.DlgPuntoMaglia = 0
-        d.DlgTipoScheda = TipoSchedaCalcolo.Ks
-        d.DlgIndiceScheda = 0
-        Esegui(d, Sub(f)
-                      Scegli(d.c_sch, 0, 2, True)
-                      d.c_bt_ok.PerformClick()
-                  End Sub)
-        Assert.Equal(0, g_db.pm2_isks(0, 0))
-        Assert.Equal(-1, g_db.pm2_isks(1, 0))
+        ConPrincipale(Sub(p)
+                          Dim lista As ListBox = Apri(Of FormSchedeKs)(p, p.m_dati_rtr_ks).c_lstsks
+                          Dim dati As New DataObject()
+                          dati.SetData(GetType(PrxLstSchedaCalcolo), lista.Items(0))
+                          Dim q As Drawing.Point = p.c_cad.PointToScreen(p.c_cad.CadPuntoFormDaReale(g_db.pm2_xpm(1), g_db.pm2_ypm(1)))
+                          Dim rilascia As Reflection.MethodInfo = GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                          ConDialogo(Of DlgAssegnaSchedaPunto)(Sub() rilascia.Invoke(p.c_cad, {New DragEventArgs(dati, 1, q.X, q.Y, DragDropEffects.Copy, DragDropEffects.Copy)}),
+                                                               Sub(d)
+                                                                   Scegli(d.c_sch, 0, 2, True)
+                                                                   d.c_bt_ok.PerformClick()
+                                                               End Sub)
+                      End Sub)
+        Assert.Equal(0, g_db.pm2_isks(1, 0))
+        Assert.Equal(-1, g_db.pm2_isks(0, 0))
     End Sub
 
     <Fact>

@@ -52,6 +52,8 @@ Public Class FileStrumentiTests
                                      p.m_file_nuovo.PerformClick()
                                      Assert.Equal(4, g_db.pm2_nro)
                                      Assert.Equal(String.Empty, g_dp.NomeFile)
+                                     ' Read over an emptied database, a key that Apri misses stays empty and the copy below differs.
+                                     g_db.db3_db_azzera()
                                      ConFileDialog(Sub() p.m_file_apri.PerformClick(), f1)
                                      Assert.Contains("prova.pe", p.Text)
                                  End Sub)
@@ -66,19 +68,6 @@ Public Class FileStrumentiTests
         ' Every value written comes back: saving what was read gives the same file.
         ApriSalva.file_salva(f2)
         Assert.Equal(File.ReadAllLines(f1), File.ReadAllLines(f2))
-    End Sub
-
-    <Fact>
-    Public Sub Apri_legge_ogni_valore_che_Salva_scrive()
-        ' Read over an emptied database, a key that file_apri misses stays empty and the copy differs.
-        PreparaProgetto()
-        Dim f1 As String = Path.Combine(m_dir, "a.pe"), f2 As String = Path.Combine(m_dir, "b.pe")
-        ApriSalva.file_salva(f1)
-        g_db.db3_db_azzera()
-        ApriSalva.file_apri(f1)
-        ApriSalva.file_salva(f2)
-        Dim a As String() = File.ReadAllLines(f1), b As String() = File.ReadAllLines(f2)
-        Assert.Equal(a, b)
     End Sub
 
     <Fact>
