@@ -228,7 +228,7 @@ Public Class FormStratigrafie
         c_cm_slu.NumValore = g_db.st2_cm_slu(m_ist)
         c_cm_slei.NumValore = g_db.st2_cm_slei(m_ist)
         c_cm_slel.NumValore = g_db.st2_cm_slel(m_ist)
-        c_pfd.NumValore = g_db.st2_pfd(m_ist)
+        c_pfd.NumValore = UMis.ConvertiTempo(g_db.st2_pfd(m_ist), UMis.UnitaTempo.secondi, UMis.UnitaTempo.Giorni)
     End Sub
 
 
@@ -720,7 +720,7 @@ Public Class FormStratigrafie
 
     Private Sub c_pfd_ISNumTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_pfd.ISNumTextChanged
         If m_DisattivaEvento Then Exit Sub
-        g_db.st2_pfd(m_ist) = c_pfd.NumValore
+        g_db.st2_pfd(m_ist) = UMis.ConvertiTempo(c_pfd.NumValore, UMis.UnitaTempo.Giorni, UMis.UnitaTempo.secondi)
         m_DisattivaEvento = True
         CtrAggiorna()
         c_lststr.Invalidate()

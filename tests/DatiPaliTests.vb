@@ -192,10 +192,14 @@ Public Class DatiPaliTests
                                                                         For i As Integer = 0 To 11
                                                                             DigitaGriglia(d.c_tab_c6p4pII, i, 2, (2 * d.c_tab_c6p4pII.TabDati.Valore(i, 2)).ToString(Globalization.CultureInfo.CurrentCulture))
                                                                         Next
+                                                                        ' the nominal life is shown and typed in years
+                                                                        Assert.Equal("50", d.c_sism_vn.Text)
+                                                                        d.c_sism_vn.Text = "100"
                                                                         d.c_bt_ok.PerformClick()
                                                                     End Sub)
                                  End Sub)
         Assert.Equal(2.3, g_db.no2_n08_tab6p4pii_r3_gbci, 6)
+        Assert.Equal(100.0, g_db.no2_n08_sism_vn, 6)
         Calcoli.verifica_tutto(g_db, g_ri, New FrmMsgEsecuzioneBgt(), True)
         Assert.Equal(fs0 / 2, FsMin(1, TipoVerificaPalo.GeoCapacitaPortante), 2)
     End Sub

@@ -91,6 +91,11 @@ Public Class DatiTerreniTests
                                      Assert.Equal(gt, g_db.tt2_gt(0))
                                      Assert.Equal(31.0, g_db.tt2_fi(0, 0), 9)
                                      Assert.Equal(c, g_db.tt2_c(0, 0))
+                                     ' Vs, kept in m/s, is shown and typed in mm/s.
+                                     t.c_tab.SelectedTab = t.c_tab_alt
+                                     Assert.Equal(g_db.tt2_vs(0) * 1000, Double.Parse(t.c_tervs.Text), 9)
+                                     t.c_tervs.Text = "250000"
+                                     Assert.Equal(250.0, g_db.tt2_vs(0), 9)
                                  End Sub)
     End Sub
 
@@ -106,6 +111,9 @@ Public Class DatiTerreniTests
                                      Assert.Equal(nuovo, g_db.st3_strato_z1_(0, 0), 6)
                                      Digita(s.c_stra, 0, 1, ((z0 + 100) / 100).ToString(Globalization.CultureInfo.InvariantCulture))
                                      Assert.Equal(nuovo, g_db.st3_strato_z1_(0, 0), 6)
+                                     ' The fundamental period is typed and kept in seconds.
+                                     s.c_pfd.Text = "0.8"
+                                     Assert.Equal(0.8, g_db.st2_pfd(0), 9)
                                  End Sub)
     End Sub
 

@@ -3,7 +3,8 @@
 ' (acceleration, time, velocity) that the program calls.
 '
 ' Internal units of the program (what DBPalificate stores): cm, daN, daN*cm, daN/cm2, daN/cm3,
-' degrees; acceleration in multiples of g, time in years, velocity in m/s.
+' degrees; acceleration in multiples of g. The program's own conversions fix two more: time in days and
+' velocity in mm/s (it turns the years and m/s it stores into these before filling a field, and back).
 ' Each dimension has a list of units; index 0 is the internal unit (factor 1) except where the
 ' Unita* enums fix the order. A value v (internal) shown in unit i is v / Fattore(i).
 Imports System.Globalization
@@ -97,7 +98,6 @@ Namespace OmniaIS
 
         Private Shared Function CreaTabella() As Dictionary(Of Dimensione, Unita())
             Const G As Double = 9.80665 ' m/s2
-            Const ANNO As Double = 365.25 * 86400.0 ' s
             Dim t As New Dictionary(Of Dimensione, Unita())
             t(Dimensione.Nessuna) = {New Unita("", 1)}
             t(Dimensione.Angolo) = {New Unita("°", 1), New Unita("rad", 180.0 / Math.PI)}
@@ -108,10 +108,10 @@ Namespace OmniaIS
             t(Dimensione.Coppia) = {New Unita("daN·cm", 1), New Unita("kN·m", 10000.0), New Unita("daN·m", 100), New Unita("N·m", 10), New Unita("kN·cm", 100)}
             t(Dimensione.Pressione) = {New Unita("daN/cm²", 1), New Unita("kN/m²", 0.01), New Unita("MPa", 10), New Unita("kg/cm²", 0.980665), New Unita("kPa", 0.01)}
             t(Dimensione.PesoDiVolume) = {New Unita("daN/cm³", 1), New Unita("kN/m³", 0.0001), New Unita("daN/m³", 0.000001), New Unita("t/m³", 0.000980665)}
-            ' Time: internal unit is the year; order fixed by UnitaTempo.
-            t(Dimensione.Tempo) = {New Unita("s", 1 / ANNO), New Unita("giorni", 86400.0 / ANNO), New Unita("anni", 1)}
-            ' Velocity: internal unit m/s; order fixed by UnitaVelocita.
-            t(Dimensione.Velocita) = {New Unita("m/s", 1), New Unita("cm/s", 0.01), New Unita("mm/s", 0.001)}
+            ' Time: internal unit is the day; order fixed by UnitaTempo.
+            t(Dimensione.Tempo) = {New Unita("s", 1 / 86400.0), New Unita("giorni", 1), New Unita("anni", 365.25)}
+            ' Velocity: internal unit mm/s; order fixed by UnitaVelocita.
+            t(Dimensione.Velocita) = {New Unita("m/s", 1000), New Unita("cm/s", 10), New Unita("mm/s", 1)}
             ' Acceleration: internal unit g; order fixed by UnitaAccelerazione.
             t(Dimensione.Accelerazione) = {New Unita("g", 1), New Unita("m/s²", 1 / G), New Unita("cm/s²", 0.01 / G), New Unita("dm/s²", 0.1 / G), New Unita("%g", 0.01)}
             Return t
