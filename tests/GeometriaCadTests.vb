@@ -422,6 +422,12 @@ Public Class GeometriaCadTests
                                                                    d.c_conf.GriAttivaNulla()
                                                                    d.c_conf_agg.PerformClick()
                                                                    d.c_bt_calc.PerformClick()
+                                                                   ' The drawing's safety factor of the raft alone: its limit pressure on the effective sides, over the load.
+                                                                   Dim dir As String = CartellaTemp(), dxf As String = Path.Combine(dir, "mista.dxf")
+                                                                   d.c_cad.CadEsportaDxf(dxf, New Cad.OpzEsportaDxf)
+                                                                   Dim fs As String = System.Text.RegularExpressions.Regex.Match(File.ReadAllText(dxf), "f\.s\. platea SLU: (\S+)").Groups(1).Value
+                                                                   Directory.Delete(dir, True)
+                                                                   Assert.InRange(Double.Parse(fs), 0.1, 100.0)
                                                                    d.c_tab0.SelectedTab = d.c_tab0_p1
                                                                    Assert.True(d.c_web_rel.Visible)
                                                                    Assert.False(d.c_lab_rel.Visible)

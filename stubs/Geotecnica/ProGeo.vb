@@ -114,10 +114,10 @@ Namespace OmniaIS
                     Dim v As Double
                     Return If(Qlim.TryGetValue(CLng(icas) * 1000 + isol, v), v, 0)
                 End Function
-                ''' <summary>Ratios of the effective sides (Meyerhof, B' = B - 2e) to the real ones.</summary>
+                ''' <summary>The effective sides (Meyerhof, B' = B - 2e) on which the limit pressure acts.</summary>
                 Public Sub PresAreaRidotta(ByVal icas As Integer, ByVal isol As Integer, ByVal sisma As Boolean, ByRef ax As Double, ByRef ay As Double)
                     Dim v As Double() = Nothing
-                    If Rid.TryGetValue(CLng(icas) * 1000 + isol, v) Then ax = v(0) : ay = v(1) Else ax = 1 : ay = 1
+                    If Rid.TryGetValue(CLng(icas) * 1000 + isol, v) Then ax = v(0) : ay = v(1) Else ax = 0 : ay = 0
                 End Sub
             End Class
 
@@ -143,7 +143,7 @@ Namespace OmniaIS
                         Dim ex As Double = 0, ey As Double = 0
                         If nz > 0 Then ex = Math.Abs(d.CasSolMomY(icas, isol)) / nz : ey = Math.Abs(d.CasSolMomX(icas, isol)) / nz
                         Dim bxr As Double = Math.Max(0, bx - 2 * ex), byr As Double = Math.Max(0, by - 2 * ey)
-                        Risultati.Rid(CLng(icas) * 1000 + isol) = New Double() {bxr / bx, byr / by}
+                        Risultati.Rid(CLng(icas) * 1000 + isol) = New Double() {bxr, byr}
                         Dim b As Double = Math.Min(bxr, byr), l As Double = Math.Max(bxr, byr)
                         Dim ql As Double = 0
                         If b > 0 Then
@@ -246,7 +246,8 @@ Namespace OmniaIS
                 Dim ist As IGeoStratigrafia = d.Stratigrafia()
                 Dim s0 As Double = ist.TensSigma1v0(d.FonX0, 0, d.FonZ0)
                 For isol = 0 To d.SolNumero - 1
-                    Dim q As Double = d.SolN(isol)
+                    ' SolN is the load on the footing: its mean pressure acts on the base.
+                    Dim q As Double = d.SolN(isol) / (b * l)
                     For Each m In d.Metodi
                         Dim ced As Double = 0
                         If m = ModMetodo.SPT AndAlso d.SptNum > 0 Then
