@@ -68,4 +68,38 @@ Public Class StubAuditTests
                                      End Try
                                  End Sub)
     End Sub
+
+    ''' <summary>
+    ''' Dati > Schede Qs, alpha method: above 200 kN/m² of su a driven precast pile takes the alpha
+    ''' the sheet gives for its material, so pile 1 in a stiff clay shows twice the shaft resistance
+    ''' when that alpha is doubled.
+    ''' </summary>
+    <Fact>
+    Public Sub Scheda_Qs_alfa_oltre_200_kPa_segue_il_valore_del_materiale()
+        g_db.db3_db_reset()
+        g_db.tt3_aggiungi_terreno(CategoriaTerreno.Coesivo)
+        g_db.db3_assegna_strato(0, 0, 1)
+        g_db.tt2_su(1, 0) = 2.5
+        Esegui(New Principale(), Sub(f)
+                                     CType(f, Principale).m_dati_cpo_qs.PerformClick()
+                                     Application.DoEvents()
+                                     Dim fo As FormSchedeQs = Application.OpenForms.OfType(Of FormSchedeQs)().Single()
+                                     Try
+                                         fo.c_tool_ipm.SelectedIndex = 1
+                                         Dim s As CtrPaloScheda = Dentro(Of CtrPaloScheda)(fo)
+                                         Dim lista As CheckedListBox = Dentro(Of CheckedListBox)(s)
+                                         For i As Integer = 0 To lista.Items.Count - 1
+                                             lista.SetItemChecked(i, CStr(lista.Items(i)) = "Alfa")
+                                         Next
+                                         lista.SelectedIndex = lista.Items.IndexOf("Alfa")
+                                         Dim qs = Function() Double.Parse(Text.RegularExpressions.Regex.Match(s.Controls.OfType(Of Label)().Single().Text, "Qsc = (\S+)").Groups(1).Value, CultureInfo.CurrentCulture)
+                                         Dim qs1 As Double = qs()
+                                         Imposta(Dentro(Of PropertyGrid)(s), "MetInf2AlfaClsPre", 0.9)
+                                         Assert.Equal(0.9, g_db.qs2_malfa_mi2acp(0), 9)
+                                         Assert.InRange(qs() / qs1, 1.999, 2.001)
+                                     Finally
+                                         fo.Close()
+                                     End Try
+                                 End Sub)
+    End Sub
 End Class

@@ -168,6 +168,16 @@ Namespace OmniaIS
             If qu <= 0 Then Return 0
             Return 4.83 * (qu / 10.197) ^ 0.51 * 10.197
         End Function
+        ''' <summary>Alpha of the pile's material (the general one where the material has none).</summary>
+        Private Shared Function AlfaMateriale(ByVal mat As Geo.TipoMatAttrito, ByVal gen As Double, ByVal clsPre As Double, ByVal clsOp As Double, ByVal acc As Double, ByVal spiAcc As Double) As Double
+            Select Case mat
+                Case Geo.TipoMatAttrito.ClsPrefabbricato, Geo.TipoMatAttrito.Pali_CA_Infissi : Return clsPre
+                Case Geo.TipoMatAttrito.ClsGettatoInOpera : Return clsOp
+                Case Geo.TipoMatAttrito.Acciaio : Return acc
+                Case Geo.TipoMatAttrito.Trefoli, Geo.TipoMatAttrito.Felci : Return spiAcc
+            End Select
+            Return gen
+        End Function
         Private Shared Function Infisso(ByVal m As Geo.ModEsecPalo) As Boolean
             Return m = Geo.ModEsecPalo.Infisso OrElse m = Geo.ModEsecPalo.Avvitato
         End Function
@@ -215,14 +225,18 @@ Namespace OmniaIS
                     Case Geo.MCalPaloQs.Mal
                         With ims.MetAlfaDati
                             Dim a As Double
-                            If inf Then
+                            ' Above the methods' range (su of 200 kN/m² driven, qu of 12 MPa bored) alpha is the one given for the pile's material.
+                            If If(inf, r.Su > 2.0, Math.Max(r.Qu, 2 * r.Su) > 120.0) Then
+                                a = If(inf, AlfaMateriale(q.Mat, .MetInf2Alfa, .MetInf2AlfaClsPre, .MetInf2AlfaClsOp, .MetInf2AlfaAcc, .MetInf2AlfaSpiAcc),
+                                       AlfaMateriale(q.Mat, .MetTri3Alfa, .MetTri3AlfaClsPre, .MetTri3AlfaClsOp, .MetTri3AlfaAcc, .MetTri3AlfaSpiAcc))
+                            ElseIf inf Then
                                 a = If(.MetInfisso = GeoPaloMetQsAlfa.MetodoInfisso.Assegna, .MetInf0Alfa, AlfaApi(r))
                             Else
                                 Select Case .MetTrivellato
                                     Case GeoPaloMetQsAlfa.MetodoTrivellato.Assegna : a = .MetTri0Alfa
                                     Case GeoPaloMetQsAlfa.MetodoTrivellato.FangEllingwood
                                         a = Math.Min(1, 0.21 + 0.26 * If(.MetTri2PressAtm > 0, .MetTri2PressAtm, Pa) / Math.Max(r.Su, 0.0001))
-                                    Case Else : a = If(.MetTri1Coef > 0, .MetTri1Coef, 0.45)
+                                    Case Else : a = .MetTri1Coef
                                 End Select
                             End If
                             Return a * r.Su
