@@ -184,7 +184,7 @@ Public Class DatiTerreniTests
                                  End Sub)
     End Sub
 
-    ''' <summary>Dati > Schede Qb/Qs/Ra and Tr/Ks: the sheet editor's tick and coefficient reach the sheet in g_db.</summary>
+    ''' <summary>Dati > Schede Qb/Qs/Ra and Tr/Ks: the sheet editor's tick and coefficient reach the sheet in g_db, and its preview follows them at once.</summary>
     <Theory>
     <InlineData("m_dati_cpo_qb")>
     <InlineData("m_dati_cpo_qs")>
@@ -205,9 +205,12 @@ Public Class DatiTerreniTests
                                      ' Ra keeps one active method and no coefficient.
                                      conCoef = coef.Enabled
                                      If conCoef Then coef.Text = "1.25" : coef.Text = "-2"
-                                     ' Closed and opened again, the editor shows what the sheet in g_db holds.
+                                     Dim anteprima As String = scheda.Controls.OfType(Of Label)().Single().Text
+                                     ' Closed and opened again, the editor shows what the sheet in g_db holds,
+                                     ' and the preview of the sample pile what it showed at once after the change.
                                      Apri(Of Form)(p, mi).Close()
                                      scheda = Dentro(Of CtrPaloScheda)(Apri(Of Form)(p, mi))
+                                     Assert.Equal(scheda.Controls.OfType(Of Label)().Single().Text, anteprima)
                                      Assert.Equal(attivo, Dentro(Of CheckedListBox)(scheda).GetItemChecked(0))
                                      If conCoef Then Assert.Equal(1.25, Double.Parse(Coefficiente(scheda).Text), 9)
                                  End Sub)

@@ -1,8 +1,8 @@
 ' Stand-in for the maker's library (OmniaIS): the editors of the calculation sheets (Qb base, Qs shaft,
 ' Ra tension, Tr transverse, Ks subgrade). Each shows the methods of its set (GeoPaloInsMet*): a tick
 ' for "active", the coefficient and, in a property grid, the method's own data; every change is
-' written into the set and announced by ISDatoCambiato. "Visualizza" runs the geotechnical
-' calculation of the pile given to the editor with this set only and shows the result.
+' written into the set and announced by ISDatoCambiato. "Visualizza", and every change, runs the
+' geotechnical calculation of the pile given to the editor with this set only and shows the result.
 Imports System.Globalization
 Imports System.Reflection
 
@@ -223,8 +223,10 @@ Namespace OmniaIS
             End Try
         End Sub
 
+        ''' <summary>Announces a change of the set and shows the result of the changed set.</summary>
         Private Sub Cambiato()
             RaiseEvent ISDatoCambiato(Me, EventArgs.Empty)
+            VisualizzaResistenza()
         End Sub
 
         Private Sub Lista_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
