@@ -91,6 +91,11 @@ Public Class DatiTerreniTests
                                      Assert.Equal(gt, g_db.tt2_gt(0))
                                      Assert.Equal(31.0, g_db.tt2_fi(0, 0), 9)
                                      Assert.Equal(c, g_db.tt2_c(0, 0))
+                                     ' Vs, kept in m/s, is shown and typed in mm/s.
+                                     t.c_tab.SelectedTab = t.c_tab_alt
+                                     Assert.Equal(g_db.tt2_vs(0) * 1000, Double.Parse(t.c_tervs.Text), 9)
+                                     t.c_tervs.Text = "250000"
+                                     Assert.Equal(250.0, g_db.tt2_vs(0), 9)
                                  End Sub)
     End Sub
 
@@ -106,6 +111,9 @@ Public Class DatiTerreniTests
                                      Assert.Equal(nuovo, g_db.st3_strato_z1_(0, 0), 6)
                                      Digita(s.c_stra, 0, 1, ((z0 + 100) / 100).ToString(Globalization.CultureInfo.InvariantCulture))
                                      Assert.Equal(nuovo, g_db.st3_strato_z1_(0, 0), 6)
+                                     ' The fundamental period is typed and kept in seconds.
+                                     s.c_pfd.Text = "0.8"
+                                     Assert.Equal(0.8, g_db.st2_pfd(0), 9)
                                  End Sub)
     End Sub
 
@@ -197,7 +205,7 @@ Public Class DatiTerreniTests
                                  End Sub)
     End Sub
 
-    ''' <summary>Dati > Schede Qb/Qs/Ra and Tr/Ks: the sheet editor's tick and coefficient reach the sheet in g_db.</summary>
+    ''' <summary>Dati > Schede Qb/Qs/Ra and Tr/Ks: the sheet editor's tick and coefficient reach the sheet in g_db, and its preview follows them at once.</summary>
     <Theory>
     <InlineData("m_dati_cpo_qb")>
     <InlineData("m_dati_cpo_qs")>
@@ -218,9 +226,12 @@ Public Class DatiTerreniTests
                                      ' Ra keeps one active method and no coefficient.
                                      conCoef = coef.Enabled
                                      If conCoef Then coef.Text = "1.25" : coef.Text = "-2"
-                                     ' Closed and opened again, the editor shows what the sheet in g_db holds.
+                                     Dim anteprima As String = scheda.Controls.OfType(Of Label)().Single().Text
+                                     ' Closed and opened again, the editor shows what the sheet in g_db holds,
+                                     ' and the preview of the sample pile what it showed at once after the change.
                                      Apri(Of Form)(p, mi).Close()
                                      scheda = Dentro(Of CtrPaloScheda)(Apri(Of Form)(p, mi))
+                                     Assert.Equal(scheda.Controls.OfType(Of Label)().Single().Text, anteprima)
                                      Assert.Equal(attivo, Dentro(Of CheckedListBox)(scheda).GetItemChecked(0))
                                      If conCoef Then Assert.Equal(1.25, Double.Parse(Coefficiente(scheda).Text), 9)
                                  End Sub)
@@ -269,6 +280,34 @@ Public Class DatiTerreniTests
                           ' 9 su D (L - 1.5 D), then 3 Kp gamma D L^2 / 2 with Kp = tan^2(45 + phi / 2).
                           Assert.InRange(argilla / (9 * 0.4 * 60 * (800 - 1.5 * 60)), 0.99, 1.01)
                           Assert.InRange(drenato / (3 * Math.Tan(Math.PI * 55 / 180) ^ 2 * 0.0015 * 60 * 800 ^ 2 / 2), 0.99, 1.01)
+                      End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Dati > Schede Qs, alpha method: above 200 kN/m² of su a driven precast pile takes the alpha
+    ''' the sheet gives for its material, so pile 1 in a stiff clay shows twice the shaft resistance
+    ''' when that alpha is doubled.
+    ''' </summary>
+    <Fact>
+    Public Sub Scheda_Qs_alfa_oltre_200_kPa_segue_il_valore_del_materiale()
+        g_db.db3_db_reset()
+        g_db.tt3_aggiungi_terreno(CategoriaTerreno.Coesivo)
+        g_db.db3_assegna_strato(0, 0, 1)
+        g_db.tt2_su(1, 0) = 2.5
+        ConPrincipale(Sub(p)
+                          Dim fo As FormSchedeQs = Apri(Of FormSchedeQs)(p, p.m_dati_cpo_qs)
+                          fo.c_tool_ipm.SelectedIndex = 1
+                          Dim s As CtrPaloScheda = Dentro(Of CtrPaloScheda)(fo)
+                          Dim lista As CheckedListBox = Dentro(Of CheckedListBox)(s)
+                          For i As Integer = 0 To lista.Items.Count - 1
+                              lista.SetItemChecked(i, CStr(lista.Items(i)) = "Alfa")
+                          Next
+                          lista.SelectedIndex = lista.Items.IndexOf("Alfa")
+                          Dim qs = Function() Double.Parse(Text.RegularExpressions.Regex.Match(s.Controls.OfType(Of Label)().Single().Text, "Qsc = (\S+)").Groups(1).Value, Globalization.CultureInfo.CurrentCulture)
+                          Dim qs1 As Double = qs()
+                          Imposta(Dentro(Of PropertyGrid)(s), "MetInf2AlfaClsPre", 0.9)
+                          Assert.Equal(0.9, g_db.qs2_malfa_mi2acp(0), 9)
+                          Assert.InRange(qs() / qs1, 1.999, 2.001)
                       End Sub)
     End Sub
 
