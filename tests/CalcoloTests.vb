@@ -232,6 +232,52 @@ Public Class CalcoloTests
                 p.c_od_alb_geo.PerformClick()
                 p.c_od_alb.Nodes.Find("c_od_nod_geo", True)(0).Checked = False
                 Assert.DoesNotContain("Pressioni verticali", TestiDisegnati.Di(p.c_cad_det))
+                ' The titles (4% of the diagram's length high) are sized on the drawing: shown in yellow, they
+                ' grow with the picture of the detail view, 4 times the pixels at twice the size.
+                p.c_od_alb_sol.PerformClick()
+                Dim st As OmniaIS.CadStileTesto = p.c_cad_det.CadStili.StileTesto("Sollecitazioni_Titoli1")
+                st.UsaRiempimentoTesto = True
+                st.RiempimentoTesto.Colore = System.Drawing.Color.Yellow
+                Dim gialli = Function(n As Integer)
+                                 Using b As System.Drawing.Bitmap = OmniaIS.Cad.ImmagineBitmap(p.c_cad_det.CadDisegno, n)
+                                     Return Enumerable.Range(0, b.Width * b.Height).Select(Function(i) b.GetPixel(i Mod b.Width, i \ b.Width)).Count(Function(c) c.R > 200 AndAlso c.G > 200 AndAlso c.B < 100)
+                                 End Using
+                             End Function
+                Dim g1 As Integer = gialli(500), g2 As Integer = gialli(1000)
+                Assert.True(g1 > 50, g1.ToString())
+                Assert.InRange(g2 / g1, 3.0, 6.0)
+            End Sub)
+    End Sub
+
+    ''' <summary>The colours of the fills on the colour maps' layer, read through the DXF export.</summary>
+    Private Class RiempimentiDisegnati
+        Inherits TestiDisegnati
+        Implements OmniaIS.ICadDxfDisegno
+        Friend ReadOnly Colori As New List(Of System.Drawing.Color)
+        Public Shadows Sub Retino(pts() As OmniaIS.G2dPunto, col As System.Drawing.Color) Implements OmniaIS.ICadDxfDisegno.Retino
+            If Livello = "MappeColoratePali" Then Colori.Add(col)
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub Mappa_colora_i_cerchi_dei_pali_e_i_riquadri_della_legenda()
+        ProgettoDuePali()
+        Esegui(New Principale(),
+            Sub(f)
+                Dim p As Principale = CType(f, Principale)
+                Calcola(p.m_calc_calcola)
+                ' Grafica > Opzioni scale > Mappa: Sforzo normale in testa.
+                p.c_od_scco.SelectedIndex = 1
+                Dim r As New RiempimentiDisegnati
+                p.c_cad.CadDisegno.Esporta(r, New OmniaIS.Cad.OpzEsportaDxf)
+                ' A fill for each pile (its map colour, partly transparent), for the legend's box and its 13 rows.
+                Assert.Equal(2 + 1 + 13, r.Colori.Count)
+                ' The picture of the plan shows each of them in its colour (the piles' laid over the light plan).
+                Using b As System.Drawing.Bitmap = OmniaIS.Cad.ImmagineBitmap(p.c_cad.CadDisegno, 800)
+                    Dim visti As System.Drawing.Color() = Enumerable.Range(0, b.Width * b.Height).Select(Function(i) b.GetPixel(i Mod b.Width, i \ b.Width).ToArgb()).Distinct().Select(AddressOf System.Drawing.Color.FromArgb).ToArray()
+                    Dim su = Function(c As Integer, a As Integer) (c * a + 255 * (255 - a)) / 255
+                    Assert.All(r.Colori, Sub(c) Assert.Contains(visti, Function(v) Math.Abs(v.R - su(c.R, c.A)) + Math.Abs(v.G - su(c.G, c.A)) + Math.Abs(v.B - su(c.B, c.A)) < 20))
+                End Using
             End Sub)
     End Sub
 End Class

@@ -81,12 +81,14 @@ Namespace OmniaIS
         End Class
 
         ' True when sizes of this kind are in drawing units (they zoom with the drawing). The control has no
-        ' paper space (its sheet is the drawing), so sheet sizes (Carta) are drawing units too: the detail
-        ' view gives its texts 40 and 25 beside a pile 800 long.
+        ' paper space (its sheet is the drawing), so sheet sizes (Carta, mm, In_mm) are drawing units too: the
+        ' detail view gives its texts 40 and 25 beside a pile 800 long, and the result diagrams (In_mm,
+        ' Frazionabili, Grafico) a text height of a fraction of the diagram's length.
         Friend Shared Function InUnitaDisegno(ByVal d As DimensioniStile) As Boolean
             Select Case d
                 Case DimensioniStile.Normali, DimensioniStile.Assolute, DimensioniStile.Verdadero, DimensioniStile.Modello,
-                     DimensioniStile.INDISEGNO, DimensioniStile.Inscalato, DimensioniStile.StiliDisegnoNellaScala, DimensioniStile.Carta
+                     DimensioniStile.INDISEGNO, DimensioniStile.Inscalato, DimensioniStile.StiliDisegnoNellaScala, DimensioniStile.Carta,
+                     DimensioniStile.mm, DimensioniStile.In_mm, DimensioniStile.Frazionabili, DimensioniStile.Grafico
                     Return True
             End Select
             Return False
@@ -124,7 +126,7 @@ Namespace OmniaIS
             For i As Integer = 0 To pts.Length - 1
                 pts(i) = Tr2(pol.Vertice(i), tr_rf, tr_fd)
             Next
-            dis.Area(pts, stre)
+            dis.Area(pts, stre, col)
             dis.Linee(pts, True, col, sttr)
         End Sub
 
@@ -135,7 +137,7 @@ Namespace OmniaIS
             For i As Integer = 0 To pts.Length - 1
                 pts(i) = Tr2(pts(i), tr_rf, tr_fd)
             Next
-            dis.Area(pts, stre)
+            dis.Area(pts, stre, col)
             dis.Linee(pts, True, col, sttr)
         End Sub
 
@@ -237,9 +239,9 @@ Namespace OmniaIS
             sc.Linea(a.x, a.y, b.x, b.y, ColoreTratto(col, sttr))
         End Sub
 
-        Private Shared Sub EsportaRetino(ByVal sc As ICadDxfDisegno, ByVal pts As G2dPunto(), ByVal stre As CadStileRetino)
+        Private Shared Sub EsportaRetino(ByVal sc As ICadDxfDisegno, ByVal pts As G2dPunto(), ByVal stre As CadStileRetino, ByVal col As Color)
             If stre Is Nothing OrElse Not stre.Riempie Then Return
-            sc.Retino(pts, stre.Riempimento.ColorePrincipale)
+            sc.Retino(pts, If(stre.Riempimento.Colore.IsEmpty, col, stre.Riempimento.ColorePrincipale))
         End Sub
 
         Public Shared Sub EsportaPoligono(ByVal sc As ICadDxfDisegno, ByVal pol As G2dPoligono, ByVal tr_rf As G2dTrasf, ByVal col As Color, ByVal sttr As CadStileTratto, ByVal stre As CadStileRetino)
@@ -248,7 +250,7 @@ Namespace OmniaIS
             For i As Integer = 0 To pts.Length - 1
                 pts(i) = Tr(pol.Vertice(i), tr_rf)
             Next
-            EsportaRetino(sc, pts, stre)
+            EsportaRetino(sc, pts, stre, col)
             sc.Polilinea(pts, True, ColoreTratto(col, sttr))
         End Sub
 
@@ -258,7 +260,7 @@ Namespace OmniaIS
             If stre IsNot Nothing AndAlso stre.Riempie Then
                 Dim pts As G2dPunto() = PuntiCerchio(c, r)
                 For i As Integer = 0 To pts.Length - 1 : pts(i) = Tr(pts(i), tr_rf) : Next
-                EsportaRetino(sc, pts, stre)
+                EsportaRetino(sc, pts, stre, col)
             End If
             sc.Cerchio(q.x, q.y, r, ColoreTratto(col, sttr))
         End Sub

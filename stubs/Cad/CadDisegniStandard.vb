@@ -117,7 +117,7 @@ Namespace OmniaIS
             Next
             Dim cornice As New G2dPoligono
             cornice.Aggiungi(PG(x0, y0)) : cornice.Aggiungi(PG(x1, y0)) : cornice.Aggiungi(PG(x1, y1)) : cornice.Aggiungi(PG(x0, y1))
-            dis.AggiungiPoligono(cornice, String.Empty, Color.Black, istr_gra, 0)
+            dis.AggiungiPoligono(cornice, String.Empty, Color.Black, istr_gra, 1)
             ' titles
             If Not String.IsNullOrEmpty(gr.Titolo) Then dis.AggiungiTesto(PG(0.5 * (x0 + x1), y1), gr.Titolo, rotx, G2d.Allineamento.SopraCentro, String.Empty, Color.Black, iste_tit1)
             If Not String.IsNullOrEmpty(gr.TitoloX) Then dis.AggiungiTesto(PG(x1, y0), gr.TitoloX, rotx, G2d.Allineamento.CentroDestra, String.Empty, Color.Black, iste_tit2)
@@ -148,7 +148,7 @@ Namespace OmniaIS
             For Each pa As DatiPallino In pallini
                 If Not (Valido(pa.X) AndAlso Valido(pa.Y)) Then Continue For
                 Dim c As G2dPunto = PG(pa.X, pa.Y)
-                dis.AggiungiCerchio(c, dpal, String.Empty, pa.Colore, istr_gra, If(pa.Vuoto, 0, Pieno(dis, pa.Colore)))
+                dis.AggiungiCerchio(c, dpal, String.Empty, pa.Colore, istr_gra, If(pa.Vuoto, 1, Pieno(dis, pa.Colore)))
                 If Not String.IsNullOrEmpty(pa.Testo) Then
                     dis.AggiungiTesto(c, pa.Testo, rotx, If(pa.TestoSinistra, G2d.Allineamento.CentroSinistra, G2d.Allineamento.CentroDestra), String.Empty, pa.Colore, iste_ser)
                 End If

@@ -240,7 +240,10 @@ Namespace OmniaIS
             ste.Testo.Altezza = 3
             ste.DimensioniStile = Cad.DimensioniStile.Grafiche
             Aggiungi(m_testi, ste)
-            Aggiungi(m_retini, New CadStileRetino With {.Nome = "Predefinito"})
+            ' Hatch 0 fills a shape with the element's own colour (a fill without a colour), hatch 1 leaves it
+            ' empty: the program asks for either by index (the colour maps, the SPT bars; outlines and highlights).
+            Aggiungi(m_retini, New CadStileRetino With {.Nome = "Predefinito", .UsaRiempimento = True, .Riempimento = New CadDatiTinta With {.Colore = Color.Empty}})
+            Aggiungi(m_retini, New CadStileRetino With {.Nome = "Vuoto"})
             Dim sq As New CadStileQuota With {.Nome = "Predefinito"}
             sq.Testo.Altezza = 3 : sq.DimensioniPuntaFreccia = 0.6F : sq.LunghezzaMaxEstensione = 6
             sq.DimensioniStile = Cad.DimensioniStile.Grafiche

@@ -103,12 +103,13 @@ Namespace OmniaIS
             End Using
         End Sub
 
-        Public Sub Area(ByVal pts As G2dPunto(), ByVal stre As CadStileRetino)
+        ' Fills the shape with its hatch style; a style without a colour of its own fills with the element's colour col.
+        Public Sub Area(ByVal pts As G2dPunto(), ByVal stre As CadStileRetino, ByVal col As Color)
             If m_g Is Nothing OrElse stre Is Nothing OrElse Not stre.Riempie OrElse pts Is Nothing OrElse pts.Length < 3 Then Return
             Dim d As PointF() = Punti(pts)
             Using gp As New GraphicsPath
                 gp.AddPolygon(d)
-                Using b As Brush = stre.Riempimento.CreaPennello(gp.GetBounds())
+                Using b As Brush = If(stre.Riempimento.Colore.IsEmpty, New SolidBrush(col), stre.Riempimento.CreaPennello(gp.GetBounds()))
                     If b IsNot Nothing Then m_g.FillPath(b, gp)
                 End Using
             End Using
