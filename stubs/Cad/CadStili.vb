@@ -82,7 +82,7 @@ Namespace OmniaIS
         Private ReadOnly Property ConGradiente As Boolean
             Get
                 Select Case Tipo
-                    Case TipoRetino.SfumaturaLineare, TipoRetino.Sfumatura2Colori, TipoRetino.Graduato_lineare, TipoRetino.Gradiente_Lineare, TipoRetino.GradLin
+                    Case TipoRetino.SfumaturaLineare, TipoRetino.Sfumatura2Colori, TipoRetino.Graduato_lineare, TipoRetino.Gradiente_Lineare, TipoRetino.GradLin, TipoRetino.UnisceColori
                         Return True
                 End Select
                 Return False
