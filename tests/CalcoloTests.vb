@@ -40,6 +40,8 @@ Public Class CalcoloTests
                 End While
                 Application.DoEvents()
                 righe.AddRange(d.Controls.OfType(Of ListBox)().First().Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+                ' Chiudi lies within the window, where a click reaches it.
+                Assert.True(d.ClientRectangle.Contains(d.RectangleToClient(chiudi.RectangleToScreen(chiudi.ClientRectangle))))
                 chiudi.PerformClick()
             End Sub)
         Return righe

@@ -46,7 +46,7 @@ Namespace OmniaIS
             m_lista.Dock = DockStyle.Fill
             m_lista.IntegralHeight = False
             m_lista.HorizontalScrollbar = True
-            Dim basso As New Panel() With {.Dock = DockStyle.Bottom, .Height = 36}
+            Dim basso As New Panel() With {.Dock = DockStyle.Bottom, .Size = New Size(ClientSize.Width, 36)}
             m_stato.AutoSize = False
             m_stato.Location = New Point(8, 10) : m_stato.Size = New Size(420, 20)
             m_stato.Anchor = AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Top
