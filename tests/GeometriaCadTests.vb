@@ -314,6 +314,28 @@ Public Class GeometriaCadTests
                                  End Sub)
         Directory.Delete(dir, True)
     End Sub
+
+    <Fact>
+    Public Sub Salva_DXF_dopo_una_relazione_ha_il_titolo_suo()
+        Dim titoli As New List(Of String)
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     ' Each save dialog is cancelled once shown (Mono shows it in a form of CommonDialog).
+                                     Dim campo As FieldInfo = GetType(CommonDialog).GetField("form", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                     Dim t As New Timer With {.Interval = 100}
+                                     AddHandler t.Tick, Sub()
+                                                            Dim d As Form = TryCast(campo.GetValue(p.c_salvafile), Form)
+                                                            If d Is Nothing OrElse Not d.Visible Then Return
+                                                            titoli.Add(d.Text)
+                                                            d.DialogResult = DialogResult.Cancel
+                                                        End Sub
+                                     t.Start()
+                                     p.m_file_crearel.PerformClick()
+                                     Menu(p, 0, 0, p.c_cmcad_espdxf)
+                                     t.Stop()
+                                 End Sub)
+        Assert.Equal({"Salva relazione", "Salva DXF"}, titoli)
+    End Sub
     ' ------------------------------------------------------------------ pile selection dialog
 
     <Fact>

@@ -82,6 +82,7 @@ Namespace OmniaIS
 
         ''' <summary>Save as: the user picks the name, then salva writes the project.</summary>
         Public Function ProgSalvaFileConNome(ByVal sfd As SaveFileDialog, ByVal salva As FunzioneFile, ByVal mostraErrori As Boolean) As Boolean
+            sfd.Title = "Salva con nome"
             sfd.Filter = FiltroProgetti
             sfd.DefaultExt = m_estensione
             sfd.AddExtension = True
@@ -124,6 +125,7 @@ Namespace OmniaIS
 
         ''' <summary>Asks for a file name.ext (named after the project) and writes it with scrivi; an error is shown.</summary>
         Private Function SalvaDisegno(ByVal sfd As SaveFileDialog, ByVal tipo As String, ByVal ext As String, ByVal scrivi As Action(Of String)) As Boolean
+            sfd.Title = "Salva " & ext.ToUpper()
             sfd.Filter = String.Format("{0} (*.{1})|*.{1}|Tutti i file (*.*)|*.*", tipo, ext)
             sfd.DefaultExt = ext
             sfd.AddExtension = True
