@@ -226,6 +226,27 @@ Public Class DatiTerreniTests
     End Sub
 
     <Fact>
+    Public Sub Casi_di_carico_Ctrl_V_su_una_cella_modificabile_incolla_la_tabella()
+        g_db.db3_db_reset()
+        ' Four piles, one sextet: point, sextet, Nz..Mz a row, pasted on Nz of the first pile.
+        Clipboard.SetText(String.Join(vbLf, Enumerable.Range(1, 4).Select(Function(i) i & vbTab & "1" & vbTab & (-100 * i) & vbTab & "0" & vbTab & "0" & vbTab & "0" & vbTab & "0" & vbTab & "0")))
+        ConPrincipale(Sub(p)
+                          Dim c As FormCasi = Apri(Of FormCasi)(p, p.m_dati_cas)
+                          c.c_blctab.Checked = False
+                          c.c_cas_agg.PerformClick()
+                          Dim dgv As DataGridView = c.c_ses_pm.Controls.OfType(Of DataGridView)().Single()
+                          dgv.Focus()
+                          dgv.CurrentCell = dgv(2, 0)
+                          ' Ctrl+V as the keyboard sends it (SendKeys's own target, the active window, needs a window manager).
+                          Const bf As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+                          GetType(SendKeys).GetMethod("Parse", bf).Invoke(Nothing, {"^v"})
+                          GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("SendInput", bf).Invoke(Nothing, {dgv.Handle, GetType(SendKeys).GetField("keys", bf).GetValue(Nothing)})
+                          Application.DoEvents()
+                          Assert.Equal(-400.0, g_db.cc3_soll_pm_Nz_(0, 0, 3))
+                      End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Proponi_casi_sostituisce_i_casi_con_quelli_scelti()
         g_db.db3_db_reset()
         ConPrincipale(Sub(p)

@@ -504,6 +504,17 @@ Namespace OmniaIS
             Protected Overrides Sub OnBindingContextChanged(ByVal e As EventArgs)
                 Rilega(Sub() MyBase.OnBindingContextChanged(e))
             End Sub
+            ' Mono starts editing on any key message of a letter, also a key-up or a letter with Ctrl held
+            ' (Ctrl+V): only a key pressed without Ctrl types into the cell.
+            Friend NonScrive As Boolean
+            Protected Overrides Function ProcessKeyEventArgs(ByRef m As Message) As Boolean
+                NonScrive = m.Msg <> &H100 OrElse (ModifierKeys And Keys.Control) = Keys.Control
+                Try
+                    Return MyBase.ProcessKeyEventArgs(m)
+                Finally
+                    NonScrive = False
+                End Try
+            End Function
         End Class
 
 #Region "Shape of the grid"
@@ -1148,6 +1159,7 @@ Namespace OmniaIS
                 e.Cancel = True
                 Return
             End If
+            If m_dgv.NonScrive Then e.Cancel = True : Return
             m_inModifica = True
         End Sub
 
