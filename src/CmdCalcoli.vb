@@ -131,8 +131,8 @@ Friend Class CmdAggiungiFerriSezPun
     Protected Overrides Function OnEsegui() As String
         Dim p As G2dPunto = PuntoReale
         Dim i As Integer = m_db.db3_aggiungi_ferro(m_psez, p.x, p.y, m_d)
-        ' A single bar is requested, so any result other than 1 is reported as the limit.
-        If i <> 1 Then Return "Raggiunto il numero massimo di ferri."
+        ' db3_aggiungi_ferro returns 1 when the section is full.
+        If i = 1 Then Return "Raggiunto il numero massimo di ferri."
         Return String.Empty
     End Function
 

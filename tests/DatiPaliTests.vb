@@ -159,6 +159,7 @@ Public Class DatiPaliTests
                                      s.c_tool_feragg.PerformClick()               ' by point: diameter in mm, then the point
                                      Invio(s.c_tool_inp_txt, "20")
                                      Clic(s.c_cad, 0, 20)
+                                     Assert.DoesNotContain("massimo", s.c_status_cmdtesto.Text)   ' the bar went in: no "full" message
                                      s.c_cmd_coda.ChiudiOAnnulla(True)
                                      Assert.Equal(1, g_db.se2_nrofer(0))
                                      Assert.Equal(2.0, g_db.se2_Dfer(0, 0), 6)
