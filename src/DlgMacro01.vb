@@ -867,12 +867,12 @@ Public Class DlgMacro01
         ' Column 0 holds the name and is not checked.
         Select Case e.ICol
             Case 1
-                If c_conf.GriValoreNumero(e.IRig, 1) <= 0 Then
+                If e.ValoreNumeroNuovo <= 0 Then
                     e.ConsentiModifica = False
                 End If
 
             Case 2
-                If c_conf.GriValoreNumero(e.IRig, 2) <= 0 Then
+                If e.ValoreNumeroNuovo <= 0 Then
                     e.ConsentiModifica = False
                 End If
         End Select

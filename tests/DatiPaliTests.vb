@@ -13,7 +13,7 @@ Public Class DatiPaliTests
     ' ---- small local helpers: what a user does with keyboard and mouse ----
 
     ''' <summary>Types testo into cell (i, j) of a grid of the program and ends the edit, as a user does.</summary>
-    Private Shared Sub DigitaCella(ByVal gri As CtrGriStringhe, ByVal i As Integer, ByVal j As Integer, ByVal testo As String)
+    Friend Shared Sub DigitaCella(ByVal gri As CtrGriStringhe, ByVal i As Integer, ByVal j As Integer, ByVal testo As String)
         Dim g As DataGridView = gri.Controls.OfType(Of DataGridView)().Single()
         g.CurrentCell = g.Rows(i).Cells(j)
         g.BeginEdit(True)

@@ -445,6 +445,17 @@ Public Class GeometriaCadTests
         Assert.Contains(Finestre.MessaggiChiusi, Function(m) m.Contains("prove penetrometriche"))
     End Sub
 
+    <Fact>
+    Public Sub Fondazione_mista_n_rig_rifiuta_0_e_accetta_3()
+        Esegui(New DlgMacro01(), Sub(f)
+                                     Dim d As DlgMacro01 = CType(f, DlgMacro01)
+                                     DatiPaliTests.DigitaCella(d.c_conf, 0, 1, "0")
+                                     Assert.Equal(2.0, d.c_conf.GriValoreNumero(0, 1))
+                                     DatiPaliTests.DigitaCella(d.c_conf, 0, 1, "3")
+                                     Assert.Equal(3.0, d.c_conf.GriValoreNumero(0, 1))
+                                 End Sub)
+    End Sub
+
     ' ------------------------------------------------------------------ geometry rules
 
     <Fact>
