@@ -590,7 +590,7 @@ Public Class DlgSelezionaPali
             Case Else
                 ' Other keys are forwarded to the form's OnKeyDown, so Escape typed in the box
                 ' still cancels a running command.
-                MyBase.OnKeyDown(e)
+                OnKeyDown(e)
         End Select
 
     End Sub

@@ -337,6 +337,19 @@ Public Class GeometriaCadTests
                                        End Sub)
     End Sub
 
+    <Fact>
+    Public Sub Seleziona_pali_Esc_nella_casella_chiude_la_selezione_a_finestra()
+        Esegui(New DlgSelezionaPali(), Sub(f)
+                                           Dim d As DlgSelezionaPali = CType(f, DlgSelezionaPali)
+                                           d.c_bt_dispal.PerformClick()
+                                           Clicca(d.c_cad, -130, -130)            ' first corner of a window
+                                           GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d.c_txt, New Object() {New KeyEventArgs(Keys.Escape)})
+                                           ' No window any more: a click inside a pile's circle toggles that pile only.
+                                           Clicca(d.c_cad, 110, 105)
+                                           Assert.Equal({0, 2, 3}, d.ListaPuntiMagliaSelezionati())
+                                       End Sub)
+    End Sub
+
     ' ------------------------------------------------------------------ Macro > Pali da tavola DXF
 
     ''' <summary>A DXF drawing with circles (layer, x, y, radius) in its entities.</summary>
