@@ -11,6 +11,8 @@ Partial Public Class FormSezioni
     Public Sub New()
         ' chiama le inizializzazioni necessarie per il Designer.
         InitializeComponent()
+        ' Mono's ContextMenuStrip(IContainer) does not join components: joined here, Dispose disposes it.
+        components.Add(c_cmcad)
         m_DisattivaEvento = True
         m_wsold = Me.WindowState
         ' Se richiesto lo mette Full Screen

@@ -20,6 +20,8 @@ Partial Public Class FormTipoPalo
     Public Sub New()
         ' chiama le inizializzazioni necessarie per il Designer.
         InitializeComponent()
+        ' Mono's ContextMenuStrip(IContainer) does not join components: joined here, Dispose disposes it.
+        components.Add(c_cmcad)
         ' Se richiesto lo mette Full Screen
         If g_dp.ParGlo(0).ParBoolean(3) Then
             Me.WindowState = FormWindowState.Maximized

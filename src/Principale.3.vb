@@ -27,6 +27,8 @@ Partial Public Class Principale
         ' La chiamata è richiesta da Progettazione.
         InitializeComponent()
         ' Aggiungere le eventuali istruzioni di inizializzazione dopo la chiamata a InitializeComponent().
+        ' Mono's ContextMenuStrip(IContainer) does not join components: joined here, Dispose disposes it.
+        components.Add(c_cmcad)
         ' stato form
         If (g_dp.ParGlo(0).ParBoolean(2)) Then
             Me.WindowState = FormWindowState.Maximized

@@ -401,4 +401,16 @@ Public Class FileStrumentiTests
         Assert.Contains(MessaggiChiusi, Function(m) m.Contains("Salvare le modifiche a ""esci.pe"""))
     End Sub
 
+    <Fact>
+    Public Sub Esci_dopo_il_menu_della_pianta_lo_chiude_con_la_finestra()
+        Dim p As New Principale()
+        Esegui(p, Sub(f)
+                      p.c_cmcad.Show(p.c_cad, Drawing.Point.Empty)
+                      p.c_cmcad.Close()
+                      p.m_file_esci.PerformClick()
+                  End Sub)
+        ' The menu and its text boxes go with the window, not to a finalizer that fails after it closed.
+        Assert.True(p.c_cmcad.IsDisposed)
+    End Sub
+
 End Class
