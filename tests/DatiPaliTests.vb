@@ -12,7 +12,7 @@ Public Class DatiPaliTests
     ' ---- small local helpers: what a user does with keyboard and mouse ----
 
     ''' <summary>Types testo into cell (i, j) of a grid of the program and ends the edit, as a user does.</summary>
-    Private Shared Sub DigitaCella(ByVal gri As CtrGriStringhe, ByVal i As Integer, ByVal j As Integer, ByVal testo As String)
+    Friend Shared Sub DigitaCella(ByVal gri As CtrGriStringhe, ByVal i As Integer, ByVal j As Integer, ByVal testo As String)
         Dim g As DataGridView = gri.Controls.OfType(Of DataGridView)().Single()
         g.CurrentCell = g.Rows(i).Cells(j)
         g.BeginEdit(True)
@@ -143,6 +143,7 @@ Public Class DatiPaliTests
                                      s.c_tool_feragg.PerformClick()               ' by point: diameter in mm, then the point
                                      Invio(s.c_tool_inp_txt, "20")
                                      Clic(s.c_cad, 0, 20)
+                                     Assert.DoesNotContain("massimo", s.c_status_cmdtesto.Text)   ' the bar went in: no "full" message
                                      s.c_cmd_coda.ChiudiOAnnulla(True)
                                      Assert.Equal(1, g_db.se2_nrofer(0))
                                      Assert.Equal(2.0, g_db.se2_Dfer(0, 0), 6)
