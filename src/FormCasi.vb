@@ -21,6 +21,7 @@ Public Class FormCasi
 		If g_dp.ParGlo(0).ParBoolean(3) Then
 			Me.WindowState = Windows.Forms.FormWindowState.Maximized
 		End If
+		BarreInRighe(ToolStripContainer1.TopToolStripPanel)
 		' imposta interfaccia
 		CtrImposta()
 		' From here on, grid and radio events reach their handlers.

@@ -47,6 +47,7 @@ Public Class FormProveCpt
         ' Puts the command input bar on the same row as c_tool, to its right, instead of on the
         ' row below where the designer places it.
         c_tool_inp.Location = New Point(c_tool.Location.X + c_tool.Size.Width, c_tool.Location.Y)
+        BarreInRighe(ToolStripContainer1.TopToolStripPanel)
 
         'Inizializza dati
         m_ipr = -1          'indice nessun elemento

@@ -37,6 +37,7 @@ Public Class FormProveSpt
         ' posizione controlli toolbar
         c_tool.Location = New Point(c_menu.Location.X, c_menu.Location.Y + c_menu.Height)
         c_tool_inp.Location = New Point(c_tool.Location.X + c_tool.Size.Width, c_tool.Location.Y)
+        BarreInRighe(ToolStripContainer1.TopToolStripPanel)
 
         'inizializza variabili
         m_ipr = -1

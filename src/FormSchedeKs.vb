@@ -39,6 +39,7 @@ Partial Public Class FormSchedeKs
             c_tool_inp.Location = New Point(c_tool.Location.X + c_tool.Size.Width, c_tool.Location.Y)
             '
         End With
+        BarreInRighe(ToolStripContainer1.TopToolStripPanel)
 
         ' The first sheet is shown at start.
         m_iks = 0

@@ -23,6 +23,7 @@ Public Class FormSchedeQb
         ' row.
         c_tool.Location() = New Point(c_menu.Location.X, c_menu.Location.Y + c_menu.Height)
         c_tool_inp.Location() = New Point(c_tool.Location.X + c_tool.Size.Width, c_tool.Location.Y)
+        BarreInRighe(ToolStripContainer1.TopToolStripPanel)
         m_iqb = 0
         CtrImposta()
 

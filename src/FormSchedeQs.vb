@@ -47,6 +47,7 @@ Public Class FormSchedeQs
         ' c_tool_inp sits just right of c_tool on the same row. c_cmd_coda_IsCmdRichiesta repeats
         ' this placement each time the input bar is shown.
         c_tool_inp.Location = New Point(c_tool.Location.X + c_tool.Size.Width, c_tool.Location.Y)
+        BarreInRighe(ToolStripContainer1.TopToolStripPanel)
         'Scheda corrente
         m_iqs = 0
         'Imposta interfaccia

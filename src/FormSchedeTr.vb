@@ -29,6 +29,7 @@ Public Class FormSchedeTr
         ' The input toolbar is placed right of c_tool. It is moved there again whenever a command
         ' request shows it.
         c_tool_inp.Location = New Point(c_tool.Location.X + c_tool.Size.Width, c_tool.Location.Y)
+        BarreInRighe(ToolStripContainer1.TopToolStripPanel)
 
         'Crea lista vuota
         m_itr = 0

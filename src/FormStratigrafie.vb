@@ -35,6 +35,7 @@ Public Class FormStratigrafie
         ' Places the toolbar directly under the menu strip, whatever position the designer saved
         ' for it.
         c_tool.Location = New System.Drawing.Point(c_menu.Location.X, c_menu.Location.Y + c_menu.Height)
+        BarreInRighe(ToolStripContainer1.TopToolStripPanel)
 
         ' Starts on the first profile. This assumes g_db holds at least one profile when the form
         ' is built.

@@ -29,6 +29,7 @@ Partial Public Class FormTipoPalo
         ' Relies on c_tool already being moved below the menu; swapping these two lines would
         ' place c_tool_inp beside c_tool's old position.
         c_tool_inp.Location = New Point(c_tool.Location.X + c_tool.Size.Width, c_tool.Location.Y)
+        BarreInRighe(ToolStripContainer1.TopToolStripPanel)
         Me.m_tpa = Module1.TipoPalo.PaloCircolareCA
         Me.m_ipa = 0
         Me.CtrImposta()

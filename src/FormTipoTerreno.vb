@@ -49,6 +49,7 @@ Public Class FormTipoTerreno
         End If
         ' Puts the toolbar directly under the menu strip in the top panel.
         c_tool.Location = New Point(c_menu.Location.X, c_menu.Location.Y + c_menu.Height)
+        BarreInRighe(ToolStripContainer1.TopToolStripPanel)
         ' Must be set before CtrImposta, which ends with CtrAggiorna and reads g_db at this index.
         ' That means at least one soil type must exist when the form is built.
         m_ite = 0

@@ -458,10 +458,10 @@ Partial Public Class Principale
         '-------------------
         'potrebbe essere abilitato perchè c'è un comando attivo oppure perchè c'è un comando appena annullato oppure perchè è in corso l'uso di zoomstoria
         If c_cmd_coda.Numero > 0 Then
-            ' The input toolbar is placed right after the drawing toolbar on the same row and is
+            ' The input toolbar is placed right after the main toolbar on the same row and is
             ' shown only while the queue holds commands. Focus moves to the text box so typed
             ' values reach the queue.
-            c_tool_inp.Location = New Point(c_tool_dis.Location.X + c_tool_dis.Width, c_tool_dis.Location.Y)
+            c_tool_inp.Location = New Point(c_tool.Location.X + c_tool.Width, c_tool.Location.Y)
             c_tool_inp.Visible = True
             c_tool_inp_txt.Focus()
         Else

@@ -44,8 +44,9 @@ Partial Public Class Principale
         ' and c_tool_dis under c_tool.
         c_tool.Location = New Drawing.Point(c_menu.Location.X, c_menu.Location.Y + c_menu.Height)
         c_tool_dis.Location = New Drawing.Point(c_tool.Location.X, c_tool.Location.Y + c_tool.Height)
-        ' c_tool_inp sits on the same row as c_tool_dis, to its right.
-        c_tool_inp.Location = New Drawing.Point(c_tool_dis.Location.X + c_tool_dis.Width, c_tool_dis.Location.Y)
+        ' c_tool_inp sits on the same row as c_tool, to its right, where a command's prompt has room.
+        c_tool_inp.Location = New Drawing.Point(c_tool.Location.X + c_tool.Width, c_tool.Location.Y)
+        BarreInRighe(ToolStripContainer1.TopToolStripPanel)
         ' azzera stato form
         m_of_tpa = Nothing
         m_of_sez = Nothing

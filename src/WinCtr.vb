@@ -1694,4 +1694,36 @@ Module WinCtr
 
     End Function
 
+    ''' <summary>
+    ''' Joins the tool strips of a window's top panel in rows by the Location each was given (top to
+    ''' bottom, then left to right), as the Designer and the window's start code place them, and keeps
+    ''' each strip as wide as its items and each of its text boxes as wide as the Designer made it.
+    ''' Mono's ToolStripPanel builds its rows once, at its first layout, in TabIndex order; takes its
+    ''' height from its visible strips laid out as a flow, not from its rows, so the rows below the
+    ''' first are cut off; sizes a strip only when a strip of its row changes size, so a strip whose
+    ''' items grow (the prompt of a command) sends them to its overflow; and sizes a tool-strip text
+    ''' box to the text it holds, so an empty one has no width.
+    ''' </summary>
+    Friend Sub BarreInRighe(ByVal pan As ToolStripPanel)
+        Dim barre As List(Of ToolStrip) = pan.Controls.OfType(Of ToolStrip)().OrderBy(Function(b) b.Top).ThenBy(Function(b) b.Left).ToList()
+        For i As Integer = 0 To barre.Count - 1
+            barre(i).TabIndex = i
+            For Each t As ToolStripTextBox In barre(i).Items.OfType(Of ToolStripTextBox)()
+                t.AutoSize = False
+                t.TextBox.MinimumSize = New Size(t.Width, 0)
+            Next
+            If Not barre(i).Stretch Then
+                barre(i).Width = barre(i).PreferredSize.Width
+                AddHandler barre(i).Layout, Sub(b, e) CType(b, ToolStrip).Width = CType(b, ToolStrip).PreferredSize.Width
+            End If
+        Next
+        ' The panel's height is then the one its rows give it. Without AutoSize the panel takes back
+        ' the size it was made with (no width, no height): it keeps its width, and the window is laid
+        ' out again only when shown, so the views sized and fitted in the start code keep their size.
+        pan.Parent.SuspendLayout()
+        pan.AutoSize = False
+        pan.Width = pan.Parent.Width
+        pan.Parent.ResumeLayout(False)
+    End Sub
+
 End Module

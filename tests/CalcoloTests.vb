@@ -190,7 +190,11 @@ Public Class CalcoloTests
             Sub(f)
                 Dim p As Principale = CType(f, Principale)
                 p.m_calc_porsin.PerformClick()
-                p.c_cmd_coda.DatiKeyDown(p.c_tool_inp_txt, New KeyEventArgs(Keys.Enter), "2")
+                ' The case is typed in the input box of the tool bar, which shows whole while the command asks.
+                Visibile(p.c_tool_inp)
+                Assert.True(p.c_tool_inp_txt.Visible AndAlso p.c_tool_inp_txt.Width > 0 AndAlso p.c_tool_inp_txt.Focused)
+                p.c_tool_inp_txt.Text = "2"
+                GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p.c_tool_inp_txt.TextBox, {New KeyEventArgs(Keys.Enter)})
                 Dim pr As New OmniaIS.G2dPunto(g_db.pm2_xpm(1), g_db.pm2_ypm(1))
                 p.c_cmd_coda.DatiCadMouseClick(p.c_cad, New OmniaIS.CtrMiniCad.ISCadMouseEventArgs(pr, pr, p.c_cad.CadPuntoFormDaReale(pr.x, pr.y), MouseButtons.Left, 1))
             End Sub)
@@ -201,6 +205,26 @@ Public Class CalcoloTests
         Assert.Contains("Caso 2", testo)
         Assert.DoesNotContain("Caso 1", testo)
         Assert.Contains("Capacit", testo)
+    End Sub
+
+    <Fact>
+    Public Sub Barra_di_disegno_mostra_i_casi_e_il_caso_scelto_cambia_i_diagrammi()
+        ProgettoDuePali()
+        Esegui(New Principale(),
+            Sub(f)
+                Dim p As Principale = CType(f, Principale)
+                Calcola(p.m_calc_calcola)
+                Visibile(p.c_tool_dis)
+                p.c_pma.GriAttivaRiga(0)
+                p.c_od_alb_sol.PerformClick()
+                p.c_tool_dis_cas.SelectedIndex = 1
+                Dim slu As List(Of String) = TestiDisegnati.Di(p.c_cad_det)
+                p.c_tool_dis_cas.SelectedIndex = 2
+                Dim rara As List(Of String) = TestiDisegnati.Di(p.c_cad_det)
+                ' Only the chosen case is drawn: the axial force diagram is the SLU one, then the rara one.
+                Assert.Contains("Sforzo Normale (asse Z)", rara)
+                Assert.NotEqual(slu, rara)
+            End Sub)
     End Sub
 
     <Fact>

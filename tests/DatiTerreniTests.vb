@@ -206,6 +206,36 @@ Public Class DatiTerreniTests
     End Sub
 
     <Fact>
+    Public Sub Finestre_dei_dati_mostrano_menu_e_barre_e_Esci_le_chiude()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                          For Each voce As ToolStripMenuItem In {p.m_dati_tpa, p.m_dati_sez, p.m_dati_cas, p.m_dati_tte, p.m_dati_str, p.m_dati_pro_spt, p.m_dati_pro_cpt, p.m_dati_cpo_qb, p.m_dati_cpo_qs, p.m_dati_cpo_ra, p.m_dati_rtr_tr, p.m_dati_rtr_ks}
+                              Dim w As Form = Apri(Of Form)(p, voce)
+                              Dim barre As ToolStripPanel = Dentro(Of ToolStripContainer)(w).TopToolStripPanel
+                              For Each b As ToolStrip In barre.Controls.OfType(Of ToolStrip)().Where(Function(x) x.Visible)
+                                  Visibile(b)
+                              Next
+                              Dim menu As MenuStrip = barre.Controls.OfType(Of MenuStrip)().Single()
+                              menu.Items.OfType(Of ToolStripMenuItem)().SelectMany(Function(m) m.DropDownItems.OfType(Of ToolStripMenuItem)()).Single(Function(m) m.Text = "Esci").PerformClick()
+                              Assert.False(w.Visible, w.Name)
+                          Next
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Scheda_Qb_calcola_l_anteprima_sul_palo_scelto_nella_barra()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                          Dim s As FormSchedeQb = Apri(Of FormSchedeQb)(p, p.m_dati_cpo_qb)
+                          Visibile(s.c_tool)
+                          s.c_tool_ipm.SelectedIndex = 1
+                          ' Pile 1 of the project takes the place of the sample pile, whose type can no longer be chosen.
+                          Assert.IsNotType(Of PrxPaloEsempio)(s.c_sqb.QbDatiPalo.Palo)
+                          Assert.False(s.c_tool_tipopal.Enabled)
+                      End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Casi_di_carico_tengono_nome_e_Nz_e_la_tabella_bloccata_rifiuta()
         g_db.db3_db_reset()
         ConPrincipale(Sub(p)

@@ -132,6 +132,12 @@ Friend Module Finestre
         Return g
     End Function
 
+    ''' <summary>Asserts that a tool strip shows whole inside the panel that holds it, as the user sees it.</summary>
+    Friend Sub Visibile(ByVal barra As ToolStrip)
+        Dim r As Drawing.Rectangle = barra.Parent.ClientRectangle
+        Assert.True(barra.Visible AndAlso barra.Width > 0 AndAlso barra.Height > 0 AndAlso r.Contains(barra.Bounds), barra.Name & " " & barra.Bounds.ToString() & " fuori da " & r.ToString())
+    End Sub
+
     ''' <summary>The text a message box shows (Mono keeps it in a private field).</summary>
     Private Function TestoMessaggio(ByVal fm As Form) As String
         Dim f As Reflection.FieldInfo = fm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
