@@ -60,6 +60,11 @@ Partial Public Class Principale
         m_of_sra = Nothing
         m_of_srt = Nothing
         m_of_sks = Nothing
+        ' The web view starts its browser here, on an empty page. Mono starts a browser only when it
+        ' is first used, and can start none after any browser is disposed (FormTipoTerreno's, when
+        ' that window closes); every dialog opened later refreshes the web view as it disables this
+        ' window, which fails on a browser never started.
+        c_web_det.Navigate("about:blank")
         ' richiama metodi che caricano i dati
         CtrImposta()
         CtrAggiorna(Nothing)

@@ -97,6 +97,28 @@ Public Class FileStrumentiTests
     End Sub
 
     <Fact>
+    Public Sub Salva_con_nome_dopo_un_valore_cambiato_nella_scheda_Altro_dei_terreni()
+        Dim nf As String = Path.Combine(m_dir, "terreni.pe")
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     p.m_dati_tte.PerformClick()
+                                     Dim t As FormTipoTerreno = Application.OpenForms.OfType(Of FormTipoTerreno)().Single()
+                                     t.c_tab.SelectedTab = t.c_tab_alt
+                                     t.c_tergd.Text = "19"
+                                     t.c_tool_esci.PerformClick()
+                                     Try
+                                         ConFileDialog(Sub() p.m_file_salvacn.PerformClick(), nf)
+                                     Catch
+                                         ' A dialog that failed leaves the window disabled, and Close does nothing there.
+                                         p.Dispose()
+                                         Throw
+                                     End Try
+                                 End Sub)
+        Assert.Equal(nf, g_dp.NomeFile)
+        Assert.True(File.Exists(nf))
+    End Sub
+
+    <Fact>
     Public Sub Salva_scrive_il_file_corrente_senza_chiedere_il_nome()
         Dim nf As String = Path.Combine(m_dir, "corrente.pe")
         g_dp.NomeFile = nf
