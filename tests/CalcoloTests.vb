@@ -154,6 +154,7 @@ Public Class CalcoloTests
     Public Sub Crea_relazione_scrive_un_file_con_i_titoli_i_dati_e_i_risultati()
         ProgettoDuePali()
         g_db.gr2_desc = "Palificata di prova"
+        g_db.tt2_vs(0) = 275.0
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "obtero_calcolo_" & Guid.NewGuid().ToString("N") & ".rtf")
         Esegui(New Principale(),
             Sub(f)
@@ -167,6 +168,8 @@ Public Class CalcoloTests
         Assert.Contains("Dati del progetto.", testo)
         Assert.Contains("Palificata di prova", testo)
         Assert.Contains("Argilla", testo)
+        ' Vs, kept in m/s, under its [m/s] header.
+        Assert.Contains("fs16 275\cell", testo)
         Assert.Contains("Verifiche strutturali.", testo)
     End Sub
 

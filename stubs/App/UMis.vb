@@ -74,14 +74,15 @@ Namespace OmniaIS
             anni = 2
         End Enum
 
-        ''' <summary>Velocity units: the value is the index in the velocity unit list.</summary>
+        ''' <summary>Velocity units: the value is the index in the velocity unit list. Mp_d is the unit
+        ''' the project data keep (m/s, as tt2_vs), Mp_s the program's internal unit (mm/s).</summary>
         Public Enum UnitaVelocita
             m_s = 0
             MetriAlSecondo = 0
-            Mp_s = 0
+            Mp_d = 0
             CentimetriAlSecondo = 1
-            Mp_d = 1
             mm_s = 2
+            Mp_s = 2
         End Enum
 
         ''' <summary>One unit of a dimension: its symbol and its size in the internal unit.</summary>

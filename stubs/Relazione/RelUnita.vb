@@ -61,8 +61,9 @@ Namespace OmniaIS
             End Select
         End Function
 
-        Friend Shared Function NumeroSI(ByVal v As Double, ByVal opz As Object) As String
-            Return Semplice(v)
+        ''' <summary>An internal value of a physical quantity (UMisGrandezza member) in the unit of a system (SI).</summary>
+        Friend Shared Function NumeroSI(ByVal v As Double, ByVal grandezza As Object, ByVal sistema As Object, ByVal opz As Object) As String
+            Return grandezza.TestoNumero(v, sistema, opz)
         End Function
     End Class
 

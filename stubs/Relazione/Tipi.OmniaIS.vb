@@ -48,7 +48,7 @@ Namespace OmniaIS
         End Sub
         ''' <summary>A value of a physical quantity in SI.</summary>
         Public Sub Inserisci(ByVal valore As Double, ByVal grandezza As Object, ByVal sistema As Object, ByVal opz As Object)
-            Pezzi.Add(New RelPezzo(RelUnita.NumeroSI(valore, opz), Nothing))
+            Pezzi.Add(New RelPezzo(RelUnita.NumeroSI(valore, grandezza, sistema, opz), Nothing))
         End Sub
         Public Sub ACapo()
             Pezzi.Add(RelPezzo.NuovaRiga())
