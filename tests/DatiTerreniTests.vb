@@ -78,6 +78,10 @@ Public Class DatiTerreniTests
         g_db.db3_db_reset()
         ConPrincipale(Sub(p)
                                      Dim t As FormTipoTerreno = Apri(Of FormTipoTerreno)(p, p.m_dati_tte)
+                                     ' The sand's kind is shown by name, each kind once in the list.
+                                     Dim tipo As ComboBox = t.c_tercla.Controls.OfType(Of ComboBox)().First()
+                                     Assert.Equal("Terreno", tipo.Text)
+                                     Assert.Equal({"NonDefinito", "Terreno", "Roccia"}, tipo.Items.Cast(Of Object)().Select(Function(o) tipo.GetItemText(o)))
                                      Dim gt As Double = g_db.tt2_gt(0)
                                      Dim c As Double = g_db.tt2_c(0, 0)
                                      Scrivi(t.c_ternom, "Limo sabbioso", t.c_terdes)

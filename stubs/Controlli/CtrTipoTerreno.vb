@@ -33,9 +33,12 @@ Namespace OmniaIS
             cb.Location = New Point(120, y)
             cb.Width = 230
             cb.Anchor = AnchorStyles.Left Or AnchorStyles.Top Or AnchorStyles.Right
+            ' One item a value, shown by the first name declared for it (an enum's other names are aliases).
             For Each v As Object In [Enum].GetValues(tipoEnum)
-                cb.Items.Add(v)
+                If Not cb.Items.Contains(v) Then cb.Items.Add(v)
             Next
+            cb.FormattingEnabled = True
+            AddHandler cb.Format, Sub(s, e) e.Value = tipoEnum.GetFields(BindingFlags.Public Or BindingFlags.Static).First(Function(f) f.GetValue(Nothing).Equals(e.ListItem)).Name
             Controls.Add(l)
             Controls.Add(cb)
             AddHandler cb.SelectedIndexChanged, AddressOf Scelta_Cambiata
