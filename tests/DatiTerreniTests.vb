@@ -224,19 +224,25 @@ Public Class DatiTerreniTests
                                      Dim scheda As CtrPaloScheda = Dentro(Of CtrPaloScheda)(Apri(Of Form)(p, mi))
                                      Dim lista As CheckedListBox = Dentro(Of CheckedListBox)(scheda)
                                      Dim coef As TextBox = Coefficiente(scheda)
-                                     lista.SelectedIndex = 0
-                                     attivo = Not lista.GetItemChecked(0)
-                                     lista.SetItemChecked(0, attivo)
+                                     Dim prima As String = scheda.Controls.OfType(Of Label)().Single().Text
+                                     Dim ultimo As Integer = lista.Items.Count - 1
+                                     lista.SelectedIndex = ultimo
+                                     attivo = Not lista.GetItemChecked(ultimo)
+                                     lista.SetItemChecked(ultimo, attivo)
                                      ' Ra keeps one active method and no coefficient.
                                      conCoef = coef.Enabled
                                      If conCoef Then coef.Text = "1.25" : coef.Text = "-2"
                                      Dim anteprima As String = scheda.Controls.OfType(Of Label)().Single().Text
+                                     ' The sample pile's result follows the change.
+                                     Assert.NotEqual(prima, anteprima)
                                      ' Closed and opened again, the editor shows what the sheet in g_db holds,
                                      ' and the preview of the sample pile what it showed at once after the change.
                                      Apri(Of Form)(p, mi).Close()
                                      scheda = Dentro(Of CtrPaloScheda)(Apri(Of Form)(p, mi))
                                      Assert.Equal(scheda.Controls.OfType(Of Label)().Single().Text, anteprima)
-                                     Assert.Equal(attivo, Dentro(Of CheckedListBox)(scheda).GetItemChecked(0))
+                                     lista = Dentro(Of CheckedListBox)(scheda)
+                                     lista.SelectedIndex = ultimo
+                                     Assert.Equal(attivo, lista.GetItemChecked(ultimo))
                                      If conCoef Then Assert.Equal(1.25, Double.Parse(Coefficiente(scheda).Text), 9)
                                  End Sub)
     End Sub

@@ -294,6 +294,8 @@ Namespace OmniaIS
                 If m_posizione < args.Length Then args(m_posizione) = insiemi
                 If args.Length > 6 Then args(6) = OpzioniCalcolo
                 mi.Invoke(Nothing, args)
+                ' A pile without tension enlargements (the sample pile) anchors with its base.
+                If TypeOf m_metodi Is GeoPaloInsMetRa AndAlso dp.Palo.QaatNum = 0 Then GeoPalo.AncoraggioBase(dp, DirectCast(m_metodi, GeoPaloInsMetRa), OpzioniCalcolo)
                 Dim portate As Object = Leggi(DatiPalo, "Portate")
                 Dim sb As New Text.StringBuilder()
                 For Each c As String In m_campiRisultato
@@ -486,7 +488,7 @@ Namespace OmniaIS
     Public Class CtrPaloRa
         Inherits CtrPaloScheda
         Public Sub New()
-            MyBase.New(New GeoPaloInsMetRa(), 3, New String() {"Qtt", "Qtc"})
+            MyBase.New(New GeoPaloInsMetRa(), 3, New String() {"Rat"})
         End Sub
         Public ReadOnly Property RaMetodi As GeoPaloInsMetRa
             Get

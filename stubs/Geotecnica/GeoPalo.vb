@@ -521,17 +521,26 @@ Namespace OmniaIS
                     With imk.MetLineareDati
                         If .MetKs = GeoPaloMetKsLineare.MetodoKs.Manuale Then Return .TermA + .CoeffB * r.Prof
                         ' Modulus of the soil over the diameter (Vesic type), scaled by Ki.
-                        Return If(.CoeffKi > 0, .CoeffKi, 0.65) * r.T.ModE1 / Math.Max(d, 0.0001)
+                        Return If(.CoeffKi > 0, .CoeffKi, 0.65) * ModuloTerreno(r) / Math.Max(d, 0.0001)
                     End With
                 Case Geo.MCalPaloKs.PalmerThompson
                     With imk.MetPalmerThompsonDati
-                        Dim kl As Double = If(.MetKl = GeoPaloMetKsPalmerThompson.MetodoKl.Manuale, .ModuloKl, r.T.ModE1 / Math.Max(d, 0.0001))
+                        Dim kl As Double = If(.MetKl = GeoPaloMetKsPalmerThompson.MetodoKl.Manuale, .ModuloKl, ModuloTerreno(r) / Math.Max(d, 0.0001))
                         Dim n As Double = If(.MetN = GeoPaloMetKsPalmerThompson.MetodoN.Manuale, .EspN, If(r.Coe, 0, 1))
                         If l <= 0 Then Return kl
                         Return kl * (Math.Min(r.Prof, l) / l) ^ n
                     End With
             End Select
             Return 0
+        End Function
+
+        ''' <summary>The soil's modulus at a point, or where the soil gives none one from its strength:
+        ''' 300 qu for rock, 500 su for a cohesive soil, 500 (N + 15) kPa for a granular one (Bowles).</summary>
+        Private Shared Function ModuloTerreno(ByVal r As Par) As Double
+            If r.T.ModE1 > 0 Then Return r.T.ModE1
+            If r.Roc Then Return 300 * r.Qu
+            If r.Coe Then Return 500 * r.Su
+            Return 5 * Pa * (r.N + 15)
         End Function
 
         ''' <summary>Weighted combination: sum of c q over sum of c, or the plain mean when the
@@ -751,6 +760,14 @@ Namespace OmniaIS
             Next
             Return best
         End Function
+
+        ''' <summary>Uplift of the pile's base taken as an anchor plate at the tip, by the set imr: what the
+        ''' Ra sheet shows (as Rat) for a pile without tension enlargements.</summary>
+        Friend Shared Sub AncoraggioBase(ByVal dp As GeoDatiPalo, ByVal imr As GeoPaloInsMetRa, ByVal ocal As OpzCalcolo)
+            Dim ipb As Integer = dp.PaQc1
+            If ipb < 0 OrElse dp.P(ipb).Terra Is Nothing Then Return
+            dp.Portate.Rat = Sollevamento(imr, dp, dp.P(ipb), Parametri(dp, dp.P(ipb), ocal), dp.Palo.QbDiametro(), 0)
+        End Sub
 
         ''' <summary>Uplift of a plate of diameter de (shaft di) at point q.</summary>
         Private Shared Function Sollevamento(ByVal imr As GeoPaloInsMetRa, ByVal dp As GeoDatiPalo, ByVal q As GeoDatiPalo.Punto, ByVal r As Par,
