@@ -275,13 +275,14 @@ Public Class CalcoloTests
                 Dim st As OmniaIS.CadStileTesto = p.c_cad_det.CadStili.StileTesto("Sollecitazioni_Titoli1")
                 st.UsaRiempimentoTesto = True
                 st.RiempimentoTesto.Colore = System.Drawing.Color.Yellow
-                Dim gialli = Function(n As Integer)
-                                 Using b As System.Drawing.Bitmap = OmniaIS.Cad.ImmagineBitmap(p.c_cad_det.CadDisegno, n)
-                                     Return Enumerable.Range(0, b.Width * b.Height).Select(Function(i) b.GetPixel(i Mod b.Width, i \ b.Width)).Count(Function(c) c.R > 200 AndAlso c.G > 200 AndAlso c.B < 100)
-                                 End Using
-                             End Function
+                Dim gialli = Function(n As Integer) PixelDi(p.c_cad_det.CadDisegno, n, Function(c) c.R > 200 AndAlso c.G > 200 AndAlso c.B < 100)
                 Dim g1 As Integer = gialli(500), g2 As Integer = gialli(1000)
                 Assert.True(g1 > 50, g1.ToString())
+                Assert.InRange(g2 / g1, 3.0, 6.0)
+                ' So is the pile's length ("8 m") in Armature, ParDouble(35) long as the gap left for it.
+                p.c_od_alb_arm.PerformClick()
+                p.c_cad_det.CadStili.StileQuota("ArmaturePalo_QuotePalo").RiempimentoTesto.Colore = System.Drawing.Color.Yellow
+                g1 = gialli(500) : g2 = gialli(1000)
                 Assert.InRange(g2 / g1, 3.0, 6.0)
             End Sub)
     End Sub

@@ -157,6 +157,9 @@ Public Class DatiTerreniTests
                                          Digita(s.c_spt, ipt, 1, "23")
                                          Digita(s.c_spt, ipt, 1, "150")
                                          Assert.Equal(23, g_db.ps2_ptn(ipr, ipt))
+                                         ' Depths and readings (ParDouble(17) high, as the bars) are sized on the drawing: 4 times the black pixels at twice the size.
+                                         Dim neri = Function(n As Integer) PixelDi(s.c_cad.CadDisegno, n, Function(c) c.R < 80 AndAlso c.G < 80 AndAlso c.B < 80)
+                                         Assert.InRange(neri(1000) / neri(500), 3.0, 6.0)
                                          ConFileDialog(Sub() s.c_cmcad_espjpg.PerformClick(), Path.Combine(cartella, "spt.jpg"))
                                          ConFileDialog(Sub() s.c_cmcad_espdxf.PerformClick(), Path.Combine(cartella, "spt.dxf"))
                                      End Sub)

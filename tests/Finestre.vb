@@ -138,6 +138,13 @@ Friend Module Finestre
         Assert.True(barra.Visible AndAlso barra.Width > 0 AndAlso barra.Height > 0 AndAlso r.Contains(barra.Bounds), barra.Name & " " & barra.Bounds.ToString() & " fuori da " & r.ToString())
     End Sub
 
+    ''' <summary>How many pixels of the drawing's picture (dimpix on its longer side) have a colour that colore accepts.</summary>
+    Friend Function PixelDi(ByVal dis As OmniaIS.ICadDisegno, ByVal dimpix As Integer, ByVal colore As Func(Of Drawing.Color, Boolean)) As Integer
+        Using b As Drawing.Bitmap = OmniaIS.Cad.ImmagineBitmap(dis, dimpix)
+            Return Enumerable.Range(0, b.Width * b.Height).Count(Function(i) colore(b.GetPixel(i Mod b.Width, i \ b.Width)))
+        End Using
+    End Function
+
     ''' <summary>The text a message box shows (Mono keeps it in a private field).</summary>
     Private Function TestoMessaggio(ByVal fm As Form) As String
         Dim f As Reflection.FieldInfo = fm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)

@@ -83,12 +83,16 @@ Namespace OmniaIS
         ' True when sizes of this kind are in drawing units (they zoom with the drawing). The control has no
         ' paper space (its sheet is the drawing), so sheet sizes (Carta, mm, In_mm) are drawing units too: the
         ' detail view gives its texts 40 and 25 beside a pile 800 long, and the result diagrams (In_mm,
-        ' Frazionabili, Grafico) a text height of a fraction of the diagram's length.
+        ' Frazionabili, Grafico) a text height of a fraction of the diagram's length. The reinforcement views
+        ' (Grafiche, Assolute_mm) and the SPT profile (Impaginazione) size their texts by length settings
+        ' times cst and leave room for them in drawing units, as the micropile and CPT views do with Assolute
+        ' and INDISEGNO.
         Friend Shared Function InUnitaDisegno(ByVal d As DimensioniStile) As Boolean
             Select Case d
                 Case DimensioniStile.Normali, DimensioniStile.Assolute, DimensioniStile.Verdadero, DimensioniStile.Modello,
                      DimensioniStile.INDISEGNO, DimensioniStile.Inscalato, DimensioniStile.StiliDisegnoNellaScala, DimensioniStile.Carta,
-                     DimensioniStile.mm, DimensioniStile.In_mm, DimensioniStile.Frazionabili, DimensioniStile.Grafico
+                     DimensioniStile.mm, DimensioniStile.In_mm, DimensioniStile.Frazionabili, DimensioniStile.Grafico,
+                     DimensioniStile.Grafiche, DimensioniStile.Assolute_mm, DimensioniStile.Impaginazione
                     Return True
             End Select
             Return False

@@ -237,8 +237,9 @@ Namespace OmniaIS
             st.UsaRiempimento = False
             Aggiungi(m_tratti, st)
             Dim ste As New CadStileTesto With {.Nome = "Predefinito"}
+            ' The default styles keep a fixed size on screen (3 mm), whatever the drawing's scale.
             ste.Testo.Altezza = 3
-            ste.DimensioniStile = Cad.DimensioniStile.Grafiche
+            ste.DimensioniStile = Cad.DimensioniStile.NoDim
             Aggiungi(m_testi, ste)
             ' Hatch 0 fills a shape with the element's own colour (a fill without a colour), hatch 1 leaves it
             ' empty: the program asks for either by index (the colour maps, the SPT bars; outlines and highlights).
@@ -246,7 +247,7 @@ Namespace OmniaIS
             Aggiungi(m_retini, New CadStileRetino With {.Nome = "Vuoto"})
             Dim sq As New CadStileQuota With {.Nome = "Predefinito"}
             sq.Testo.Altezza = 3 : sq.DimensioniPuntaFreccia = 0.6F : sq.LunghezzaMaxEstensione = 6
-            sq.DimensioniStile = Cad.DimensioniStile.Grafiche
+            sq.DimensioniStile = Cad.DimensioniStile.NoDim
             Aggiungi(m_quote, sq)
             For i As Integer = 0 To 3 : m_att(i) = 0 : Next
         End Sub
