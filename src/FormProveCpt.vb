@@ -38,6 +38,8 @@ Public Class FormProveCpt
 
         'Chiamata necessaria da progettazione
         InitializeComponent()
+        ' Mono's ContextMenuStrip(IContainer) does not join components: joined here, Dispose disposes it.
+        components.Add(c_cmcad)
 
         'Maschera ingrandita
         If g_dp.ParGlo(0).ParBoolean(3) Then Me.WindowState = FormWindowState.Maximized

@@ -28,6 +28,8 @@ Public Class FormProveSpt
 
     Public Sub New()
         Me.InitializeComponent()
+        ' Mono's ContextMenuStrip(IContainer) does not join components: joined here, Dispose disposes it.
+        components.Add(c_cmcad)
 
         ' All'avvio impostiamo la finestra  alle massime dimensioni
         If g_dp.ParGlo(0).ParBoolean(3) Then

@@ -666,6 +666,8 @@ Partial Public Class Principale
         MyBase.OnClosing(e)
         ' A True result from ProgEsciFile cancels the close and keeps the window open.
         e.Cancel = ProgEsciFile()
+        ' The editors still open close with it: Mono's Form.Dispose does not close its owned forms.
+        If (Not e.Cancel) Then OFChiudiTutti()
     End Sub
     Protected Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
         MyBase.OnKeyDown(e)

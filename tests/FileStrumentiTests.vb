@@ -418,9 +418,19 @@ Public Class FileStrumentiTests
         Esegui(p, Sub(f)
                       p.c_cmcad.Show(p.c_cad, Drawing.Point.Empty)
                       p.c_cmcad.Close()
+                      ' The editors' own plan menus too: SPT's closed by opening CPT, CPT's left open.
+                      p.m_dati_pro_spt.PerformClick()
+                      Dim spt As FormProveSpt = Application.OpenForms.OfType(Of FormProveSpt)().Single()
+                      spt.c_cmcad.Show(spt.c_cad, Drawing.Point.Empty)
+                      spt.c_cmcad.Close()
+                      p.m_dati_pro_cpt.PerformClick()
+                      Dim cpt As FormProveCpt = Application.OpenForms.OfType(Of FormProveCpt)().Single()
+                      cpt.c_cmcad.Show(cpt.c_cad, Drawing.Point.Empty)
+                      cpt.c_cmcad.Close()
                       p.m_file_esci.PerformClick()
+                      Assert.True(spt.c_cmcad.IsDisposed AndAlso cpt.c_cmcad.IsDisposed)
                   End Sub)
-        ' The menu and its text boxes go with the window, not to a finalizer that fails after it closed.
+        ' The menus and their text boxes go with the windows, not to a finalizer that fails after they closed.
         Assert.True(p.c_cmcad.IsDisposed)
     End Sub
 
