@@ -33,6 +33,16 @@ Public Class DatiTerreniTests
         dgv(j, i).Value = valore
     End Sub
 
+    ''' <summary>Clicks cell (i, j) of a grid with the mouse.</summary>
+    Private Shared Sub Clicca(ByVal g As CtrGriStringhe, ByVal i As Integer, ByVal j As Integer)
+        Dim dgv As DataGridView = g.Controls.OfType(Of DataGridView)().Single()
+        Dim r As Drawing.Rectangle = dgv.GetCellDisplayRectangle(j, i, False)
+        Dim a As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
+        For Each m As String In {"OnMouseDown", "OnMouseUp"}
+            GetType(DataGridView).GetMethod(m, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dgv, {a})
+        Next
+    End Sub
+
     ''' <summary>Types testo into a text box and leaves it (Leave is what stores it).</summary>
     Private Shared Sub Scrivi(ByVal t As TextBox, ByVal testo As String, ByVal poi As Control)
         t.Focus()
@@ -401,6 +411,11 @@ Public Class DatiTerreniTests
         ConPrincipale(Sub(p)
                           Dim c As FormCasi = Apri(Of FormCasi)(p, p.m_dati_cas)
                           c.c_blctab.Checked = False
+                          c.c_cas_agg.PerformClick()
+                          c.c_cas_agg.PerformClick()
+                          Finestre.Risposta = "Yes"
+                          c.c_cas_svu.PerformClick()
+                          Finestre.Risposta = "No"
                           ConDialogo(Of DlgProponiCasi)(Sub() c.c_cas_pre.PerformClick(),
                                                         Sub(d)
                                                             For Each cb As CheckBox In {d.c_cb_slustr, d.c_cb_slugeo, d.c_cb_slu_sismici, d.c_cb_slerara, d.c_cb_slefreq, d.c_cb_sleqper}
@@ -418,6 +433,9 @@ Public Class DatiTerreniTests
                           Assert.Equal(TipoCaso.Quasi_Permamente, g_db.cc2_tipo(1))
                           Assert.Equal(2, c.c_cas.GriNumRig)
                           Assert.Equal(3, p.c_tool_dis_cas.Items.Count)
+                          ' A click on the second case shows its sextet, one a pile, also when that row was the last picked before emptying the list.
+                          Clicca(c.c_cas, 1, 0)
+                          Assert.Equal(4, c.c_ses_pm.GriNumRig)
                       End Sub)
     End Sub
 

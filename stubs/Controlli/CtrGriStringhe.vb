@@ -585,6 +585,8 @@ Namespace OmniaIS
             End While
             If m_rigaAttiva >= n Then m_rigaAttiva = n - 1
             If m_rigaAttiva < 0 AndAlso Not m_nienteAttiva AndAlso n > 0 Then m_rigaAttiva = 0
+            ' the program reads the row it leaves active here; the user's next pick of another row is announced
+            m_rigaNotificata = m_rigaAttiva
             SincronizzaRighe()
         End Sub
 
