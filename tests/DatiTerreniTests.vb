@@ -33,7 +33,7 @@ Public Class DatiTerreniTests
         dgv(j, i).Value = valore
     End Sub
 
-    ''' <summary>Clicks cell (i, j) of a grid with the mouse.</summary>
+    ''' <summary>Clicks cell (i, j) of a grid with the mouse; j = -1 is the row's title.</summary>
     Private Shared Sub Clicca(ByVal g As CtrGriStringhe, ByVal i As Integer, ByVal j As Integer)
         Dim dgv As DataGridView = g.Controls.OfType(Of DataGridView)().Single()
         Dim r As Drawing.Rectangle = dgv.GetCellDisplayRectangle(j, i, False)
@@ -436,6 +436,9 @@ Public Class DatiTerreniTests
                           ' A click on the second case shows its sextet, one a pile, also when that row was the last picked before emptying the list.
                           Clicca(c.c_cas, 1, 0)
                           Assert.Equal(4, c.c_ses_pm.GriNumRig)
+                          ' A click on the first row's title picks the first case, three sextets a pile.
+                          Clicca(c.c_cas, 0, -1)
+                          Assert.Equal(12, c.c_ses_pm.GriNumRig)
                       End Sub)
     End Sub
 

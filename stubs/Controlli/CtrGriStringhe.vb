@@ -478,6 +478,8 @@ Namespace OmniaIS
             AddHandler m_dgv.CurrentCellDirtyStateChanged, AddressOf Dgv_DirtyStateChanged
             AddHandler m_dgv.CurrentCellChanged, AddressOf Dgv_CurrentCellChanged
             AddHandler m_dgv.CellDoubleClick, AddressOf Dgv_CellDoubleClick
+            ' the view selects cells only: a click on a row's title picks that row, as a click on one of its cells does
+            AddHandler m_dgv.MouseDown, Sub(s, e) If m_dgv.HitTest(e.X, e.Y).Type = DataGridViewHitTestType.RowHeader Then GriAttivaRiga(m_dgv.HitTest(e.X, e.Y).RowIndex)
             AddHandler m_dgv.KeyDown, AddressOf Dgv_KeyDown
             AddHandler m_dgv.DataError, AddressOf Dgv_DataError
             m_dgv.DopoRilegatura = AddressOf MostraRigaAttiva
