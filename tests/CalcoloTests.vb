@@ -221,6 +221,9 @@ Public Class CalcoloTests
         Assert.Contains("Caso 2", testo)
         Assert.DoesNotContain("Caso 1", testo)
         Assert.Contains("Capacit", testo)
+        ' The capacity in kN with its unit, as the report's tables give it.
+        Dim qb As String = Text.RegularExpressions.Regex.Match(testo, "base Qb = ([\d.]+) kN").Groups(1).Value
+        Assert.Equal(QbcAttesa() / 100, Double.Parse(qb, Globalization.CultureInfo.InvariantCulture), 2)
     End Sub
 
     <Fact>

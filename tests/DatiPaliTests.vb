@@ -199,6 +199,7 @@ Public Class DatiPaliTests
                                      ConDialogo(Of DlgMaterialiNTC2008)(Sub() p.m_dati_mat.PerformClick(),
                                                                         Sub(d)
                                                                             Dim cla As ComboBox = d.c_mat_cls.Controls.OfType(Of TableLayoutPanel)().Single().Controls.OfType(Of ComboBox)().Single()
+                                                                            Assert.Equal({"C25/30", "B450C", "S275"}, New Control() {d.c_mat_cls, d.c_mat_bar, d.c_mat_acc}.Select(Function(c) c.Controls.OfType(Of TableLayoutPanel)().Single().Controls.OfType(Of ComboBox)().Single().Text))
                                                                             cla.SelectedIndex = cla.Items.IndexOf("C32/40")
                                                                             d.c_bt_ok.PerformClick()
                                                                         End Sub)

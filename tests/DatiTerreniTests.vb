@@ -124,7 +124,7 @@ Public Class DatiTerreniTests
     <Fact>
     Public Sub Correlazioni_del_tipo_di_terreno_mostrano_lo_strato_che_lo_usa()
         g_db.db3_db_reset()
-        Dim testo As String = Nothing
+        Dim testo As String = Nothing, conEsc As Boolean
         ConPrincipale(Sub(p)
                                      Dim t As FormTipoTerreno = Apri(Of FormTipoTerreno)(p, p.m_dati_tte)
                                      Dim cerca As New Timer With {.Interval = 100}
@@ -133,7 +133,8 @@ Public Class DatiTerreniTests
                                                                 If d Is Nothing Then Return
                                                                 cerca.Stop()
                                                                 testo = d.Controls.OfType(Of Label)().Single().Text
-                                                                d.Close()
+                                                                conEsc = CBool(GetType(Form).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(d, {Keys.Escape}))
+                                                                If Not conEsc Then d.Close()
                                                             End Sub
                                      cerca.Start()
                                      t.c_tab.SelectedTab = t.c_tab_mec
@@ -142,6 +143,7 @@ Public Class DatiTerreniTests
                                  End Sub)
         Assert.True(testo IsNot Nothing, String.Join(" / ", MessaggiChiusi))
         Assert.StartsWith("Strato 1:", testo)
+        Assert.True(conEsc)   ' Esc closes the window
     End Sub
 
     <Fact>

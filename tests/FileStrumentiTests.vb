@@ -56,6 +56,9 @@ Public Class FileStrumentiTests
                                      g_db.db3_db_azzera()
                                      ConFileDialog(Sub() p.m_file_apri.PerformClick(), f1)
                                      Assert.Contains("prova.pe", p.Text)
+                                     ' Saving what was read gives the same file; a bare name goes to the folder of the project.
+                                     ConFileDialog(Sub() p.m_file_salvacn.PerformClick(), "copia.pe")
+                                     Assert.Equal(f2, g_dp.NomeFile)
                                  End Sub)
         Assert.Equal(ipm + 1, g_db.pm2_nro)
         Assert.Equal("P5 ""nord""", g_db.pm2_nome(ipm))
@@ -65,8 +68,7 @@ Public Class FileStrumentiTests
         Assert.Equal("SLU sisma", g_db.cc2_nome(icas))
         Assert.Equal(-1234.5678, g_db.cc3_soll_pm_Nz_(icas, 1, ipm))
         Assert.Equal(0.1, g_db.cc3_soll_pm_Mx_(icas, 0, ipm))
-        ' Every value written comes back: saving what was read gives the same file.
-        ApriSalva.file_salva(f2)
+        ' Every value written comes back.
         Assert.Equal(File.ReadAllLines(f1), File.ReadAllLines(f2))
     End Sub
 
@@ -306,6 +308,7 @@ Public Class FileStrumentiTests
                                                                         Dim albero As TreeView = Controlli(d).OfType(Of TreeView)().First()
                                                                         Assert.Equal("Opzioni IS Palificate", d.Text)
                                                                         Assert.Equal({"Interfaccia Utente", "Generale"}, {albero.Nodes(0).Text, albero.Nodes(0).Nodes(0).Text})
+                                                                        Assert.True(Controlli(d).OfType(Of DataGridView)().First().Width > albero.Width)   ' the grid gets the room
                                                                         ScriviOpzione(d, TRASP, "70", "OK")
                                                                     End Sub)
                                                                 Assert.Equal(70, g_dp.ParGlo(0).ParInteger(0))

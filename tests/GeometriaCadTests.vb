@@ -291,6 +291,7 @@ Public Class GeometriaCadTests
                                      Dim jpg As String = Path.Combine(dir, "pianta.jpg"), dxf As String = Path.Combine(dir, "pianta.dxf")
                                      p.c_cad.CadSalvaImmagine(jpg, 1000)
                                      p.c_cad.CadEsportaDxf(dxf, New Cad.OpzEsportaDxf With {.EsportaRetini = False})
+                                     Assert.Equal("0" & vbCrLf, System.Text.Encoding.ASCII.GetString(File.ReadAllBytes(dxf), 0, 3))   ' no byte-order mark
                                      ' The red marks of the four piles, one in each quarter of the picture.
                                      Using bm As New Bitmap(jpg)
                                          Assert.Equal(1000, Math.Max(bm.Width, bm.Height))

@@ -88,6 +88,7 @@ Namespace OmniaIS
             sfd.AddExtension = True
             sfd.OverwritePrompt = True
             sfd.FileName = If(String.IsNullOrEmpty(NomeFile), String.Empty, Path.GetFileName(NomeFile))
+            If Not String.IsNullOrEmpty(NomeFile) Then sfd.InitialDirectory = Path.GetDirectoryName(NomeFile)
             If sfd.ShowDialog() <> DialogResult.OK Then Return False
             If Not Esegui(salva, sfd.FileName, mostraErrori) Then Return False
             NomeFile = sfd.FileName
@@ -130,6 +131,7 @@ Namespace OmniaIS
             sfd.DefaultExt = ext
             sfd.AddExtension = True
             sfd.FileName = If(String.IsNullOrEmpty(NomeFile), "disegno", Path.GetFileNameWithoutExtension(NomeFile)) & "." & ext
+            If Not String.IsNullOrEmpty(NomeFile) Then sfd.InitialDirectory = Path.GetDirectoryName(NomeFile)
             If sfd.ShowDialog() <> DialogResult.OK Then Return False
             Try
                 scrivi(sfd.FileName)

@@ -60,6 +60,8 @@ Namespace OmniaIS
                                       .StartPosition = FormStartPosition.CenterParent, .ShowInTaskbar = False}
                 f.Controls.Add(g)
                 f.Controls.Add(lb)
+                Dim chiudi As New Button With {.Text = "Chiudi", .Dock = DockStyle.Bottom, .DialogResult = DialogResult.Cancel}
+                f.Controls.Add(chiudi) : f.CancelButton = chiudi
                 f.ShowDialog(owner)
             End Using
         End Sub

@@ -44,7 +44,7 @@ Namespace OmniaIS
         ''' </summary>
         Public Sub LeggiPropMateriali()
             Dim m8 As New EstDolmen.PropMaterialiNTC08
-            ImpostaCls(m8.CaCls, NorNTC14gen08.ClasseCLS.ND) : ImpostaBar(m8.CaAcciaio, NorNTC14gen08.ClasseBar.ND) : ImpostaAcc(m8.AcciaioSezCava, NorNTC14gen08.ClasseAcc.ND, NorNTC14gen08.SpessoreProfiloAcc.sp0, NorNTC14gen08.SpessoreProfiloAcc.sp1)
+            ImpostaCls(m8.CaCls, NorNTC14gen08.ClasseCLS.C25_30) : ImpostaBar(m8.CaAcciaio, NorNTC14gen08.ClasseBar.B450C) : ImpostaAcc(m8.AcciaioSezCava, NorNTC14gen08.ClasseAcc.S275, NorNTC14gen08.SpessoreProfiloAcc.sp0, NorNTC14gen08.SpessoreProfiloAcc.sp1)
             If File.Exists(NomeFileMateriali) Then
                 Try
                     LeggiFileMateriali(NomeFileMateriali, m8.CaCls, m8.CaAcciaio, m8.AcciaioSezCava)
@@ -72,7 +72,6 @@ Namespace OmniaIS
             b.Nome = "B450C"
             b.Fyk = 4500.0         ' daN/cm²
             b.Epsuk = 0.075
-            b.FtFyk = 1.15
             b.Es = 2000000.0       ' daN/cm²
             b.Gammas = 1.15
             b.PesoVol = 0.00785    ' daN/cm³

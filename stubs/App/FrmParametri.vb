@@ -28,7 +28,7 @@ Namespace OmniaIS
             MinimizeBox = False
             ShowInTaskbar = False
 
-            Dim split As New SplitContainer() With {.Dock = DockStyle.Fill, .SplitterDistance = 240}
+            Dim split As New SplitContainer() With {.Dock = DockStyle.Fill}
             m_albero.Dock = DockStyle.Fill
             m_albero.HideSelection = False
             split.Panel1.Controls.Add(m_albero)
@@ -61,6 +61,7 @@ Namespace OmniaIS
 
             Controls.Add(split)
             Controls.Add(basso)
+            split.SplitterDistance = 240
 
             For Each r As PrmParRamo In par.Rami
                 m_albero.Nodes.Add(NodoRamo(r))

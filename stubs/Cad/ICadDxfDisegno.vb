@@ -113,7 +113,7 @@ Namespace OmniaIS
             a(0, "SECTION") : a(2, "ENTITIES")
             sb.Append(m_ent.ToString())
             a(0, "ENDSEC") : a(0, "EOF")
-            IO.File.WriteAllText(nomefile, sb.ToString(), Encoding.Default)
+            IO.File.WriteAllText(nomefile, sb.ToString(), New UTF8Encoding(False))
         End Sub
     End Class
 End Namespace

@@ -745,9 +745,10 @@ Namespace OmniaIS
 
             If orel IsNot Nothing AndAlso orel.Relazione IsNot Nothing Then
                 Dim t As New RelEParagrafo(orel.Relazione)
-                t.Inserisci(String.Format("Capacità portante di progetto: base Qb = {0:N0}, laterale a compressione Qs = {1:N0}, laterale a trazione Qst = {2:N0}, " &
-                                          "totale a compressione {3:N0}, totale a trazione {4:N0}; resistenza trasversale {5:N0} (testa impedita) e {6:N0} (testa libera).",
-                                          po.Qbc, po.Qsc, po.Qst, po.Qtc, po.Qtt, po.TrcTrasl, po.TrcRotaz))
+                Dim f As Func(Of Double, String) = Function(v) RelUnita.Numero(v, UMisConvenzioni.Tipologia.Forza, orel.UMConvenzioni, UMis.OpzTesto.Predefinito)
+                t.Inserisci(String.Format("Capacità portante di progetto: base Qb = {0}, laterale a compressione Qs = {1}, laterale a trazione Qst = {2}, " &
+                                          "totale a compressione {3}, totale a trazione {4}; resistenza trasversale {5} (testa impedita) e {6} (testa libera).",
+                                          f(po.Qbc), f(po.Qsc), f(po.Qst), f(po.Qtc), f(po.Qtt), f(po.TrcTrasl), f(po.TrcRotaz)))
             End If
         End Sub
 

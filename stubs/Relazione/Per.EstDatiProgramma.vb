@@ -23,6 +23,7 @@ Namespace OmniaIS
                 If Not String.IsNullOrEmpty(dir) Then dlg.InitialDirectory = dir
             Else
                 dlg.FileName = "Relazione.rtf"
+                If Not String.IsNullOrEmpty(Me.NomeFile) Then dlg.InitialDirectory = IO.Path.GetDirectoryName(Me.NomeFile)
             End If
             If dlg.ShowDialog() <> DialogResult.OK OrElse String.IsNullOrEmpty(dlg.FileName) Then Return False
             Return SalvaRelazione(dlg.FileName, crea, apri, demo)
