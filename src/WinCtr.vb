@@ -1724,6 +1724,14 @@ Module WinCtr
         pan.AutoSize = False
         pan.Width = pan.Parent.Width
         pan.Parent.ResumeLayout(False)
+        ' A strip laid out narrower while the window was built keeps its last items in its overflow.
+        ' Laid out once more now, it takes them back; Mono then lays out the overflow with its old
+        ' items, which moves them over the first buttons, but the layout when the window shows puts
+        ' them back in place. Without this, that layout is the one that takes them back, nothing
+        ' comes after it, and those items stay over the first buttons, where a click misses them.
+        For Each b As ToolStrip In barre
+            b.PerformLayout()
+        Next
     End Sub
 
 End Module

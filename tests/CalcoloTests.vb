@@ -26,11 +26,11 @@ Public Class CalcoloTests
         Next
     End Sub
 
-    ''' <summary>Clicks an item of the main window that runs the calculation, waits for the execution
-    ''' window to end, closes it and returns the lines it listed.</summary>
-    Private Shared Function Calcola(ByVal voce As ToolStripItem) As List(Of String)
+    ''' <summary>Clicks an item that runs the calculation (a menu item from its menu, a tool-bar button
+    ''' where its bar draws it), waits for the execution window to end, closes it and returns the lines it listed.</summary>
+    Friend Shared Function Calcola(ByVal voce As ToolStripItem) As List(Of String)
         Dim righe As New List(Of String)
-        ConDialogo(Of OmniaIS.FrmMsgEsecuzioneBgt)(Sub() voce.PerformClick(),
+        ConDialogo(Of OmniaIS.FrmMsgEsecuzioneBgt)(Sub() If voce.IsOnDropDown Then voce.PerformClick() Else ClicBarra(voce),
             Sub(d)
                 Dim chiudi As Button = d.Controls.OfType(Of Panel)().SelectMany(Function(c) c.Controls.OfType(Of Button)()).First()
                 Dim t0 As DateTime = DateTime.Now

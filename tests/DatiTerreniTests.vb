@@ -337,7 +337,7 @@ Public Class DatiTerreniTests
     End Sub
 
     <Fact>
-    Public Sub Finestre_dei_dati_mostrano_menu_e_barre_e_Esci_le_chiude()
+    Public Sub Finestre_dei_dati_mostrano_menu_e_barre_Calcola_calcola_e_Esci_le_chiude()
         g_db.db3_db_reset()
         ConPrincipale(Sub(p)
                           For Each voce As ToolStripMenuItem In {p.m_dati_tpa, p.m_dati_sez, p.m_dati_cas, p.m_dati_tte, p.m_dati_str, p.m_dati_pro_spt, p.m_dati_pro_cpt, p.m_dati_cpo_qb, p.m_dati_cpo_qs, p.m_dati_cpo_ra, p.m_dati_rtr_tr, p.m_dati_rtr_ks}
@@ -346,19 +346,28 @@ Public Class DatiTerreniTests
                               For Each b As ToolStrip In barre.Controls.OfType(Of ToolStrip)().Where(Function(x) x.Visible)
                                   Visibile(b)
                               Next
-                              Dim menu As MenuStrip = barre.Controls.OfType(Of MenuStrip)().Single()
-                              menu.Items.OfType(Of ToolStripMenuItem)().SelectMany(Function(m) m.DropDownItems.OfType(Of ToolStripMenuItem)()).Single(Function(m) m.Text = "Esci").PerformClick()
+                              Assert.Contains("Esci", barre.Controls.OfType(Of MenuStrip)().Single().Items.OfType(Of ToolStripMenuItem)().SelectMany(Function(m) m.DropDownItems.OfType(Of ToolStripMenuItem)()).Select(Function(m) m.Text))
+                              ' The tool-bar buttons are clicked where the bar draws them; Calcola runs the calculation.
+                              Dim pulsanti = barre.Controls.OfType(Of ToolStrip)().SelectMany(Function(b) b.Items.Cast(Of ToolStripItem)()).ToList()
+                              Dim calcola As ToolStripItem = pulsanti.SingleOrDefault(Function(b) b.Name = "c_tool_calcola")
+                              If calcola IsNot Nothing Then Assert.Contains("Verifiche strutturali lungo il fusto.", CalcoloTests.Calcola(calcola))
+                              ClicBarra(pulsanti.Single(Function(b) b.Name = "c_tool_esci"))
                               Assert.False(w.Visible, w.Name)
                           Next
                       End Sub)
     End Sub
 
     <Fact>
-    Public Sub Scheda_Qb_calcola_l_anteprima_sul_palo_scelto_nella_barra()
+    Public Sub Scheda_Qb_calcola_l_anteprima_con_la_prova_SPT_e_sul_palo_scelti_nella_barra()
         g_db.db3_db_reset()
         ConPrincipale(Sub(p)
                           Dim s As FormSchedeQb = Apri(Of FormSchedeQb)(p, p.m_dati_cpo_qb)
                           Visibile(s.c_tool)
+                          ' The SPT toggle, last but one on the bar, adds the sample test to the sample pile's data.
+                          Dim spt As Boolean = s.c_tool_usaspt.Checked
+                          ClicBarra(s.c_tool_usaspt)
+                          Assert.Equal(Not spt, s.c_tool_usaspt.Checked)
+                          Assert.Equal(If(spt, 0, 1), s.c_sqb.QbDatiPalo.ProvaSPTNumero)
                           s.c_tool_ipm.SelectedIndex = 1
                           ' Pile 1 of the project takes the place of the sample pile, whose type can no longer be chosen.
                           Assert.IsNotType(Of PrxPaloEsempio)(s.c_sqb.QbDatiPalo.Palo)

@@ -373,6 +373,18 @@ Public Class FileStrumentiTests
     End Sub
 
     <Fact>
+    Public Sub Pulsante_Disponi_della_barra_alterna_viste_affiancate_e_sovrapposte()
+        Esegui(New Principale(), Sub(f)
+                                     Dim p As Principale = CType(f, Principale)
+                                     Dim prima As Orientation = p.c_splcon1.Orientation
+                                     ClicBarra(p.c_tool_wnd)
+                                     Assert.NotEqual(prima, p.c_splcon1.Orientation)
+                                     ClicBarra(p.c_tool_wnd)
+                                     Assert.Equal(prima, p.c_splcon1.Orientation)
+                                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Voci_di_aiuto_fanno_quel_che_dicono()
         Dim nf As String = Path.Combine(g_dp.DirLavoro, "assistenza.pe")
         Dim n As Integer = MessaggiChiusi.Count
@@ -383,6 +395,7 @@ Public Class FileStrumentiTests
                                          p.m_info_tuto.PerformClick()
                                          p.m_info_cont.PerformClick()
                                          p.m_info_ifas.PerformClick()
+                                         ClicBarra(p.c_tool_info)
                                      End Sub)
             Dim m As String() = MessaggiChiusi.Skip(n).ToArray()
             Assert.Contains("Impossibile aprire il manuale", m(0))
@@ -392,6 +405,7 @@ Public Class FileStrumentiTests
             ' The support request saves the project for the user to attach.
             Assert.Contains(nf, m(3))
             Assert.Contains("gr2_desc", File.ReadAllText(nf))
+            Assert.Contains("Impossibile aprire il manuale", m(4))
         Finally
             File.Delete(nf)
         End Try

@@ -138,6 +138,20 @@ Friend Module Finestre
         Assert.True(barra.Visible AndAlso barra.Width > 0 AndAlso barra.Height > 0 AndAlso r.Contains(barra.Bounds), barra.Name & " " & barra.Bounds.ToString() & " fuori da " & r.ToString())
     End Sub
 
+    ''' <summary>
+    ''' A left click on a tool-bar item where its bar draws it: the bar gets the mouse at that point
+    ''' and clicks the item it finds there, as for a user's click (PerformClick would reach the item
+    ''' wherever the bar put it).
+    ''' </summary>
+    Friend Sub ClicBarra(ByVal voce As ToolStripItem)
+        Dim barra As ToolStrip = voce.Owner
+        Dim p As New Drawing.Point(voce.Bounds.X + voce.Bounds.Width \ 3, voce.Bounds.Y + voce.Bounds.Height \ 2)
+        Assert.True(voce.Visible AndAlso barra.ClientRectangle.Contains(p), voce.Name & " " & voce.Bounds.ToString() & " fuori da " & barra.Name)
+        For Each evento As String In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
+            GetType(ToolStrip).GetMethod(evento, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(barra, {New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
+        Next
+    End Sub
+
     ''' <summary>How many pixels of the drawing's picture (dimpix on its longer side) have a colour that colore accepts.</summary>
     Friend Function PixelDi(ByVal dis As OmniaIS.ICadDisegno, ByVal dimpix As Integer, ByVal colore As Func(Of Drawing.Color, Boolean)) As Integer
         Using b As Drawing.Bitmap = OmniaIS.Cad.ImmagineBitmap(dis, dimpix)
