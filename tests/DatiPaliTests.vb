@@ -162,6 +162,12 @@ Public Class DatiPaliTests
                                      Assert.Equal(1.2, g_db.se2_Dfer(0, 9), 6)
                                      Invio(s.c_tool_inp_txt, "x")                 ' no command: nothing happens
                                      Assert.Equal(10, g_db.se2_nrofer(0))
+                                     Risposta = "Yes"                             ' a new polygonal section: a pasted contour (z, y) keeps its values
+                                     s.c_cb_tipo.SelectedIndex = 4
+                                     Risposta = "No"
+                                     Incolla(s.c_poli_ver, 0, 0, "0" & vbTab & "0" & vbLf & "40" & vbTab & "0" & vbLf & "40" & vbTab & "25")
+                                     Assert.Equal("25", s.c_poli_ver.GriValoreStringa(0, 1))       ' the contour turned the other way
+                                     Assert.Equal(25.0, g_db.se2_yver(g_db.se2_nro - 1, 0, 0))
                                  End Sub)
     End Sub
 

@@ -221,6 +221,11 @@ Public Class DatiTerreniTests
                                      Digita(c.c_cpt, n - 1, 0, ((zsopra + 10) / 100).ToString(Globalization.CultureInfo.InvariantCulture))
                                      Assert.Equal(45.5, g_db.pc2_ptqc(ipr, n - 1), 9)
                                      Assert.Equal(z, g_db.pc2_ptz(ipr, n - 1), 9)
+                                     ' a pasted table (z, qc, fs as shown) replaces the points
+                                     Incolla(c.c_cpt, 0, 0, "1" & vbTab & "4550" & vbTab & "60" & vbLf & "2.5" & vbTab & "5000" & vbTab & "80")
+                                     Assert.Equal("5000", c.c_cpt.GriValoreStringa(1, 1))
+                                     Assert.Equal(250.0, g_db.pc2_ptz(ipr, 1), 9)
+                                     Assert.Equal(50.0, g_db.pc2_ptqc(ipr, 1), 9)
                                  End Sub)
     End Sub
 
@@ -389,21 +394,14 @@ Public Class DatiTerreniTests
     <Fact>
     Public Sub Casi_di_carico_Ctrl_V_su_una_cella_modificabile_incolla_la_tabella()
         g_db.db3_db_reset()
-        ' Four piles, one sextet: point, sextet, Nz..Mz a row, pasted on Nz of the first pile.
-        Clipboard.SetText(String.Join(vbLf, Enumerable.Range(1, 4).Select(Function(i) i & vbTab & "1" & vbTab & (-100 * i) & vbTab & "0" & vbTab & "0" & vbTab & "0" & vbTab & "0" & vbTab & "0")))
         ConPrincipale(Sub(p)
                           Dim c As FormCasi = Apri(Of FormCasi)(p, p.m_dati_cas)
                           c.c_blctab.Checked = False
                           c.c_cas_agg.PerformClick()
-                          Dim dgv As DataGridView = c.c_ses_pm.Controls.OfType(Of DataGridView)().Single()
-                          dgv.Focus()
-                          dgv.CurrentCell = dgv(2, 0)
-                          ' Ctrl+V as the keyboard sends it (SendKeys's own target, the active window, needs a window manager).
-                          Const bf As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
-                          GetType(SendKeys).GetMethod("Parse", bf).Invoke(Nothing, {"^v"})
-                          GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("SendInput", bf).Invoke(Nothing, {dgv.Handle, GetType(SendKeys).GetField("keys", bf).GetValue(Nothing)})
-                          Application.DoEvents()
-                          Assert.Equal(-400.0, g_db.cc3_soll_pm_Nz_(0, 0, 3))
+                          ' Four piles, one sextet: point, sextet, Nz..Mz a row in kN as shown (Nz 100..400, Nx 10), pasted on Nz of the first pile.
+                          Incolla(c.c_ses_pm, 0, 2, String.Join(vbLf, Enumerable.Range(1, 4).Select(Function(i) i & vbTab & "1" & vbTab & (100 * i) & vbTab & "0" & vbTab & "0" & vbTab & "10" & vbTab & "0" & vbTab & "0")))
+                          Assert.Equal({"100", "10"}, {c.c_ses_pm.GriValoreStringa(0, 2), c.c_ses_pm.GriValoreStringa(0, 5)})
+                          Assert.Equal({10000.0, 40000.0, 1000.0}, {g_db.cc3_soll_pm_Nz_(0, 0, 0), g_db.cc3_soll_pm_Nz_(0, 0, 3), g_db.cc3_soll_pm_Nx_(0, 0, 0)})
                       End Sub)
     End Sub
 

@@ -138,6 +138,19 @@ Friend Module Finestre
         Assert.True(barra.Visible AndAlso barra.Width > 0 AndAlso barra.Height > 0 AndAlso r.Contains(barra.Bounds), barra.Name & " " & barra.Bounds.ToString() & " fuori da " & r.ToString())
     End Sub
 
+    ''' <summary>Puts the table testo (cells by tab, rows by line) on the clipboard and pastes it with Ctrl+V on cell (i, j) of a grid.</summary>
+    Friend Sub Incolla(ByVal g As OmniaIS.CtrGriStringhe, ByVal i As Integer, ByVal j As Integer, ByVal testo As String)
+        Clipboard.SetText(testo)
+        Dim dgv As DataGridView = g.Controls.OfType(Of DataGridView)().Single()
+        dgv.Focus()
+        dgv.CurrentCell = dgv(j, i)
+        ' Ctrl+V as the keyboard sends it (SendKeys's own target, the active window, needs a window manager).
+        Const bf As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+        GetType(SendKeys).GetMethod("Parse", bf).Invoke(Nothing, {"^v"})
+        GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("SendInput", bf).Invoke(Nothing, {dgv.Handle, GetType(SendKeys).GetField("keys", bf).GetValue(Nothing)})
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>How many pixels of the drawing's picture (dimpix on its longer side) have a colour that colore accepts.</summary>
     Friend Function PixelDi(ByVal dis As OmniaIS.ICadDisegno, ByVal dimpix As Integer, ByVal colore As Func(Of Drawing.Color, Boolean)) As Integer
         Using b As Drawing.Bitmap = OmniaIS.Cad.ImmagineBitmap(dis, dimpix)

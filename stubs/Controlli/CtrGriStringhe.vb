@@ -4,7 +4,7 @@
 ' ISGriTextChanging (the form may refuse it), stored and announced by ISGriTextChanged; text that is
 ' no number in a number column is refused. Ctrl+V hands the clipboard's table to ISGriPaste.
 ' A number column with a quantity (TipoDatoGrandezza) keeps its values in the program's internal unit
-' and shows them, and reads what is typed, in unit TipoDatoIndiceUnita.
+' and shows them, and reads what is typed or pasted, in unit TipoDatoIndiceUnita.
 Imports System.Collections.ObjectModel
 Imports System.Globalization
 
@@ -1263,7 +1263,9 @@ Namespace OmniaIS
         End Function
 
         ''' <summary>
-        ''' Pasted text: with GriAttivaCSV and a form listening, the whole table goes to ISGriPaste;
+        ''' Pasted text: with GriAttivaCSV and a form listening, the whole table goes to ISGriPaste, its
+        ''' column j taken as the grid's column j and each number of a column with a quantity brought from
+        ''' the unit shown to the internal one as if typed (in the current culture, as the forms parse it);
         ''' otherwise each value is written from the active cell on, as if typed.
         ''' </summary>
         Private Sub Incolla(ByVal testo As String)
@@ -1271,6 +1273,13 @@ Namespace OmniaIS
             Dim m As String(,) = Dividi(testo)
             If m.GetLength(0) = 0 Then Return
             If m_attivaCsv AndAlso ISGriPasteEvent IsNot Nothing Then
+                For j As Integer = 0 To Math.Min(m.GetLength(1), m_colonne.Count) - 1
+                    Dim c As TabColonna = m_colonne(j), v As Double
+                    If Categoria(c.TipoDato) <> TabTipoDato.Numero OrElse c.TipoDatoGrandezza Is Nothing Then Continue For
+                    For i As Integer = 0 To m.GetLength(0) - 1
+                        If CtrNumero.LeggiNumero(m(i, j), v) Then m(i, j) = c.TipoDatoGrandezza.ValoreBase(v, c.TipoDatoIndiceUnita).ToString("R", CultureInfo.CurrentCulture)
+                    Next
+                Next
                 RaiseEvent ISGriPaste(Me, New ISGriClipboardEventArgs(testo, m))
                 Return
             End If
