@@ -230,8 +230,8 @@ Public Class FormTipoTerreno
             c_terliqu.Checked = True
         End If
 
-        ' g_db keeps vs in m/s while the control holds it in mm/s. For example, 250 m/s is loaded
-        ' as 250000. c_tervs_ISNumTextChanged converts back the other way.
+        ' g_db keeps vs in m/s while the control holds it in mm/s and shows it in m/s. For example,
+        ' 250 m/s is loaded as 250000 and shown as 250. c_tervs_ISNumTextChanged converts back the other way.
         c_tervs.NumValore = UMis.ConvertiVelocita(g_db.tt2_vs(m_ite), UMis.UnitaVelocita.m_s, UMis.UnitaVelocita.mm_s)
     End Sub
 
@@ -883,8 +883,8 @@ Public Class FormTipoTerreno
             'Nop
         End If
 
-        ' The control holds mm/s and g_db stores m/s. For example, 250000 in the control is saved
-        ' as 250.
+        ' The control holds mm/s and g_db stores m/s. For example, 250 typed (250000 in the control)
+        ' is saved as 250.
         g_db.tt2_vs(m_ite) = UMis.ConvertiVelocita(c_tervs.NumValore, UMis.UnitaVelocita.mm_s, UMis.UnitaVelocita.m_s)
 
         m_DisattivaEvento = True

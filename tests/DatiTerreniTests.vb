@@ -105,11 +105,13 @@ Public Class DatiTerreniTests
                                      Assert.Equal(gt, g_db.tt2_gt(0))
                                      Assert.Equal(31.0, g_db.tt2_fi(0, 0), 9)
                                      Assert.Equal(c, g_db.tt2_c(0, 0))
-                                     ' Vs, kept in m/s, is shown and typed in mm/s.
+                                     ' Vs, kept in m/s, is shown and typed in m/s, and shown again when the window is reopened.
                                      t.c_tab.SelectedTab = t.c_tab_alt
-                                     Assert.Equal(g_db.tt2_vs(0) * 1000, Double.Parse(t.c_tervs.Text), 9)
-                                     t.c_tervs.Text = "250000"
-                                     Assert.Equal(250.0, g_db.tt2_vs(0), 9)
+                                     Assert.Equal("300 m/s", t.c_tervs.Text & " " & Dentro(Of Label)(t.c_tervs).Text)
+                                     t.c_tervs.Text = "180"
+                                     Assert.Equal(180.0, g_db.tt2_vs(0), 9)
+                                     t.Close()
+                                     Assert.Equal("180", Apri(Of FormTipoTerreno)(p, p.m_dati_tte).c_tervs.Text)
                                  End Sub)
     End Sub
 

@@ -75,14 +75,14 @@ Namespace OmniaIS
         End Enum
 
         ''' <summary>Velocity units: the value is the index in the velocity unit list. Mp_d is the unit
-        ''' the project data keep (m/s, as tt2_vs), Mp_s the program's internal unit (mm/s).</summary>
+        ''' the project data keep (m/s, as tt2_vs) and index 2 of the fields, Mp_s the program's internal unit (mm/s).</summary>
         Public Enum UnitaVelocita
-            m_s = 0
-            MetriAlSecondo = 0
-            Mp_d = 0
+            mm_s = 0
+            Mp_s = 0
             CentimetriAlSecondo = 1
-            mm_s = 2
-            Mp_s = 2
+            m_s = 2
+            MetriAlSecondo = 2
+            Mp_d = 2
         End Enum
 
         ''' <summary>One unit of a dimension: its symbol and its size in the internal unit.</summary>
@@ -112,7 +112,7 @@ Namespace OmniaIS
             ' Time: internal unit is the day; order fixed by UnitaTempo.
             t(Dimensione.Tempo) = {New Unita("s", 1 / 86400.0), New Unita("giorni", 1), New Unita("anni", 365.25)}
             ' Velocity: internal unit mm/s; order fixed by UnitaVelocita.
-            t(Dimensione.Velocita) = {New Unita("m/s", 1000), New Unita("cm/s", 10), New Unita("mm/s", 1)}
+            t(Dimensione.Velocita) = {New Unita("mm/s", 1), New Unita("cm/s", 10), New Unita("m/s", 1000)}
             ' Acceleration: internal unit g; order fixed by UnitaAccelerazione.
             t(Dimensione.Accelerazione) = {New Unita("g", 1), New Unita("m/s²", 1 / G), New Unita("cm/s²", 0.01 / G), New Unita("dm/s²", 0.1 / G), New Unita("%g", 0.01)}
             Return t

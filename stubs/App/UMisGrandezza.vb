@@ -63,8 +63,10 @@ Namespace OmniaIS
                     Return UMis.UnitaTempo.secondi
                 Case UMis.Dimensione.Accelerazione
                     Return UMis.UnitaAccelerazione.m_s2
+                Case UMis.Dimensione.Velocita
+                    Return UMis.UnitaVelocita.m_s
                 Case Else
-                    Return 0 ' °, m/s, dimensionless
+                    Return 0 ' °, dimensionless
             End Select
         End Function
 
