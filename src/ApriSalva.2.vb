@@ -32,6 +32,7 @@ Partial Module ApriSalva
         OmniaIS.AppApriFile.IniziaLettura(nomefile, il)
         ' i is used only by the section loop after the file has been read.
         Dim i As Integer
+        Try
         ' Each call gives iv the next stored pair, and the loop ends at the first False. The same
         ' iv instance serves every pair.
         While OmniaIS.AppApriFile.LeggiValore(iv) = True
@@ -837,9 +838,11 @@ Partial Module ApriSalva
                 Case "wz2_t02_sle_cpp" : g_db.wz2_t02_sle_cpp = iv.ValoreDouble
             End Select
         End While
-        ' Ends the reading begun by IniziaLettura. It is reached only after LeggiValore has
-        ' returned False.
+        Finally
+        ' Ends the reading begun by IniziaLettura. It is reached after LeggiValore has
+        ' returned False and also when the loop leaves with an exception.
         OmniaIS.AppApriFile.TerminaLettura()
+        End Try
         '************************************************************************************
 
         For i = 0 To g_db.se2_nro - 1
