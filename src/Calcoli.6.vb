@@ -95,17 +95,17 @@ Partial Module Calcoli
         'dimensionamento dell' oggetto classe principale
         numLay = 0
         maxLay = 0
-        For i1 = 0 To db.tg2_connro(ic) - 1
+        For i1 = 0 To db.tg2_connro(db.pm2_ipa(ipm)) - 1
             nc0 = 0
-            For i = 0 To db.se2_ncon(db.tg2_cons0(ic, i1)) - 1
-                nc0 = Math.Max(nc0, db.se2_nver(db.tg2_cons0(ic, i1), i))
+            For i = 0 To db.se2_ncon(db.tg2_cons0(db.pm2_ipa(ipm), i1)) - 1
+                nc0 = Math.Max(nc0, db.se2_nver(db.tg2_cons0(db.pm2_ipa(ipm), i1), i))
             Next
             nc1 = 0
-            For i = 0 To db.se2_ncon(db.tg2_cons1(ic, i1)) - 1
-                nc1 = Math.Max(nc1, db.se2_nver(db.tg2_cons1(ic, i1), i))
+            For i = 0 To db.se2_ncon(db.tg2_cons1(db.pm2_ipa(ipm), i1)) - 1
+                nc1 = Math.Max(nc1, db.se2_nver(db.tg2_cons1(db.pm2_ipa(ipm), i1), i))
             Next
-            numLay = Math.Max(nc0, nc1)
-            maxLay = Math.Max(db.se2_ncon(db.tg2_cons0(ic, i1)), db.se2_ncon(db.tg2_cons1(ic, i1)))
+            numLay = Math.Max(numLay, Math.Max(nc0, nc1))
+            maxLay = Math.Max(maxLay, Math.Max(db.se2_ncon(db.tg2_cons0(db.pm2_ipa(ipm), i1)), db.se2_ncon(db.tg2_cons1(db.pm2_ipa(ipm), i1))))
         Next
         ' The section object is sized for at least 48 vertices per contour and at least one
         ' contour.
@@ -532,6 +532,7 @@ Partial Module Calcoli
             diam = da.DiametroRidotto(difetto, diam)
             If diam <= 0 Then Continue For
             If Not veri_versez_pfd_ins_fer_(phelp, diam, pfd) Then
+                Return False
             End If
         Next
         ' ok is set to 1 before the call. A zero afterwards means the tolerances could not be
