@@ -232,10 +232,10 @@ Partial Module Calcoli
         If Not db.se3_sezioni_compatibili_(psez0, psez1) Then Return False
 
         If x = x0 OrElse x1 = x0 OrElse psez0 = psez1 Then
-            veri_versez_pfd_ins_sez_(db, psez0, pfd)
+            If Not veri_versez_pfd_ins_sez_(db, psez0, pfd) Then Return False
             Return True
         ElseIf x = x1 Then
-            veri_versez_pfd_ins_sez_(db, psez1, pfd)
+            If Not veri_versez_pfd_ins_sez_(db, psez1, pfd) Then Return False
             Return True
         End If
 
@@ -287,10 +287,10 @@ Partial Module Calcoli
         If db.se2_nrofer(psez0) <> db.se2_nrofer(psez1) Then Return False
 
         If x = x0 OrElse x1 = x0 OrElse psez0 = psez1 Then
-            veri_versez_pfd_ins_fer_(db, psez0, pfd, da, da_dde)
+            If Not veri_versez_pfd_ins_fer_(db, psez0, pfd, da, da_dde) Then Return False
             Return True
         ElseIf x = x1 Then
-            veri_versez_pfd_ins_fer_(db, psez1, pfd, da, da_dde)
+            If Not veri_versez_pfd_ins_fer_(db, psez1, pfd, da, da_dde) Then Return False
             Return True
         End If
 
