@@ -185,7 +185,7 @@ Partial Module Calcoli
                     area_sol += hc
                 Next
                 If area_sol > 0 Then
-                    ep = db.no3_cls_tm_Ecm_(ipa)
+                    ep = db.no3_cls_tv_Ecm_(ipa)
                     ap /= area_sol
                     jp /= area_sol
                     ra /= area_sol
