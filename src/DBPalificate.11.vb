@@ -10,7 +10,7 @@ Partial Friend Class DBPalificate
     ''' <param name="s1">Estremo inferiore del tratto</param>
     ''' <returns>Numero tratto (s0 e s1 son ascisse dall'alto, la numerazione è dall'alto)</returns>
     ''' <remarks>Se la coordinata non ricade in un tratto regolare, restituisce un valore negativo</remarks>
-    Friend Function tm3_tratto_da_s_(ByVal ptpa As Integer, ByVal s As MatCoordLim, ByVal s0 As Double, ByVal s1 As Double) As Integer
+    Friend Function tm3_tratto_da_s_(ByVal ptpa As Integer, ByVal s As MatCoordLim, ByRef s0 As Double, ByRef s1 As Double) As Integer
         ' Segment i1 spans the open range (s0, s1), where s1 is the pile length minus the heights
         ' of segments 0..i1-1, so numbering starts at the end where the coordinate equals the
         ' length. Example: length 10 and heights 3, 4 give segment 0 from 7 to 10 and segment 1
@@ -493,7 +493,7 @@ Partial Friend Class DBPalificate
     ''' earlier heights, that sum plus its own height). Example: heights 400, 600 give (0,400) and
     ''' (400,1000); coordinate 400 gives 1 with InfImm, otherwise 0.
     ''' </summary>
-    Friend Function tv3_campo_da_s_(ByVal ptpa As Integer, ByVal s As MatCoordLim, ByVal s0 As Double, ByVal s1 As Double) As Integer
+    Friend Function tv3_campo_da_s_(ByVal ptpa As Integer, ByVal s As MatCoordLim, ByRef s0 As Double, ByRef s1 As Double) As Integer
         s0 = 0.0
         s1 = 0.0
         If tv2_connro(ptpa) <= 0 Then Return -1
