@@ -243,7 +243,10 @@ Partial Class DBPalificate
         For i = 0 To se2_nver(punsez, puncon) \ 2 - 1
             OmniaIS.Gen.Scambia(se2_zver(punsez, puncon, i), se2_zver(punsez, puncon, se2_nver(punsez, puncon) - 1 - i))
             OmniaIS.Gen.Scambia(se2_yver(punsez, puncon, i), se2_yver(punsez, puncon, se2_nver(punsez, puncon) - 1 - i))
-            OmniaIS.Gen.Scambia(se2_rver(punsez, puncon, i), se2_rver(punsez, puncon, se2_nver(punsez, puncon) - 1 - i))
+            OmniaIS.Gen.Scambia(se2_rver(punsez, puncon, i), se2_rver(punsez, puncon, se2_nver(punsez, puncon) - 2 - i))
+        Next
+        For i = 0 To se2_nver(punsez, puncon) - 1
+            se2_rver(punsez, puncon, i) = -se2_rver(punsez, puncon, i)
         Next
         se3_copia_vertice(punsez, puncon, 0, se2_nver(punsez, puncon))
         se3_copia_vertice(punsez, puncon, 1, se2_nver(punsez, puncon) + 1)
