@@ -160,7 +160,7 @@ Partial Friend Class DBPalificate
           Dim wt As Double = se2_zver(psez, 0, 6) - se2_zver(psez, 0, 7)
           Dim dz As Double = z - se2_zver(psez, 0, 7)
           Return l1 + dz * (l2 - l1) / wt
-        ElseIf z < se2_yver(psez, 0, 4) Then
+        ElseIf z < se2_zver(psez, 0, 4) Then
           Return se3_qs_tsi_c_(psez, 0)
         Else
           Dim l1 As Double = se3_qs_tsi_a_(psez, 0) + se3_qs_tsi_e_(psez, 0)
@@ -556,7 +556,7 @@ Partial Friend Class DBPalificate
       se3_imposta_sezione_dxf_copia_poligono(psez, pol)
     Else
       'usa segmenti
-      If dxfl.Segmenti2D.Count > 3 Then
+      If dxfl.Segmenti2D.Count >= 3 Then
         Dim pol() As G2dPoligono = G2dPoligono.SegmentiConnessi(dxfl.Segmenti2D, 0.000001)
         If pol.Length <= 0 Then Return False
         Dim ipol As Integer, iant As Integer
