@@ -207,6 +207,9 @@ Partial Friend Class DBPalificate
                 se2_rver(psez, pcon, 1) = 30.0#
                 se2_rver(psez, pcon, 2) = 30.0#
                 se2_rver(psez, pcon, 3) = 30.0#
+                se2_zver(psez, pcon, 4) = se2_zver(psez, pcon, 0)
+                se2_yver(psez, pcon, 4) = se2_yver(psez, pcon, 0)
+                se2_rver(psez, pcon, 4) = se2_rver(psez, pcon, 0)
 
             Case FormaContorno.Rettangolare
 
