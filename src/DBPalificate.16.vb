@@ -1137,7 +1137,7 @@ Partial Friend Class DBPalificate
         Dim testo As String = cc2_nome(pcas)
         ' A null or empty name is replaced by a one-based label built from pcas.
         If String.IsNullOrEmpty(testo) Then
-            testo = String.Format("Caso {0})", pcas + 1)
+            testo = String.Format("Caso {0}", pcas + 1)
         End If
         If nome Then
             If desc Then
