@@ -239,8 +239,9 @@ Partial Friend Class DBPalificate
     Friend Sub cc3_moltiplica_caso(ByVal pcas As Integer, ByVal coe As Double)
         For s = 0 To cc2_nses(pcas) - 1
             For pm = 0 To pm2_nro - 1
-                ' Unlike the accessors below, there is no -1 check here. Every pm slot of every
-                ' sestetto in the case must hold an index into ss2_.
+                ' Like the accessors below, an empty slot (-1) is skipped, since it reads as zero
+                ' force.
+                If cc2_pspm(pcas, s, pm) < 0 Then Continue For
                 ss2_Nx(cc2_pspm(pcas, s, pm)) *= coe
                 ss2_Ny(cc2_pspm(pcas, s, pm)) *= coe
                 ss2_Nz(cc2_pspm(pcas, s, pm)) *= coe
