@@ -533,7 +533,7 @@ Partial Friend Class DBPalificate
             tt3_scrivi_geoterreno(st2_strtt(ind, i), gst.Strato(i).Terra)
             gst.StrZ0(i) = st2_strz0(ind, i)
         Next
-        gst.StrZ1(st2_strnro(ind) - 1) = st2_strz1(ind)
+        If st2_strnro(ind) > 0 Then gst.StrZ1(st2_strnro(ind) - 1) = st2_strz1(ind)
         gst.FalNumero = st2_falnro(ind)
         For j = 0 To st2_falnro(ind) - 1
             gst.FalZ0(j) = st2_falz0(ind, j)
