@@ -288,7 +288,7 @@ Partial Friend Class DBPalificate
                             ByRef imin As Integer, ByRef imax As Integer)
         nmin = 0 : nmax = 0
         imin = -1 : imax = -1
-        If ps2_ptnro(pps) < 0 Then Exit Sub
+        If ps2_ptnro(pps) <= 0 Then Exit Sub
         nmin = ps2_ptn(pps, 0)
         nmax = ps2_ptn(pps, 0)
         imin = 0 : imax = 0
@@ -581,7 +581,7 @@ Partial Friend Class DBPalificate
                              ByRef imin As Integer, ByRef imax As Integer)
         qcmin = 0.0# : qcmax = 0.0#
         imin = -1 : imax = -1
-        If pc2_ptnro(ppc) < 0 Then Exit Sub
+        If pc2_ptnro(ppc) <= 0 Then Exit Sub
         qcmin = pc2_ptqc(ppc, 0)
         qcmax = pc2_ptqc(ppc, 0)
         imin = 0 : imax = 0
@@ -637,7 +637,7 @@ Partial Friend Class DBPalificate
                             ByRef imin As Integer, ByRef imax As Integer)
         fsmin = 0.0# : fsmax = 0.0#
         imin = -1 : imax = -1
-        If pc2_ptnro(ppc) < 0 Then Exit Sub
+        If pc2_ptnro(ppc) <= 0 Then Exit Sub
         fsmin = pc2_ptfs(ppc, 0)
         fsmax = pc2_ptfs(ppc, 0)
         imin = 0 : imax = 0
