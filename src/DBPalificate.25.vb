@@ -456,9 +456,9 @@ Partial Friend Class DBPalificate
         sd2_ks_mic_coe = ks_mic
         sd2_ks_mic_roc = ks_mic
 
-        sd2_ks_avv_nco = ks_coe
-        sd2_ks_avv_coe = ks_roc
-        sd2_ks_avv_roc = ks_nco
+        sd2_ks_avv_nco = ks_nco
+        sd2_ks_avv_coe = ks_coe
+        sd2_ks_avv_roc = ks_roc
 
     End Sub
 
