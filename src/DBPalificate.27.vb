@@ -386,6 +386,7 @@ Partial Friend Class DBPalificate
     Friend Sub no3_ntc08_copia_acc(ByVal punori As Integer, ByVal pundest As Integer)
         no2_n08_acc_cla(pundest) = no2_n08_acc_cla(punori)
         no2_n08_acc_no(pundest) = no2_n08_acc_no(punori)
+        no2_n08_acc_nn(pundest) = no2_n08_acc_nn(punori)
         no2_n08_acc_fyk0(pundest) = no2_n08_acc_fyk0(punori)
         no2_n08_acc_fyk1(pundest) = no2_n08_acc_fyk1(punori)
         no2_n08_acc_ftk0(pundest) = no2_n08_acc_ftk0(punori)
