@@ -528,7 +528,7 @@ Partial Friend Class DBPalificate
     Friend Sub db3_elimina_sezioni_inutilizzate()
 
         Dim isez As Integer = 0
-        Do While isez < se2_nro
+        Do While isez < se2_nro AndAlso se2_nro > 1
             If Not tg3_sezione_utilizzata_(isez, False) AndAlso Not eo3_sezione_utilizzata_(isez) Then
                 se3_elimina_sezione(isez)
                 For i As Integer = 0 To tg2_nro - 1
