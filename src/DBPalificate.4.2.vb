@@ -183,10 +183,10 @@ Partial Class DBPalificate
         tg2_bar(ptpa, ind) = 0
         tg2_acc(ptpa, ind) = 0
         tg2_conh(ptpa, ind) = 0
-        tg2_conms(ptpa, tg2_connro(ptpa)) = MaterialeStrutturale.Nessuno
-        tg2_cls(ptpa, tg2_connro(ptpa)) = 0
-        tg2_bar(ptpa, tg2_connro(ptpa)) = 0
-        tg2_acc(ptpa, tg2_connro(ptpa)) = 0
+        tg2_conms(ptpa, ind) = MaterialeStrutturale.Nessuno
+        tg2_cls(ptpa, ind) = 0
+        tg2_bar(ptpa, ind) = 0
+        tg2_acc(ptpa, ind) = 0
         tg2_cons0(ptpa, ind) = 0
         tg2_cons1(ptpa, ind) = 0
         tg2_al_frt(ptpa, ind) = TipoFerriRipresa.Nessuno
