@@ -395,6 +395,7 @@ Partial Friend Class DBPalificate
 
     Friend Sub db3_scrivi_ctlstratigrafia(ind As Integer, gte As CtlStratigrafia)
         gte.StrSvuota()
+        gte.Nome = st2_nome(ind)
         For i As Integer = 0 To st2_strnro(ind) - 1
             If i = 0 Then
                 gte.z0 = st3_strato_z0_(ind, i)
