@@ -402,7 +402,7 @@ Partial Friend Class DBPalificate
             lu = tg3_al_ferriripresa_allung_(ppal, ii + 1)
             ' The next segment's splice bars are returned only when its extension is positive and
             ' the point lies within that extension from the end of this segment.
-            If lu > 0 AndAlso -z.Valore() - l0 < lu Then nb = Math.Min(se2_nrofer(tg2_cons0(ppal, ii + 1)), se2_nrofer(tg2_cons1(ppal, ii + 1)))
+            If lu > 0 AndAlso l0 - (-z.Valore()) < lu Then nb = Math.Min(se2_nrofer(tg2_cons0(ppal, ii + 1)), se2_nrofer(tg2_cons1(ppal, ii + 1)))
         End If
         If nb <= 0 Then Return {}
 
