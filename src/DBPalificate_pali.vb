@@ -262,13 +262,13 @@ Partial Friend Class DBPalificate
 
     ''' <summary>
     ''' Returns True at the first pile of type tpa whose concrete index equals pmat. When soloatt is
-    ''' set, each candidate is skipped unless pm3_tipopalo_utilizzato_ holds for tpa and ppal.
+    ''' set, each candidate is skipped unless pm3_tipopalo_utilizzato_ holds for tpa and that pile.
     ''' </summary>
     Friend Function tp3_ntc08_cls_utilizzato_(ByVal tpa As TipoPalo, ByVal ppal As Integer, ByVal pmat As Integer, ByVal soloatt As Boolean) As Boolean
         Select Case tpa
             Case TipoPalo.PaloCircolareCA
                 For i As Integer = 0 To tc2_nro - 1
-                    If soloatt AndAlso Not pm3_tipopalo_utilizzato_(tpa, ppal) Then Continue For
+                    If soloatt AndAlso Not pm3_tipopalo_utilizzato_(tpa, i) Then Continue For
                     If tc2_cls(i) = pmat Then Return True
                 Next i
             Case TipoPalo.Micropalo
