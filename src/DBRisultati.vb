@@ -209,7 +209,7 @@ Friend Class DBRisultati
             Next
         Next
         Me.pm2_dvnro = 0
-        ' This loop runs 25001 × 21 times. pm2_vdv is reset to 0 here, and only pm3_ver_agg_ with
+        ' This loop runs 25001 × 21 times. pm2_vdv is reset to -1 here, and only pm3_ver_agg_ with
         ' db gives it a detail row.
         For is1 As Integer = 0 To 25000
             For iver As Integer = 0 To 20
@@ -220,7 +220,7 @@ Friend Class DBRisultati
                 Me.pm2_vdv2(is1, iver) = 0.0#
                 Me.pm2_vdv3(is1, iver) = 0.0#
                 Me.pm2_vok(is1, iver) = RisultatoVerificaPalo.Nessuno
-                Me.pm2_vdv(is1, iver) = 0
+                Me.pm2_vdv(is1, iver) = -1
             Next
         Next
     End Sub
