@@ -104,8 +104,8 @@ Friend NotInheritable Class DXFLeggiTavola
 		' less leaves that coordinate unscaled.
 		Dim sx As Double = ins.Point0.X - bl.BasePoint.X
 		Dim sy As Double = ins.Point0.Y - bl.BasePoint.Y
-		If ins.XScale > 0 Then x *= ins.XScale
-		If ins.YScale > 0 Then y *= ins.YScale
+		If ins.XScale > 0 Then x = (x - bl.BasePoint.X) * ins.XScale + bl.BasePoint.X
+		If ins.YScale > 0 Then y = (y - bl.BasePoint.Y) * ins.YScale + bl.BasePoint.Y
 		Return (New Global.OmniaIS.G2dPunto(x + sx, y + sy))
 	End Function
 	'
