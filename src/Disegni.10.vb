@@ -210,6 +210,7 @@ Partial Module Disegni
                     .ValoriIntermediX = True
                     .NumeroDecimaliY = 2
                     .ValoriIntermediY = True
+                    .UsaValoreMedioY = False
                     ' The title names only the value kinds that are both requested and present.
                     If dissd AndAlso dsdssez(istp).Count > 0 AndAlso disrd AndAlso drdssez(istp).Count > 0 Then
                         .Titolo = String.Format("{0} - Valore agente e resistente", db.no3_testo_esteso_tipo_(stv(istp)))
@@ -240,9 +241,12 @@ Partial Module Disegni
 
     Friend Sub file_prop_diag_veri_pm_(ByVal nf As String, ByVal db As DBPalificate, ByVal ri As DBRisultati, ByVal stv() As TipoVerificaPalo, ByVal ipm As Integer, ByVal icas As Integer, ByVal ises As Integer, ByVal disfs As Boolean, ByVal dissd As Boolean, ByVal disrd As Boolean, ByVal cst As Double, ByVal csld As Double, ByVal dimpix As Integer, ByVal colsf As System.Drawing.Color)
         Dim img As System.Drawing.Bitmap = img_prop_diag_veri_pm_(db, ri, stv, ipm, icas, ises, disfs, dissd, disrd, cst, csld, dimpix, colsf)
-        img.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        ' The bitmap is disposed here, so callers get only the file.
-        img.Dispose()
+        Try
+            img.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            ' The bitmap is disposed here, so callers get only the file.
+            img.Dispose()
+        End Try
     End Sub
 
     Private Function crea_sttr_veri_grafico_(ByVal dis As ICadDisegno, ByVal nomest As String, ByVal csld As Double) As Integer
