@@ -120,7 +120,7 @@ Partial Module Disegni
             Dim icase As Integer = ri.pm3_ver_ind_(icas, ipm, TipoVerificaPalo.GeoCedimentoVerticale)
             ' The verification index is per case and pile, so it is looked up once before looping
             ' over sections.
-            If icase < 0 Then Continue For
+            If icase >= 0 Then
             '
             For ises2 As Integer = isesi To isesf
               Dim dv3 As Double = ri.pm3_ver_dv3_(icas, ises2, ipm, icase)
@@ -151,6 +151,7 @@ Partial Module Disegni
                 End If
               End If
             Next ises2
+            End If
           End If
           '
           pt0 += vs_loc * (2.4 * g_dp.ParGlo(0).ParDouble(96) * lrd_lrif * cst / vs_loc.Modulo)
