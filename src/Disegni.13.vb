@@ -266,8 +266,11 @@ Partial Module Disegni
                                         ByVal dimpix As Integer, ByVal colsf As Color)
         ' The bitmap is only needed for the file, so it is disposed right after saving.
         With img_prop_stratigrafia(db, pstr, quo, dat, dimpix, colsf)
-            .Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-            .Dispose()
+            Try
+                .Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+            Finally
+                .Dispose()
+            End Try
         End With
     End Sub
 
@@ -497,8 +500,11 @@ Partial Module Disegni
                                 ByVal cst As Double, _
                                 ByVal dimpix As Integer, ByVal colsf As Color)
         With img_prop_provacpt(db, pcpt, quo, cst, dimpix, colsf)
-            .Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-            .Dispose()
+            Try
+                .Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+            Finally
+                .Dispose()
+            End Try
         End With
     End Sub
 
