@@ -562,8 +562,10 @@ Partial Module Disegni
         ' example, lint=1000, lta=50, hstr=80, dpr=20 spans -1030 to 110.
         cg1 = New G2dPunto(0.0, -lint)
         cg1.Somma(0.0, -ssenza)
+        cg1.Somma(vtr)
         cg2 = New G2dPunto(0.0, Math.Max(db.tm2_lta(ppal), db.eo2_hstr))
         cg2.Somma(0.0, +ssenza)
+        cg2.Somma(vtr)
         dis.AggiungiSegmento(cg1, cg2,
                              String.Empty, g_dp.ParGlo(0).ParColor(31),
                              istr_palo_asse)
