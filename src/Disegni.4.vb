@@ -420,8 +420,8 @@ Partial Module Disegni
         For i = 0 To qzs.Length - 1
             Dim stit As String = ChrW(AscW("A"c) + i)
             Dim lar As Double = db.tg3_diametro_med_(ppal)
-            Dim p0 As New G2dPunto(-0.5 * lar - g_dp.ParGlo(0).ParDouble(69) * cst, qzs(i))
-            Dim p1 As New G2dPunto(+0.5 * lar + g_dp.ParGlo(0).ParDouble(69) * cst, qzs(i))
+            Dim p0 As New G2dPunto(-0.5 * lar - g_dp.ParGlo(0).ParDouble(69) * cst, qzs(i)) : p0 += vtr
+            Dim p1 As New G2dPunto(+0.5 * lar + g_dp.ParGlo(0).ParDouble(69) * cst, qzs(i)) : p1 += vtr
             dis.AggiungiSegmento(p0, p1, String.Empty, g_dp.ParGlo(0).ParColor(40), istr_palo_tr)
             dis.AggiungiTesto(p0, stit, 0, G2d.Allineamento.SopraCentro, String.Empty, g_dp.ParGlo(0).ParColor(40), iste_seztes1)
             dis.AggiungiTesto(p1, stit, 0, G2d.Allineamento.SopraCentro, String.Empty, g_dp.ParGlo(0).ParColor(40), iste_seztes1)
