@@ -637,8 +637,11 @@ Partial Module Disegni
 
         b = img_prop_diag_geot_pm_(db, ri, ipm, icas, dissigvt, dispn, dissigv1, disfsc, disfst, displc, diskso, disliqr, disliqfs, cst, csld, dimpix, colsf)
         ' Always saved as JPEG, whatever extension nf has.
-        b.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        b.Dispose()
+        Try
+            b.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            b.Dispose()
+        End Try
 
     End Sub
 
