@@ -524,10 +524,13 @@ Partial Module Disegni
         '
         Dim bmp As Drawing.Bitmap = img_prop_diag_soll_pm_(db, ri, ipm, icas, ises, disnx, disny, disnz,
                                                            dismx, dismy, dismz, cst, csld, dimpix, colsf)
-        ' Saving with ImageFormat.Jpeg writes JPEG data whatever extension nf has.
-        bmp.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
-        ' The bitmap does not leave this method, so it is released here.
-        bmp.Dispose()
+        Try
+            ' Saving with ImageFormat.Jpeg writes JPEG data whatever extension nf has.
+            bmp.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            ' The bitmap does not leave this method, so it is released here.
+            bmp.Dispose()
+        End Try
         '
     End Sub
 
