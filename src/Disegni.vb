@@ -121,10 +121,10 @@ Partial Module Disegni
     End Function
 
     Friend Sub file_prop_sezione(ByVal nf As String, ByVal db As DBPalificate, ByVal psez As Integer, ByVal fer As Boolean, ByVal quo As Boolean, ByVal dat As Boolean, ByVal dimpix As Integer, ByVal colsf As Color)
-        Dim bm As Bitmap = img_prop_sezione(db, psez, fer, quo, dat, dimpix, colsf)
-        ' The file is always written as JPEG, whatever extension nf has.
-        bm.Save(nf, Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+        Using bm As Bitmap = img_prop_sezione(db, psez, fer, quo, dat, dimpix, colsf)
+            ' The file is always written as JPEG, whatever extension nf has.
+            bm.Save(nf, Imaging.ImageFormat.Jpeg)
+        End Using
     End Sub
 
     Friend Sub dis_prop_ferri(ByVal db As DBPalificate, ByVal psez As Integer, ByVal dis As ICadDisegno)
@@ -183,9 +183,9 @@ Partial Module Disegni
     Friend Sub file_prop_pianoxy_puntimaglia(ByVal nf As String, ByVal db As DBPalificate, ByVal dpm As Boolean, ByVal dpal As Boolean, _
                                              ByVal diii As Boolean, ByVal dind As Boolean, ByVal dnom As Boolean, ByVal dndw As Boolean, ByVal dsrl As Boolean, _
                                              ByVal cst As Double, ByVal dimpix As Integer, ByVal colsf As Color)
-        Dim bm As Bitmap = img_prop_pianoxy_puntimaglia(db, dpm, dpal, diii, dind, dnom, dndw, dsrl, cst, dimpix, colsf)
-        bm.Save(nf, Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+        Using bm As Bitmap = img_prop_pianoxy_puntimaglia(db, dpm, dpal, diii, dind, dnom, dndw, dsrl, cst, dimpix, colsf)
+            bm.Save(nf, Imaging.ImageFormat.Jpeg)
+        End Using
     End Sub
 
     Friend Sub dis_prop_pianoxy_entitaoscura(ByVal db As DBPalificate, ByVal dis As ICadDisegno, ByVal dver As Boolean, ByVal cst As Double)
@@ -202,9 +202,9 @@ Partial Module Disegni
     End Function
 
     Friend Sub file_prop_pianoxy_entitaoscura(ByVal nf As String, ByVal db As DBPalificate, ByVal dver As Boolean, ByVal cst As Double, ByVal dimpix As Integer, ByVal colsf As Color)
-        Dim bm As Bitmap = img_prop_pianoxy_entitaoscura(db, dver, cst, dimpix, colsf)
-        bm.Save(nf, Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+        Using bm As Bitmap = img_prop_pianoxy_entitaoscura(db, dver, cst, dimpix, colsf)
+            bm.Save(nf, Imaging.ImageFormat.Jpeg)
+        End Using
     End Sub
 
     Friend Sub dis_prop_pianoxy_puntisoll(ByVal db As DBPalificate, ByVal dis As ICadDisegno, ByVal dind As Boolean, ByVal dnom As Boolean, ByVal dndw As Boolean, ByVal cst As Double)
@@ -222,9 +222,9 @@ Partial Module Disegni
     End Function
 
     Friend Sub file_prop_pianoxy_puntisoll(ByVal nf As String, ByVal db As DBPalificate, ByVal dind As Boolean, ByVal dnom As Boolean, ByVal dndw As Boolean, ByVal cst As Double, ByVal dimpix As Integer, ByVal colsf As Color)
-        Dim bm As Bitmap = img_prop_pianoxy_puntisoll(db, dind, dnom, dndw, cst, dimpix, colsf)
-        bm.Save(nf, Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+        Using bm As Bitmap = img_prop_pianoxy_puntisoll(db, dind, dnom, dndw, cst, dimpix, colsf)
+            bm.Save(nf, Imaging.ImageFormat.Jpeg)
+        End Using
     End Sub
 
     Friend Sub dis_prop_pianoxy_inforisultati(ByVal db As DBPalificate, ByVal ri As DBRisultati, ByVal dis As ICadDisegno, ByVal die As Boolean, ByVal diso As Boolean, ByVal drg As Boolean, ByVal drs As Boolean, ByVal pcas As Integer, ByVal pses As Integer, ByVal cst As Double)
@@ -243,9 +243,9 @@ Partial Module Disegni
     End Function
 
     Friend Sub file_prop_pianoxy_inforisultati(ByVal nf As String, ByVal db As DBPalificate, ByVal ri As DBRisultati, ByVal die As Boolean, ByVal diso As Boolean, ByVal drg As Boolean, ByVal drs As Boolean, ByVal pcas As Integer, ByVal pses As Integer, ByVal cst As Double, ByVal dimpix As Integer, ByVal colsf As Color)
-        Dim bm As Bitmap = img_prop_pianoxy_inforisultati(db, ri, die, diso, drg, drs, pcas, pses, cst, dimpix, colsf)
-        bm.Save(nf, Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+        Using bm As Bitmap = img_prop_pianoxy_inforisultati(db, ri, die, diso, drg, drs, pcas, pses, cst, dimpix, colsf)
+            bm.Save(nf, Imaging.ImageFormat.Jpeg)
+        End Using
     End Sub
 
     Friend Function img_prop_pianoxy_totale(ByVal db As DBPalificate, ByVal ri As DBRisultati, ByVal dind As Boolean, ByVal dnom As Boolean, ByVal dris As Boolean, ByVal pcas As Integer, ByVal pses As Integer, ByVal cst As Double, ByVal dimpix As Integer, ByVal colsf As Color) As Bitmap
@@ -254,18 +254,18 @@ Partial Module Disegni
         ' The fixed flags draw the vertices, the mesh points with piles and the flag dsrl set, and
         ' the load points. Node tags in brackets and diii are never shown here. Results are added
         ' last, only when dris is set.
-        Call dis_prop_pianoxy_entitaoscura(g_db, d, True, cst)
-        Call dis_prop_pianoxy_puntimaglia(g_db, d, True, True, False, dind, dnom, False, True, cst)
-        Call dis_prop_pianoxy_puntisoll(g_db, d, dind, dnom, False, cst)
-        If dris Then Call dis_prop_pianoxy_inforisultati(g_db, g_ri, d, True, False, True, True, pcas, pses, cst)
+        Call dis_prop_pianoxy_entitaoscura(db, d, True, cst)
+        Call dis_prop_pianoxy_puntimaglia(db, d, True, True, False, dind, dnom, False, True, cst)
+        Call dis_prop_pianoxy_puntisoll(db, d, dind, dnom, False, cst)
+        If dris Then Call dis_prop_pianoxy_inforisultati(db, ri, d, True, False, True, True, pcas, pses, cst)
         Dim bm As Bitmap = ImmagineBitmap(d, dimpix)
         Return bm
     End Function
 
     Friend Sub file_prop_pianoxy_totale(ByVal nf As String, ByVal db As DBPalificate, ByVal ri As DBRisultati, ByVal dind As Boolean, ByVal dnom As Boolean, ByVal dris As Boolean, ByVal pcas As Integer, ByVal pses As Integer, ByVal cst As Double, ByVal dimpix As Integer, ByVal colsf As Color)
-        Dim bm As Bitmap = img_prop_pianoxy_totale(db, ri, dind, dnom, dris, pcas, pses, cst, dimpix, colsf)
-        bm.Save(nf, Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+        Using bm As Bitmap = img_prop_pianoxy_totale(db, ri, dind, dnom, dris, pcas, pses, cst, dimpix, colsf)
+            bm.Save(nf, Imaging.ImageFormat.Jpeg)
+        End Using
     End Sub
 
 #End Region
@@ -307,9 +307,9 @@ Partial Module Disegni
 
     Friend Sub file_prop_tipopalo(ByVal nf As String, ByVal db As DBPalificate, _
                                   ByVal tpa As TipoPalo, ByVal ppal As Integer, ByVal quo As Boolean, ByVal dat As Boolean, ByVal dimpix As Integer, ByVal colsf As Color)
-        Dim bm As Bitmap = img_prop_tipopalo(db, tpa, ppal, quo, dat, dimpix, colsf)
-        bm.Save(nf, Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+        Using bm As Bitmap = img_prop_tipopalo(db, tpa, ppal, quo, dat, dimpix, colsf)
+            bm.Save(nf, Imaging.ImageFormat.Jpeg)
+        End Using
     End Sub
 
 #End Region
