@@ -41,7 +41,7 @@ Partial Module Disegni
             dis.AggiungiPolilinea(sem, "", g_dp.ParGlo(0).ParColor(22), istr_palo)
             ip = G2d.PuntoMedio(sem.Vertice(0), sem.Vertice(1))
             ip.Somma(0, -lc)
-            fp = G2d.PuntoMedio(sem.Vertice(0), sem.Vertice(1))
+            fp = G2d.PuntoMedio(sem.Vertice(2), sem.Vertice(3))
             fp.Somma(0, lc)
             dis.AggiungiSegmento(ip, fp, "", g_dp.ParGlo(0).ParColor(31), istr_palo_asse)
         Else
@@ -85,9 +85,9 @@ Partial Module Disegni
                 dis.AggiungiSegmento(p1c.Traslato(0, -0.5 * lc), p1tr.Traslato(0, 0.5 * lc), "", g_dp.ParGlo(0).ParColor(22), istr_palo_tr)
             End If
             ' The axis overruns the bottom edge and the top line at eo2_hstr by lc each.
-            ia = G2d.PuntoMedio(p1, p2).Traslato(0, -lc)
+            ia = New G2dPunto(0, -db.tc2_lun(ppal) - lc)
             ia += vtr
-            fa = G2d.PuntoMedio(p1tr, p4tr).Traslato(0, lc)
+            fa = New G2dPunto(0, db.eo2_hstr + lc)
             fa += vtr
             dis.AggiungiSegmento(ia, fa, "", g_dp.ParGlo(0).ParColor(31), istr_palo_asse)
         End If
@@ -99,6 +99,8 @@ Partial Module Disegni
             dtr = db.tc3_diametro_(ppal, -qzs(i))
             z1 = New G2dPunto(-0.5 * dtr - g_dp.ParGlo(0).ParDouble(69) * cst, qzs(i))
             z2 = New G2dPunto(0.5 * dtr + g_dp.ParGlo(0).ParDouble(69) * cst, qzs(i))
+            z1 += vtr
+            z2 += vtr
             dis.AggiungiSegmento(z1, z2, "", g_dp.ParGlo(0).ParColor(40), istr_palo_tr)
             dis.AggiungiTesto(z1, stz, 0, Allineamento.SopraCentro, "", g_dp.ParGlo(0).ParColor(40), iste_seztes1)
             dis.AggiungiTesto(z2, stz, 0, Allineamento.SopraCentro, "", g_dp.ParGlo(0).ParColor(40), iste_seztes1)
