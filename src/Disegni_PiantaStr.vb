@@ -132,10 +132,13 @@ Partial Module Disegni
 
     Friend Sub file_prop_provaspt(ByVal nf As String, ByVal db As DBPalificate, ByVal pspt As Integer, ByVal quo As Boolean, ByVal cst As Double, ByVal dimpix As Integer, ByVal colsf As Color)
         Dim bm As Bitmap = img_prop_provaspt(db, pspt, quo, cst, dimpix, colsf)
-        ' Always saved as JPEG, whatever extension nf has.
-        bm.Save(nf, Imaging.ImageFormat.Jpeg)
-        ' Releases the GDI bitmap once it has been written.
-        bm.Dispose()
+        Try
+            ' Always saved as JPEG, whatever extension nf has.
+            bm.Save(nf, Imaging.ImageFormat.Jpeg)
+        Finally
+            ' Releases the GDI bitmap once it has been written, or if the write fails.
+            bm.Dispose()
+        End Try
     End Sub
 
     '//==========================================================================
