@@ -344,4 +344,9 @@ Public Class DlgAssegnaPalStr
         Me.Close()
     End Sub
 
+    Private Sub DlgAssegnaPalStr_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Any close other than OK leaves g_db as it was when the dialog opened.
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.OK Then BackupRipristina()
+    End Sub
+
 End Class
