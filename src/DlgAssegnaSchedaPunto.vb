@@ -84,7 +84,7 @@ Public Class DlgAssegnaSchedaPunto
         c_ppm.BeginUpdate()
         c_ppm.Items.Clear()
         For i = 0 To g_db.pm2_nro - 1
-            c_ppm.Items.Add(g_db.pm3_nome_punto_(m_ppm, True, True))
+            c_ppm.Items.Add(g_db.pm3_nome_punto_(i, True, True))
         Next i
         c_ppm.SelectedIndex = m_ppm
         c_ppm.EndUpdate()
