@@ -498,10 +498,17 @@ Public Class DlgAssegnaSchede
     '' Descrive il click di c_bt_canc
     ''
     Private Sub c_bt_canc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_bt_canc.Click
-        ' Edits go straight into g_db as each cell changes. This button is the only path that
-        ' copies the snapshot back, and it must run before Close.
+        ' Edits go straight into g_db as each cell changes. This button copies the snapshot back
+        ' before Close, and FormClosing does the same for any close that is not OK.
         Call BackupRipristina()
         Me.DialogResult = DialogResult.Cancel
         Me.Close()
+    End Sub
+
+    ''
+    '' Ripristina il backup alla chiusura senza conferma
+    ''
+    Private Sub DlgAssegnaSchede_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> DialogResult.OK Then Call BackupRipristina()
     End Sub
 End Class
