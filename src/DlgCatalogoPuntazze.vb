@@ -314,6 +314,7 @@ Public Class DlgCatalogoPuntazze
         ' aggiorno
         m_DisattivaEvento = True
         CtrAggiorna()
+        CtrAggiornaDescrizione()
         m_DisattivaEvento = False
     End Sub
 
