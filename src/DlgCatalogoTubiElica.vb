@@ -259,6 +259,7 @@ Public Class DlgCatalogoTubiElica
         m_DisattivaEvento = True
         CtrAggiorna()
         c_tce.GriAttivaRiga(m_ct.TceNumero - 1)
+        CtrAggiornaDescrizione()
         m_DisattivaEvento = False
     End Sub
 
@@ -282,6 +283,7 @@ Public Class DlgCatalogoTubiElica
             m_DisattivaEvento = True
             CtrAggiorna()
             c_tce.GriAttivaRiga(m_ct.TceNumero - 1)
+            CtrAggiornaDescrizione()
             m_DisattivaEvento = False
         Else
             MessageBox.Show("Selezionare una riga.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Information)
