@@ -100,4 +100,9 @@ Public Class DlgOpzioniCaricoCritico
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
+
+    Private Sub DlgOpzioniCaricoCritico_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' Any close other than OK (title-bar button, Alt+F4) undoes the edits as well.
+        If Me.DialogResult <> Windows.Forms.DialogResult.OK Then Me.BackupRipristina()
+    End Sub
 End Class
