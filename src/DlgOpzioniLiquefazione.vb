@@ -1,8 +1,8 @@
 Imports OmniaIS
 
 ''' <summary>
-''' Each control writes to g_db as soon as it changes, so the dialog edits the live settings. Only
-''' Cancel puts back the values saved at construction.
+''' Each control writes to g_db as soon as it changes, so the dialog edits the live settings. Closing
+''' without OK puts back the values saved at construction.
 ''' </summary>
 Public Class DlgOpzioniLiquefazione
 
@@ -223,6 +223,15 @@ Public Class DlgOpzioniLiquefazione
         ' Annulla
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
+
+    End Sub
+
+    Private Sub DlgOpzioniLiquefazione_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+
+        ' Ripristina backup se non confermato
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.OK Then
+            BackupRipristina()
+        End If
 
     End Sub
 
