@@ -56,6 +56,7 @@ Public Class DlgOpzioniRelazione
         For Each f In InstalledFontCollection1.Families
             c_s0.Items.Add(f.Name)
         Next
+        InstalledFontCollection1.Dispose()
         ' If the stored font is not installed, nothing is selected, and ParScrivi then keeps the
         ' old ParString(0).
         intListaFont = c_s0.Items.IndexOf(Relazione.rel_par_s0_)
@@ -119,6 +120,7 @@ Public Class DlgOpzioniRelazione
         Else
             g_dp.ParGlo(1).ParInteger(0) = 0
         End If
+        If g_dp.ParGlo(1).ParInteger(0) = 0 Then
         ' The Decimal values become Integer here. The controls with no decimal places keep these
         ' values whole.
         g_dp.ParGlo(1).ParInteger(4) = c_i4.Value
@@ -159,6 +161,7 @@ Public Class DlgOpzioniRelazione
         g_dp.ParGlo(1).ParBoolean(19) = c_b22.Checked
         g_dp.ParGlo(1).ParBoolean(20) = c_b23.Checked
         g_dp.ParGlo(1).ParBoolean(21) = c_b24.Checked
+        End If
         ' A failed save is only reported. The new values stay in ParGlo(1) and OK still closes the
         ' dialog.
         Try
@@ -274,5 +277,11 @@ Public Class DlgOpzioniRelazione
         g_dp.ParGlo(1).Copia(m_p1)
         Me.DialogResult = DialogResult.Cancel
         Me.Close()
+    End Sub
+
+    Private Sub DlgOpzioniRelazione_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> DialogResult.OK Then
+            g_dp.ParGlo(1).Copia(m_p1)
+        End If
     End Sub
 End Class
