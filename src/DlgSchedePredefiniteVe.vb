@@ -596,7 +596,7 @@ Public Class DlgSchedePredefiniteVe
 
 
     ''' <summary>
-    ''' This is the only place the backup is applied.
+    ''' Applies the backup when the user cancels with the button.
     ''' </summary>
     Private Sub c_bt_canc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_bt_canc.Click
         ' The restore runs before Close, so g_db already holds the original values when the caller
@@ -604,5 +604,12 @@ Public Class DlgSchedePredefiniteVe
         BackupRipristina()
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Any close that is not OK, including the close box and Escape, puts back the backup.
+    ''' </summary>
+    Private Sub DlgSchedePredefiniteVe_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> Windows.Forms.DialogResult.OK Then BackupRipristina()
     End Sub
 End Class
