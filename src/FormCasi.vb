@@ -946,11 +946,12 @@ Public Class FormCasi
 	' proponi casi
 	Private Sub c_cas_pre_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_cas_pre.Click
 		If c_blctab.Checked Then Exit Sub
-		Dim dlg As New DlgProponiCasi()
-		' The form is refreshed only when the dialog returns OK.
-		If dlg.ShowDialog() <> Windows.Forms.DialogResult.OK Then
-			Exit Sub
-		End If
+		Using dlg As New DlgProponiCasi()
+			' The form is refreshed only when the dialog returns OK.
+			If dlg.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+				Exit Sub
+			End If
+		End Using
 		m_DisattivaEvento = True
 		CtrAggiorna()
 		CtrAggiornaSoll(c_cas.GriSelRig)
