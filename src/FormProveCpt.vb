@@ -467,7 +467,7 @@ Public Class FormProveCpt
         If e.Button <> MouseButtons.Left Then Exit Sub
         If c_lstcpt.SelectedIndex < 0 Then Exit Sub
         ' se la posizione del mouse è nella stessa casella non fare nulla
-        If c_lstcpt.Bounds.Contains(e.X, e.Y) Then Exit Sub
+        If c_lstcpt.ClientRectangle.Contains(e.X, e.Y) Then Exit Sub
         ' inizia il trascinamento
         Dim ddt As New DataObject
         ' The payload is keyed by the type PrxLstProvaCpt, so drop targets must query that type.
