@@ -471,7 +471,7 @@ Public Class FormProveSpt
         If c_lstspt.SelectedIndex < 0 Then Return
 
         'se il mouse è ancora nel controllo esce 
-        If c_lstspt.Bounds.Contains(e.X, e.Y) Then Return
+        If c_lstspt.ClientRectangle.Contains(e.X, e.Y) Then Return
 
         'lancia il DoDragDrop con DataObject che incapsula una prova
         Dim dataObj As New DataObject
@@ -530,7 +530,7 @@ Public Class FormProveSpt
     Private Sub c_bt_eli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_bt_eli.Click
         ' azzera stato tool
 
-        If g_db.pm3_provacpt_utilizzata_(m_ipr) Then
+        If g_db.pm3_provaspt_utilizzata_(m_ipr) Then
             If MessageBox.Show("Attenzione: la prova è utilizzata dal progetto. Eliminarla comunque?", _
                                g_dp.TitoloProg, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then Return
         End If
