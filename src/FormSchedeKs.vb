@@ -595,7 +595,7 @@ Partial Public Class FormSchedeKs
             Exit Sub
         End If
         '
-        If (c_lstsks.Bounds.Contains(e.X, e.Y)) Then
+        If (c_lstsks.ClientRectangle.Contains(e.X, e.Y)) Then
             Exit Sub
         End If
         '
