@@ -347,7 +347,7 @@ Public Class FormSchedeQb
     Private Sub c_lstsqb_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles c_lstsqb.MouseMove
         If e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
         If c_lstsqb.SelectedIndex < 0 Then Exit Sub
-        If c_lstsqb.Bounds.Contains(e.X, e.Y) Then Exit Sub
+        If c_lstsqb.ClientRectangle.Contains(e.X, e.Y) Then Exit Sub
         Dim data As New DataObject
         ' The item is stored under the PrxLstSchedaCalcolo type, so a drop target must ask for
         ' that type; only Copy is offered.
