@@ -298,7 +298,7 @@ Public Class FormSchedeQs
                     istr0 = 0
                 Else
                     'Nessuno strato
-                    c_tool_istr.SelectedIndex = 0
+                    c_tool_istr.SelectedIndex = -1
                     istr0 = -1
                 End If
             End If
@@ -881,7 +881,7 @@ Public Class FormSchedeQs
     End Sub
     Private Sub m_sch_asssel_Click(sender As Object, e As EventArgs) Handles m_sch_asssel.Click
         If m_iqs < 0 Then Exit Sub
-        Dim dlg As New DlgSelezionaPali()
+        Using dlg As New DlgSelezionaPali()
         dlg.DlgMostraStrati = True
         If dlg.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
         Dim lsp() As Integer = dlg.ListaPuntiMagliaSelezionati()
@@ -898,6 +898,7 @@ Public Class FormSchedeQs
                 If dlg.StratoSelezionato(iqs) Then g_db.pm2_isqs(ipm, iqs) = m_iqs
             Next
         Next
+        End Using
         'Disattiva la gestione degli eventi
         m_DisattivaEvento = True
         'Fa ridisegnare la listbox
