@@ -459,8 +459,8 @@ Public Class FormSchedeRa
         If e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
         If c_lstsra.SelectedIndex < 0 Then Exit Sub
         ' Dragging starts only while the left button is held with an item selected, and not while
-        ' (e.X, e.Y) lies inside c_lstsra.Bounds.
-        If c_lstsra.Bounds.Contains(e.X, e.Y) Then Exit Sub
+        ' (e.X, e.Y) lies inside c_lstsra.ClientRectangle.
+        If c_lstsra.ClientRectangle.Contains(e.X, e.Y) Then Exit Sub
 
         ' Crea data object
         Dim d As New DataObject()
