@@ -590,7 +590,7 @@ Public Class FormSchedeTr
         If c_lststr.SelectedIndex < 0 Then Exit Sub
 
         '
-        If c_lststr.Bounds.Contains(e.X, e.Y) Then Exit Sub
+        If c_lststr.ClientRectangle.Contains(e.X, e.Y) Then Exit Sub
 
         'Effettua l'operazione di trascinamento
         ddo = New DataObject
@@ -850,6 +850,7 @@ Public Class FormSchedeTr
 
         'Apre la finestrea di dialogo
         frmsel = New DlgSelezionaPali
+        Using frmsel
         frmsel.DlgMostraStrati = True
         If frmsel.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
 
@@ -862,6 +863,7 @@ Public Class FormSchedeTr
                 If frmsel.StratoSelezionato(ist) Then g_db.pm2_istr(ipm(ipl), ist) = m_itr
             Next ist
         Next ipl
+        End Using
 
         '
         m_DisattivaEvento = True
