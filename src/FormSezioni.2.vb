@@ -207,6 +207,10 @@ Partial Public Class FormSezioni
             MessageBox.Show("Selezionare almeno tre righe.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
+        If e.NumRig > 100 Then
+            MessageBox.Show("Raggiunto il numero massimo di vertici.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
         ' The vertex count is set to the pasted row count before any value is written. The contour
         ' therefore takes exactly as many vertices as rows.
         g_db.se2_nver(m_psez, ic) = e.NumRig
@@ -458,6 +462,7 @@ Partial Public Class FormSezioni
         If MessageBox.Show("Eliminare tutte le sezioni?", g_dp.TitoloProg, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.No Then Exit Sub
 
         g_db.db3_svuota_sezioni()
+        m_psez = 0
 
         m_DisattivaEvento = True : CtrAggiornaLista() : CtrSelezionaTipo() : CtrAggiorna() : CtrDisegnaCad(True) : m_DisattivaEvento = False
     End Sub
