@@ -410,9 +410,9 @@ Partial Public Class FormSezioni
             ' the displayed values back into g_db.
             m_DisattivaEvento = True
             '
+            CtrSelezionaTipo()
             CtrAggiorna()
             CtrDisegnaCad(True)
-            CtrSelezionaTipo()
             CtrAggiornaLista()
             '
             m_DisattivaEvento = False
