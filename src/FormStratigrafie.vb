@@ -305,7 +305,7 @@ Public Class FormStratigrafie
         If c_lststr.SelectedIndex < 0 Then Exit Sub
         ' The dragged data is keyed by the PrxLstStratigrafia type, so a drop target must ask for
         ' that same type. Only Copy is offered.
-        If c_lststr.Bounds.Contains(e.X, e.Y) Then Exit Sub
+        If c_lststr.ClientRectangle.Contains(e.X, e.Y) Then Exit Sub
         Dim udata As New DataObject
         udata.SetData(GetType(PrxLstStratigrafia), c_lststr.SelectedItem)
         Dim ud_effects As DragDropEffects
