@@ -335,6 +335,7 @@ Partial Public Class FormTipoPalo
                 ' The saved selection is restored only while it still fits the list. After a
                 ' rebuild to a shorter list, it stays unselected.
                 If c_vite_con.SelectedIndex <> ind AndAlso ind < c_vite_con.Items.Count Then c_vite_con.SelectedIndex = ind
+                ind = c_vite_con.SelectedIndex
                 c_vite_con.EndUpdate()
 
                 'Proprietà del concio selezionato
@@ -426,6 +427,7 @@ Partial Public Class FormTipoPalo
                     Next i
                 End If
                 If c_gene_con.SelectedIndex <> ind1 AndAlso ind1 < c_gene_con.Items.Count Then c_gene_con.SelectedIndex = ind1
+                ind1 = c_gene_con.SelectedIndex
                 c_gene_con.EndUpdate()
 
                 'Proprietà del concio selezionato
@@ -479,10 +481,12 @@ Partial Public Class FormTipoPalo
                             c_gene_bar.Enabled = True
                             c_gene_acc.Enabled = False
                         Case MaterialeStrutturale.Acciaio
+                            c_gene_conms.SelectedIndex = -1
                             c_gene_cls.Enabled = False
                             c_gene_bar.Enabled = False
                             c_gene_acc.Enabled = True
                         Case Else
+                            c_gene_conms.SelectedIndex = -1
                             c_gene_cls.Enabled = False
                             c_gene_bar.Enabled = False
                             c_gene_acc.Enabled = False
