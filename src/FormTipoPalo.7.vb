@@ -426,6 +426,8 @@ Partial Public Class FormTipoPalo
         If i >= g_db.tg2_connro(m_ipa) Then i = g_db.tg2_connro(m_ipa) - 1
         m_DisattivaEvento = True
         CtrAggiorna()
+        c_gene_con.SelectedIndex = i
+        CtrAggiorna()
         CtrDisegnaCad(True)
         c_lsttpa.Invalidate()
         m_DisattivaEvento = False
