@@ -191,7 +191,7 @@ Partial Public Class FormTipoPalo
         If c_lsttpa.SelectedIndex < 0 Then Exit Sub                                     'controllo sull'esistenza di un elemento selezionato
         ' The drag starts only when the pointer is outside the rectangle being tested, so clicks
         ' and small moves inside the list do not start it.
-        If c_lsttpa.Bounds.Contains(e.X, e.Y) Then Exit Sub
+        If c_lsttpa.ClientRectangle.Contains(e.X, e.Y) Then Exit Sub
         Dim dati_drag As New DataObject                                                 'dati x eseguire il drag
         ' The selected entry is stored under the PrxLstPalo type, so a drop target must ask for
         ' that type to read it.
