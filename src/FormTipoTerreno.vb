@@ -146,7 +146,7 @@ Public Class FormTipoTerreno
         c_termodg1.NumOpzioni.Arrotondamento = UMis.OpzTestoNumero.MetodoArrotondamento.Libero
         'sism
         c_tervs.NumIndiceUnita = 2
-        c_termodg1.NumOpzioni.Arrotondamento = UMis.OpzTestoNumero.MetodoArrotondamento.Libero
+        c_tervs.NumOpzioni.Arrotondamento = UMis.OpzTestoNumero.MetodoArrotondamento.Libero
 
         CtrAggiornaLista()
         CtrAggiorna()
