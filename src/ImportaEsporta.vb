@@ -940,6 +940,11 @@ Module ImportaEsporta
             eer.Errore("Nessun nodo del macroguscio è vincolato.", OmniaIS.Err.LivelloErrore.bloccante_palificate)
             Return False
         End If
+        ' At most 199 outline vertices are accepted.
+        If pl.NumVertici >= 200 Then
+            eer.Errore("Raggiunto il numero massimo di vertici per la forma libera.", OmniaIS.Err.LivelloErrore.bloccante_palificate)
+            Return False
+        End If
         Call db.db3_db_azzera()
         '
         ' Chiamata alla procedura generale
@@ -951,13 +956,6 @@ Module ImportaEsporta
         db.gr2_dw_imps = imps
         db.gr2_dw_impc = impc
         db.gr2_dw_imst = imst
-        ' This check runs after db3_db_azzera and after the gr2 fields are set, so by the time
-        ' this error is reported the previous data has already been cleared. At most 199 outline
-        ' vertices are accepted.
-        If pl.NumVertici >= 200 Then
-            eer.Errore("Raggiunto il numero massimo di vertici per la forma libera.", OmniaIS.Err.LivelloErrore.bloccante_palificate)
-            Return False
-        End If
         ' The foundation level is the lowest node elevation found above.
         db.eo2_zppo = qz2
         ' The slab thickness is the mean of the largest and smallest shell thicknesses. Example:
@@ -2239,7 +2237,7 @@ Module ImportaEsporta
                         qi = efg.PuntoMaglia(jspt).IndicePlinto
                         mk1 = efg.PlintoRettangolare(qi).NumeroPali
                 End Select
-                tk2 = efg.PuntoMaglia(jspt).IndiceStratigrafia
+                tk2 = Math.Max(efg.PuntoMaglia(jspt).IndiceStratigrafia, 0)
                 tk1 = efg.Stratigrafie.StrIndiceProva(tk2)
                 For k4 = 0 To mk1 - 1
                     qj = -1
@@ -2315,7 +2313,7 @@ Module ImportaEsporta
                         qi = efg.PuntoMaglia(jcpt).IndicePlinto
                         mk1 = efg.PlintoRettangolare(qi).NumeroPali
                 End Select
-                tk2 = efg.PuntoMaglia(jcpt).IndiceStratigrafia
+                tk2 = Math.Max(efg.PuntoMaglia(jcpt).IndiceStratigrafia, 0)
                 tk1 = efg.Stratigrafie.StrIndiceProva(tk2)
                 For k4 = 0 To mk1 - 1
                     qj = -1
@@ -2519,7 +2517,7 @@ Module ImportaEsporta
             Dim ns0 As Integer, ns1 As Integer
             Dim ns As Integer
             ' ns is the punto maglia index. It restarts at 0 for each sestetto ns0 and advances
-            ' once per pile slot counted by NumeroPali, across every plinth in file order.
+            ' once per pile slot that has a point (PuntatPalo >= 0), across every plinth in file order.
             For ns0 = 0 To kqs - 1
                 ns = 0
                 For mk1 = 0 To efg.NumeroPuntiMaglia - 1
@@ -2535,6 +2533,12 @@ Module ImportaEsporta
                             qj = efg.PlintoRettangolare(qi).NumeroPali
                     End Select
                     For ns1 = 0 To qj - 1
+                        ppp = -1
+                        Select Case efg.PuntoMaglia(mk1).TipoPlinto
+                            Case 1 : ppp = efg.PlintoQuadrato(qi).DatiPalo(ns1).PuntatPalo
+                            Case 2 : ppp = efg.PlintoRettangolare(qi).DatiPalo(ns1).PuntatPalo
+                        End Select
+                        If ppp < 0 Then Continue For
                         s02l.NorX = efg.Azioni.AzioniPunto(mk1).AzioniCaso(kcs).AzioniPalo(ns0, ns1).NorX
                         s02l.NorY = efg.Azioni.AzioniPunto(mk1).AzioniCaso(kcs).AzioniPalo(ns0, ns1).NorY
                         ' Only NorZ changes sign before the rotation to global axes.
