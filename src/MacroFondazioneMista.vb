@@ -922,7 +922,7 @@ Friend Class MacroFondazioneMista
       End If
       '-- Cedimento del palo isolato piu' caricato
       q = Me.m_sle_nd + Me.m_lc.Elemento(iconf).RisSlePlateaPp + Me.m_lc.Elemento(iconf).RisSlePaliPp(itpa)
-      If (q > 0) Then
+      If (q > 0) AndAlso (Me.m_lc.Elemento(iconf).NumeroPali > 0) Then
         ' The mobilization curve stores loads and settlements as negative values, so the load per
         ' pile is negated before CalcolaX and the result is negated back. This turns a downward
         ' load into a positive settlement.
