@@ -322,7 +322,7 @@ Module Module1
         cartella.AggiungiParColor(47, "Momento flettente, positivo.", Color.Red)
         cartella.AggiungiParColor(48, "Momento flettente, negativo.", Color.Red)
         cartella.AggiungiParColor(49, "Momento torcente, positivo.", Color.Purple)
-        cartella.AggiungiParColor(50, "Momento torcente, negativo.", Color.Purple)
+        cartella.AggiungiParColor(83, "Momento torcente, negativo.", Color.Purple)
 
         cartella = sottoramo.AggiungiCartella("Verifiche")
         cartella.AggiungiParDoubleConvalidaMin(110, "Rapporto altezza / lunghezza per rappresentazione (2D).", Dimensione.Lunghezza, 0.4, 0.001)
