@@ -770,6 +770,7 @@ Partial Public Class Principale
             Else
                 g.DrawString(i2, e.Font, SystemBrushes.WindowText, r1, f2)
             End If
+            f2.Dispose()
         Else
             'Caso di selezione di tutti i punti maglia
 
@@ -789,6 +790,7 @@ Partial Public Class Principale
             Else
                 g.DrawString(i1s, e.Font, SystemBrushes.WindowText, r1, f2)
             End If
+            f2.Dispose()
 
         End If
 
@@ -941,6 +943,7 @@ Partial Public Class Principale
             Else
                 g.DrawString(i2, e.Font, SystemBrushes.WindowText, r1, f2)
             End If
+            f2.Dispose()
 
         Else
             'Caso di selezione di tutti i casi
@@ -960,6 +963,7 @@ Partial Public Class Principale
             Else
                 g.DrawString(i1s, e.Font, SystemBrushes.WindowText, r1, f2)
             End If
+            f2.Dispose()
 
         End If
 
