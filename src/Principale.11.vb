@@ -74,7 +74,7 @@ Partial Public Class Principale
                 If ise < 0 Then Exit Sub
             End If
         End If
-        If c_tool_dis_pma.SelectedIndex <> 0 Then
+        If c_tool_dis_pma.SelectedIndex > 0 Then
             If Not Integer.TryParse(c_tool_dis_pma.SelectedItem.ToString(), ipm) Then Exit Sub
             If ipm < 0 Then Exit Sub
         End If
@@ -139,6 +139,7 @@ Partial Public Class Principale
             Else
                 gr.DrawString(txt, e.Font, SystemBrushes.WindowText, rcf, sf)
             End If
+            sf.Dispose()
         Else
             Dim rcf2 As New RectangleF(rc.X, rc.Y, rc.Width, rc.Height)
             Dim sf2 As New StringFormat(StringFormatFlags.NoWrap)
@@ -158,6 +159,7 @@ Partial Public Class Principale
             Else
                 gr.DrawString(txt2, e.Font, SystemBrushes.WindowText, rcf2, sf2)
             End If
+            sf2.Dispose()
         End If
     End Sub
 #End Region
