@@ -65,8 +65,8 @@ Friend Class PrxPuntoMagliaPianoXY
         Dim tipo As TipoPalo
         Dim ipa As Integer
 
-        ' Working copy of the point position. The drawing and the bounds use it, while PuntoAsse,
-        ' PcVal and the spacing check of other points read the database.
+        ' Working copy of the point position. The drawing and the bounds use it, while PcVal
+        ' and the spacing check of other points read the database.
         m_p = m_db.pm3_punto2d_(m_ppm)
         m_dpal = dpal
         m_diii = diii
@@ -142,10 +142,9 @@ Friend Class PrxPuntoMagliaPianoXY
 
         Dim sx As Double, sy As Double, sz As Double
         DBPalificate.tp3_punto_asse_3d(d, m_db.pm2_beta(m_ppm), m_db.pm2_teta(m_ppm), sx, sy, sz)
-        ' Offsets from the stored database position, not from m_p, unlike PuntoSuperiore and
-        ' PuntoInferiore. The two differ after a PcImposta call that did not write back, so the
-        ' steel and generic pile outlines stay at the stored spot while the rest follows m_p.
-        PuntoAsse = New G2dPunto(m_db.pm2_xpm(m_ppm) + sx, m_db.pm2_ypm(m_ppm) + sy)
+        ' Offsets from m_p, like PuntoSuperiore and PuntoInferiore, so the steel and generic
+        ' pile outlines follow the point also after a PcImposta call that did not write back.
+        PuntoAsse = New G2dPunto(m_p.x + sx, m_p.y + sy)
     End Function
 
 
@@ -316,7 +315,7 @@ Friend Class PrxPuntoMagliaPianoXY
                 ' Walks the segments from the last index to index 0, starting at -length and
                 ' adding each height. For example, with length 10 and heights (4, 6), i = 1 spans
                 ' -10 to -4 and i = 0 spans -4 to 0. When the heights sum to that length, the walk
-                ' ends at the stored point.
+                ' ends at the grid point.
                 For i As Integer = m_db.tv2_connro(ipa) - 1 To 0 Step -1
                     Dim p0 As G2dPunto = PuntoAsse(sx)
                     sx += m_db.tv2_conh(ipa, i)
