@@ -77,7 +77,7 @@ Friend Class PrxSezCircolare
         End If
         If m_v(2).x <= Me(0, 3).x Then
             dok = False
-        ElseIf m_v(2).y >= Me(0, 1).y Then
+        ElseIf m_v(2).y >= Me(0, 3).y Then
             dok = False
         End If
         If m_v(3).x >= Me(0, 0).x Then
