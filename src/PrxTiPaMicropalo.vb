@@ -115,7 +115,7 @@ Friend Class PrxTiPaMicropalo
 
 	Public Overrides ReadOnly Property PmVal(ByVal i As Integer) As OmniaIS.G2dPunto
 		Get
-			Dim pt As New G2dPunto(0, -0.5 * (m_tm2_lun - m_tm2_lta))
+			Dim pt As New G2dPunto(0, m_tm2_lta - 0.5 * m_tm2_lun)
 			Return pt
 		End Get
 	End Property
