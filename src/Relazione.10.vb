@@ -169,7 +169,7 @@ Partial Module Relazione
 
                 ' When pses is beyond the number of sets of this case, one red cell spanning all
                 ' check columns replaces this row's values.
-                If (pses > db.cc2_nses(icaso)) Then
+                If (pses >= db.cc2_nses(icaso)) Then
                     ce = New OmniaIS.RelTabCella(row)
                     ce.Inserisci("Sestetto non presente per questo caso.", New OmniaIS.RelStileTes(Color.Red))
                     ce.IntervalloColonne = vervpgeo.Count + vervpstr.Count + vervpfus.Count
@@ -577,7 +577,7 @@ Partial Module Relazione
 
                 ' As in all-points mode, a set missing from this case gives one red cell across
                 ' all check columns.
-                If (pses > db.cc2_nses(icaso)) Then
+                If (pses >= db.cc2_nses(icaso)) Then
                     ce = New OmniaIS.RelTabCella(row)
                     ce.Inserisci("Sestetto non presente per questo caso.", New OmniaIS.RelStileTes(Color.Red))
                     ce.IntervalloColonne = vpgeo.Length + vpstr.Length + vpfus.Length
