@@ -314,7 +314,6 @@ Partial Module Relazione
                 ' list the same materials in the same order. Keep the two conditions in step.
                 If db.tp3_ntc08_cls_utilizzato_(imat, True) Then
                     rel_dati_norma_materiali_cls_tab0_riga(db, umcon, rel, tab, imat)
-                    par = New OmniaIS.RelEParagrafo(rel)
                 End If
             Next imat
 
