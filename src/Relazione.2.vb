@@ -401,8 +401,8 @@ Partial Module Relazione
         '      Designazione
         tbc = New RelTabCella(tabr) : tbc.Inserisci(cs0, New RelStileTes(False, True))
         tbc = New RelTabCella(tabr) : tbc.Inserisci(String.Format("{0}", npt))
-        tbc = New RelTabCella(tabr) : tbc.Inserisci(db.tv3_lunghezza_(ipal, True, False), UMisConvenzioni.Tipologia.LunghezzaSezione, umcon, oppt.OpzioniNumero)
-        tbc = New RelTabCella(tabr) : tbc.Inserisci(db.tv3_peso_(ipal, True), UMisConvenzioni.Tipologia.Lunghezza, umcon, oppt.OpzioniNumero)
+        tbc = New RelTabCella(tabr) : tbc.Inserisci(db.tv3_diametro_med_(ipal), UMisConvenzioni.Tipologia.LunghezzaSezione, umcon, oppt.OpzioniNumero)
+        tbc = New RelTabCella(tabr) : tbc.Inserisci(db.tv3_lunghezza_(ipal, True, False), UMisConvenzioni.Tipologia.Lunghezza, umcon, oppt.OpzioniNumero)
         '      Peso
         tbc = New RelTabCella(tabr) : tbc.Inserisci(db.tv3_peso_(ipal, True), UMisConvenzioni.Tipologia.Forza, umcon, oppt.OpzioniNumero)
         ' The total length multiplies the count by the same length call used for the single-pile
@@ -443,8 +443,8 @@ Partial Module Relazione
         '      Designazione
         tbc = New RelTabCella(tabr) : tbc.Inserisci(cs0, New RelStileTes(False, True))
         tbc = New RelTabCella(tabr) : tbc.Inserisci(String.Format("{0}", npt))
-        tbc = New RelTabCella(tabr) : tbc.Inserisci(db.tg3_lunghezza_(ipal), UMisConvenzioni.Tipologia.LunghezzaSezione, umcon, oppt.OpzioniNumero)
-        tbc = New RelTabCella(tabr) : tbc.Inserisci(db.tg3_peso_(ipal), UMisConvenzioni.Tipologia.Lunghezza, umcon, oppt.OpzioniNumero)
+        tbc = New RelTabCella(tabr) : tbc.Inserisci(db.tg3_diametro_med_(ipal), UMisConvenzioni.Tipologia.LunghezzaSezione, umcon, oppt.OpzioniNumero)
+        tbc = New RelTabCella(tabr) : tbc.Inserisci(db.tg3_lunghezza_(ipal), UMisConvenzioni.Tipologia.Lunghezza, umcon, oppt.OpzioniNumero)
         '      Peso
         tbc = New RelTabCella(tabr) : tbc.Inserisci(db.tg3_peso_(ipal), UMisConvenzioni.Tipologia.Forza, umcon, oppt.OpzioniNumero)
         ' Totals are npt times the per-pile length and weight. For example, 4 piles of 20 m give
