@@ -435,7 +435,7 @@ Partial Module Relazione
             Else
                 rpar.Inserisci("per tutti i casi di carico pertinenti.")
                 For cc As Integer = 0 To db.cc2_nro - 1
-                    If db.cc3_ver_adatto_(cc, TipoVerificaPalo.GeoCapacitaPortante) Then
+                    If db.cc3_ver_adatto_(cc, tv) Then
                         rtab = rel_veri_dati_(db, ri, umcon, lissez, cc, tv)
                         rel.EleInserisci(rtab)
                     End If
