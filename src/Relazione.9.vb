@@ -254,6 +254,10 @@ Partial Module Relazione
             End If
 
             For s = 0 To db.cc2_nses(pcas) - 1
+                If s > 0 Then
+                    rtag = New RelTabRiga(tel)
+                    rtab = New RelTabCella(rtag)
+                End If
                 rtab = New RelTabCella(rtag)
                 ' The combination number is shown counting from 1.
                 rtab.Inserisci(String.Format("{0}", s + 1))
