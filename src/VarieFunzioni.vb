@@ -327,7 +327,7 @@ EndFunctionPA:
     ' Subroutine dest=ori with vector or not lengthing as required 
     '*******************************************************************************
     Sub copia_vettore_e_fissa_lunghezza(ByVal ori() As Double, ByVal dest() As Double, _
-                ByVal risclala As Integer, ByVal lungh As Double, ByVal ritorno As Integer)
+                ByVal risclala As Integer, ByVal lungh As Double, ByRef ritorno As Integer)
         dest(0) = ori(0)
         dest(1) = ori(1)
         ritorno = 1
@@ -357,8 +357,8 @@ EndFunctionPA:
     '*******************************************************************************
     Sub puntopiuvettore(ByVal z0 As Double, _
                                    ByVal y0 As Double, _
-                                   ByVal z1 As Double, _
-                                   ByVal y1 As Double, _
+                                   ByRef z1 As Double, _
+                                   ByRef y1 As Double, _
                                    ByVal v() As Double)
         z1 = z0 + v(0)
         y1 = y0 + v(1)
