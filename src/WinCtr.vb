@@ -41,6 +41,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         ' The background follows the selection state. SystemBrushes are shared system objects and
         ' must not be disposed.
@@ -323,6 +324,7 @@ Module WinCtr
         rc.Y += 2
         rc.Height -= 4
 
+        fl.Dispose()
         'colore di background
         fl = New SolidBrush(Disegni.ColoreTerreno(db, i))
         ' The solid soil colour goes first. The texture or hatch painted next covers the same
