@@ -171,6 +171,8 @@ Public Class CalcoloTests
         ' Vs, kept in m/s, under its [m/s] header.
         Assert.Contains("fs16 275\cell", testo)
         Assert.Contains("Verifiche strutturali.", testo)
+        ' An unnamed case is headed by its number.
+        Assert.Contains("Caso: Caso 1 - ", testo)
     End Sub
 
     <Fact>
