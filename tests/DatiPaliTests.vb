@@ -172,6 +172,22 @@ Public Class DatiPaliTests
     End Sub
 
     <Fact>
+    Public Sub Sezioni_da_DXF_un_triangolo_di_tre_linee_diventa_una_sezione()
+        g_db.db3_db_reset()
+        Dim t As New Text.StringBuilder("0" & vbLf & "SECTION" & vbLf & "2" & vbLf & "ENTITIES" & vbLf)
+        For Each l As Double() In {New Double() {0, 0, 40, 0}, New Double() {40, 0, 0, 30}, New Double() {0, 30, 0, 0}}
+            t.AppendFormat(Globalization.CultureInfo.InvariantCulture, "0{4}LINE{4}8{4}0{4}10{4}{0}{4}20{4}{1}{4}11{4}{2}{4}21{4}{3}{4}", l(0), l(1), l(2), l(3), vbLf)
+        Next
+        t.Append("0" & vbLf & "ENDSEC" & vbLf & "0" & vbLf & "EOF" & vbLf)
+        ' What Sezioni > DXF does once the file is chosen.
+        Dim dxfl As New DXFLettoreGeometria()
+        dxfl.Leggi(New IO.StringReader(t.ToString()))
+        Assert.True(g_db.se3_aggiungi_sezione_dxf_(dxfl))
+        Assert.Equal(3, g_db.se2_nro)
+        Assert.Equal(3, g_db.se2_nver(2, 0))
+    End Sub
+
+    <Fact>
     Public Sub Normativa_un_coefficiente_cambiato_resta_in_g_db_e_abbassa_la_portata()
         ProgettoConCaso()
         Calcoli.verifica_tutto(g_db, g_ri, New FrmMsgEsecuzioneBgt(), True)
