@@ -134,6 +134,21 @@ Public Class DatiTerreniTests
     End Sub
 
     <Fact>
+    Public Sub Stratigrafie_senza_strati_il_calcolo_finisce_senza_errore()
+        g_db.db3_db_reset()
+        g_db.db3_aggiungi_caso(1)
+        ConPrincipale(Sub(p)
+                                     Dim s As FormStratigrafie = Apri(Of FormStratigrafie)(p, p.m_dati_str)
+                                     ' Elimina takes away the only layer.
+                                     s.c_str_eli.PerformClick()
+                                     Assert.Equal(0, g_db.st2_strnro(0))
+                                     Dim righe As List(Of String) = CalcoloTests.Calcola(p.m_calc_calcola)
+                                     Assert.DoesNotContain(righe, Function(r) r.StartsWith("Errore"))
+                                     Assert.Equal("*** ANALISI TERMINATA ***", righe.Last())
+                                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Correlazioni_del_tipo_di_terreno_mostrano_lo_strato_che_lo_usa()
         g_db.db3_db_reset()
         Dim testo As String = Nothing, conEsc As Boolean
