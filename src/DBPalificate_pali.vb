@@ -273,12 +273,12 @@ Partial Friend Class DBPalificate
                 Next i
             Case TipoPalo.Micropalo
                 For i As Integer = 0 To tm2_nro - 1
-                    If soloatt AndAlso Not pm3_tipopalo_utilizzato_(tpa, ppal) Then Continue For
+                    If soloatt AndAlso Not pm3_tipopalo_utilizzato_(tpa, i) Then Continue For
                     If tm2_cls(i) = pmat Then Return True
                 Next i
             Case TipoPalo.PaloViteAcciaio
                 For i As Integer = 0 To tv2_nro - 1
-                    If soloatt AndAlso Not pm3_tipopalo_utilizzato_(tpa, ppal) Then Continue For
+                    If soloatt AndAlso Not pm3_tipopalo_utilizzato_(tpa, i) Then Continue For
                     ' Screw piles count their concrete only when tv2_rcs is set.
                     If tv2_rcs(i) AndAlso tv2_cls(i) = pmat Then Return True
                 Next i
@@ -290,7 +290,7 @@ Partial Friend Class DBPalificate
         Select Case tpa
             Case TipoPalo.PaloCircolareCA
                 For i As Integer = 0 To tc2_nro - 1
-                    If soloatt AndAlso Not pm3_tipopalo_utilizzato_(tpa, ppal) Then Continue For
+                    If soloatt AndAlso Not pm3_tipopalo_utilizzato_(tpa, i) Then Continue For
                     If tc2_bar(i) = pmat Then Return True
                 Next i
         End Select
@@ -301,12 +301,12 @@ Partial Friend Class DBPalificate
         Select Case tpa
             Case TipoPalo.Micropalo
                 For i As Integer = 0 To tm2_nro - 1
-                    If soloatt AndAlso Not pm3_tipopalo_utilizzato_(tpa, ppal) Then Continue For
+                    If soloatt AndAlso Not pm3_tipopalo_utilizzato_(tpa, i) Then Continue For
                     If tm2_cls(i) = pmat Then Return True
                 Next i
             Case TipoPalo.PaloViteAcciaio
                 For i As Integer = 0 To tv2_nro - 1
-                    If soloatt AndAlso Not pm3_tipopalo_utilizzato_(tpa, ppal) Then Continue For
+                    If soloatt AndAlso Not pm3_tipopalo_utilizzato_(tpa, i) Then Continue For
                     ' A screw pile uses pmat if any of its segments refers to it through
                     ' tv2_conacc or tv2_conacs.
                     For j As Integer = 0 To tv2_connro(i) - 1
