@@ -445,6 +445,27 @@ Public Class GeometriaCadTests
         Directory.Delete(dir, True)
     End Sub
 
+    <Fact>
+    Public Sub Pali_da_tavola_DXF_mette_i_pali_di_un_blocco_scalato_nel_suo_punto_di_inserimento()
+        Dim dir As String = CartellaTemp()
+        Dim nf As String = Path.Combine(dir, "blocco.dxf")
+        ' Block P: a pile of diameter 40 on its base point (10, 10), inserted at (300, 200) with scale 2.
+        File.WriteAllText(nf, String.Join(vbLf, "0", "SECTION", "2", "BLOCKS", "0", "BLOCK", "2", "P", "10", "10", "20", "10", "30", "0",
+                                          "0", "CIRCLE", "8", "PALI", "10", "10", "20", "10", "30", "0", "40", "20", "0", "ENDBLK", "0", "ENDSEC",
+                                          "0", "SECTION", "2", "ENTITIES", "0", "INSERT", "8", "PALI", "2", "P", "10", "300", "20", "200", "30", "0",
+                                          "41", "2", "42", "2", "0", "ENDSEC", "0", "EOF") & vbLf)
+        g_db.wz2_t01_nf = nf
+        Esegui(New DlgImportaDxf(), Sub(f)
+                                        Dim d As DlgImportaDxf = CType(f, DlgImportaDxf)
+                                        d.c_teb.Checked = False                   ' read the blocks too
+                                        d.c_bt_leggi.PerformClick()
+                                        Assert.Contains("trovati 1 pali", d.c_cad_info.Text)
+                                        GetType(DlgImportaDxf).GetMethod("ImpostaDataBase", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, New Object() {New AppMsgMessageBox()})
+                                    End Sub)
+        Assert.Equal({300.0, 200.0}, {g_db.pm2_xpm(0), g_db.pm2_ypm(0)})
+        Directory.Delete(dir, True)
+    End Sub
+
     ' ------------------------------------------------------------------ Macro > Fondazione mista
 
     <Fact>
