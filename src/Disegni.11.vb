@@ -203,8 +203,11 @@ Partial Module Disegni
     Dim immb As Drawing.Bitmap = img_prop_diag_cumo_pm_(db, ri, ipm, icas, ises, dispt, cst, csld, dimpix, colsf)
     ' The file is written as JPEG whatever extension nf has. The bitmap is disposed here because
     ' this method is its only user.
-    immb.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
-    immb.Dispose()
+    Try
+      immb.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
+    Finally
+      immb.Dispose()
+    End Try
     '
   End Sub
 
@@ -580,8 +583,11 @@ Partial Module Disegni
       ByVal dimpix As Integer, ByVal colsf As Drawing.Color)
     '
     Dim immb As Drawing.Bitmap = img_prop_diag_incv_pm_(db, ri, ipm, icas, ises, dispt, cst, csld, dimpix, colsf)
-    immb.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
-    immb.Dispose()
+    Try
+      immb.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
+    Finally
+      immb.Dispose()
+    End Try
     '
   End Sub
 
