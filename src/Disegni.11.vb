@@ -159,7 +159,7 @@ Partial Module Disegni
           datigrf.AsseX = vs_loc : datigrf.AsseY = vz_loc
           datigrf.NumeroDecimaliX = 2 : datigrf.ValoriIntermediX = True
           datigrf.NumeroDecimaliY = 1 : datigrf.ValoriIntermediY = True
-          datigrf.Titolo = String.Format("Curva di mobilitazione (caso {0} {1})", icas + 1, g_db.cc3_testo_ristretto_tipo_(g_db.cc2_tipo(icas)))
+          datigrf.Titolo = String.Format("Curva di mobilitazione (caso {0} {1})", icas + 1, db.cc3_testo_ristretto_tipo_(db.cc2_tipo(icas)))
           datigrf.TitoloX = "s[cm]"
           datigrf.TitoloY = "Qt[daN]"
           datigrf.PuntiNotevoli = False
@@ -495,7 +495,7 @@ Partial Module Disegni
           datigrf.AsseX = vs_loc : datigrf.AsseY = vz_loc
           datigrf.NumeroDecimaliX = 1 : datigrf.ValoriIntermediX = True
           datigrf.NumeroDecimaliY = 1 : datigrf.ValoriIntermediY = True
-          datigrf.Titolo = String.Format("Interazione cedimenti (caso {0} {1})", icas + 1, g_db.cc3_testo_ristretto_tipo_(g_db.cc2_tipo(icas)))
+          datigrf.Titolo = String.Format("Interazione cedimenti (caso {0} {1})", icas + 1, db.cc3_testo_ristretto_tipo_(db.cc2_tipo(icas)))
           datigrf.TitoloX = "d[cm]"
           datigrf.TitoloY = "s[mm]"
           datigrf.PuntiNotevoli = False
