@@ -582,6 +582,8 @@ Partial Module Disegni
             dp = db.tm2_dpr(ppal)
             ter1 = New G2dPunto(-0.5 * dp - g_dp.ParGlo(0).ParDouble(69) * cst, qzs(isez))
             ter2 = New G2dPunto(0.5 * dp + g_dp.ParGlo(0).ParDouble(69) * cst, qzs(isez))
+            ter1.Somma(vtr)
+            ter2.Somma(vtr)
             dis.AggiungiSegmento(ter1, ter2,
                                  String.Empty, g_dp.ParGlo(0).ParColor(40),
                                  istr_palo_tr)
