@@ -35,6 +35,8 @@ Partial Module Disegni
         pr.Vertice(1) = New G2dPunto(0.5 * db.tm2_des(ppal), -ztop)
         pr.Vertice(2) = New G2dPunto(0.5 * db.tm2_des(ppal), db.tm2_lta(ppal))
         pr.Vertice(3) = New G2dPunto(0.5 * db.tm2_din(ppal), db.tm2_lta(ppal))
+        pl.Trasla(vtr)
+        pr.Trasla(vtr)
 
         dis.AggiungiPoligono(pl, String.Empty, Color.Black, istr_tubo, isre_tubo)
         dis.AggiungiPoligono(pr, String.Empty, Color.Black, istr_tubo, isre_tubo)
