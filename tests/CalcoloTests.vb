@@ -261,7 +261,7 @@ Public Class CalcoloTests
                 Dim scelte As New Dictionary(Of Button, String()) From {
                     {p.c_od_alb_geo, {"Pressioni verticali"}},
                     {p.c_od_alb_sol, {"Sforzo Normale (asse Z)"}},
-                    {p.c_od_alb_mob, {"Curva di mobilitazione (caso 2 Rara)", "Interazione cedimenti (caso 2 Rara)"}},
+                    {p.c_od_alb_mob, {"Curva di mobilitazione (caso 1 SLU)", "Curva di mobilitazione (caso 2 Rara)", "Interazione cedimenti (caso 2 Rara)"}},
                     {p.c_od_alb_ver, {"C.A.: pressoflessione - Fattore di sicurezza", "C.A.: pressoflessione - Valore agente e resistente"}},
                     {p.c_od_alb_ver_fs, {"C.A.: pressoflessione - Fattore di sicurezza"}}}
                 Dim titoli As String() = scelte.Values.SelectMany(Function(v) v).Distinct().ToArray()
@@ -292,6 +292,33 @@ Public Class CalcoloTests
                 p.c_cad_det.CadStili.StileQuota("ArmaturePalo_QuotePalo").RiempimentoTesto.Colore = System.Drawing.Color.Yellow
                 g1 = gialli(500) : g2 = gialli(1000)
                 Assert.InRange(g2 / g1, 3.0, 6.0)
+            End Sub)
+    End Sub
+
+    ''' <summary>The vertical lines through the pile's axis (x = 0) on the pile's layer of Armature, read through the DXF export.</summary>
+    Private Class AssiDisegnati
+        Inherits TestiDisegnati
+        Implements OmniaIS.ICadDxfDisegno
+        Friend ReadOnly Estremi As New List(Of Double())
+        Public Shadows Sub Linea(x0 As Double, y0 As Double, x1 As Double, y1 As Double, col As System.Drawing.Color) Implements OmniaIS.ICadDxfDisegno.Linea
+            If Livello = "ArmaturePalo_Palo" AndAlso x0 = 0 AndAlso x1 = 0 Then Estremi.Add({Math.Min(y0, y1), Math.Max(y0, y1)})
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub Armature_senza_struttura_in_testa_l_asse_va_oltre_la_punta_e_la_testa_del_palo()
+        ProgettoDuePali()
+        g_db.eo2_hstr = 0
+        Esegui(New Principale(),
+            Sub(f)
+                Dim p As Principale = CType(f, Principale)
+                p.c_tab1.SelectedTab = p.c_tab1_cad
+                p.c_pma.GriAttivaRiga(0)
+                p.c_od_alb_arm.PerformClick()
+                Dim a As New AssiDisegnati
+                p.c_cad_det.CadDisegno.Esporta(a, New OmniaIS.Cad.OpzEsportaDxf)
+                ' The 800 long pile, 60 wide at both ends: the axis overruns tip and head by 0.75 * 60.
+                Assert.Equal({-845.0, 45.0}, Assert.Single(a.Estremi))
             End Sub)
     End Sub
 
