@@ -401,10 +401,8 @@ Partial Module Disegni
             Dim dats() As Ios.CadDisegniStandard.DatiSerie
             ReDim dats(lzz.Count - 1)
             For i As Integer = 0 To lzz.Count - 1
-                ' The torsion series use ParColor(50), the same colour as the fill of the
-                ' Sollecitazioni_Sfondo line style.
                 dats(i) = New Ios.CadDisegniStandard.DatiSerie(prgz, lzz.Item(i),
-                                                               g_dp.ParGlo(0).ParColor(50),
+                                                               g_dp.ParGlo(0).ParColor(83),
                                                                g_dp.ParGlo(0).ParColor(49),
                                                                String.Format("ses.{0}", ilzz.Item(i) + 1), 1)
             Next
