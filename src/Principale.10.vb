@@ -855,7 +855,7 @@ Partial Public Class Principale
         End If
 
         'Ricava indice di punto maglia
-        If c_tool_dis_pma.SelectedIndex <> 0 Then
+        If c_tool_dis_pma.SelectedIndex > 0 Then
             If Integer.TryParse(c_tool_dis_pma.SelectedItem.ToString, ipm) = False Then Exit Sub
             If ipm < 0 Then Exit Sub
         End If
