@@ -176,6 +176,38 @@ Public Class CalcoloTests
     End Sub
 
     <Fact>
+    Public Sub Relazione_completa_riporta_ogni_verifica_nei_suoi_casi_un_sestetto_per_riga()
+        ProgettoDuePali()
+        ' The rare case gets a second sestetto.
+        g_db.cc3_aggiungi_sestetti(1, 1)
+        For ipm As Integer = 0 To g_db.pm2_nro - 1
+            g_db.cc3_soll_pm_Nz(1, 1, ipm, -30000.0)
+        Next
+        Dim tipo As Integer = g_dp.ParGlo(1).ParInteger(0)
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "obtero_calcolo_" & Guid.NewGuid().ToString("N") & ".rtf")
+        ' Tipologia di relazione 1: the summary of each check case by case.
+        g_dp.ParGlo(1).ParInteger(0) = 1
+        Try
+            Esegui(New Principale(),
+                Sub(f)
+                    Assert.Empty(Errori(Calcola(CType(f, Principale).m_calc_calcola)))
+                    Assert.True(g_dp.SalvaRelazione(file, AddressOf Relazione.rel_crea, False, g_dp.DemoAttiva))
+                End Sub)
+        Finally
+            g_dp.ParGlo(1).ParInteger(0) = tipo
+        End Try
+        Dim testo As String = IO.File.ReadAllText(file)
+        IO.File.Delete(file)
+        ' The horizontal displacement check suits the rare case (not the SLU one, by default), so its table is that case's.
+        Dim i0 As Integer = testo.IndexOf("Verifica: Spostamento orizzontale} - Caso: " & g_db.cc3_nome_caso_(1, True, True))
+        Assert.True(i0 >= 0)
+        ' Each row has at most the five columns of the header: one row per sestetto.
+        Dim righe = testo.Substring(i0, testo.IndexOf("\pard\plain\par", i0) - i0).Split({"\row"}, StringSplitOptions.None).Where(Function(r) r.Contains("\cell "))
+        Assert.Equal(2 + 2 * g_db.pm2_nro, righe.Count())
+        Assert.All(righe, Sub(r) Assert.InRange(r.Split({"\cell "}, StringSplitOptions.None).Length - 1, 1, 5))
+    End Sub
+
+    <Fact>
     Public Sub Ricalcola_tutto_e_crea_relazione_calcola_e_poi_chiede_dove_salvare()
         ProgettoDuePali()
         g_ri.db3_db_azzera()
