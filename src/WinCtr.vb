@@ -173,6 +173,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)
@@ -438,6 +439,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)
@@ -570,6 +572,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)
@@ -703,6 +706,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)
@@ -838,6 +842,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)
@@ -975,6 +980,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)
@@ -1111,6 +1117,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)
@@ -1247,6 +1254,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)
@@ -1386,6 +1394,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)
