@@ -205,4 +205,9 @@ Public Class DlgAssegnaProve
         DialogResult = Windows.Forms.DialogResult.Cancel
         Close()
     End Sub
+
+    Private Sub DlgAssegnaProve_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Any close other than OK (the window's close box too) puts back the copy as well.
+        If DialogResult <> Windows.Forms.DialogResult.OK Then BackupRipristina()
+    End Sub
 End Class
