@@ -226,13 +226,16 @@ Public Class DlgOpzioniInterazioneCinematica
     End Sub
 
     ''' <summary>
-    ''' Only this button restores the backup; closing the form any other way keeps the edits already
-    ''' in g_db.
+    ''' Restores the backup; FormClosing does the same for any other close that is not OK.
     ''' </summary>
     Private Sub c_bt_canc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_bt_canc.Click
         BackupRipristina()
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
+    End Sub
+
+    Private Sub DlgOpzioniInterazioneCinematica_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> Windows.Forms.DialogResult.OK Then BackupRipristina()
     End Sub
 
 #End Region
