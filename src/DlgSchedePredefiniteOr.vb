@@ -182,8 +182,8 @@ Public Class DlgSchedePredefiniteOr
 
     ''' <summary>
     ''' Puts back the values taken by BackupCrea. The handlers have already written the user's picks
-    ''' into g_db, so this is the only way those picks are undone. It is called only from the Cancel
-    ''' button.
+    ''' into g_db, so this is the only way those picks are undone. It is called on any close other
+    ''' than OK.
     ''' </summary>
     Private Sub BackupRipristina()
         g_db.sd2_tr_inf_nco = tr_inf_nco
@@ -468,5 +468,12 @@ Public Class DlgSchedePredefiniteOr
 
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Any close that is not OK, including the close box, puts back the backup.
+    ''' </summary>
+    Private Sub DlgSchedePredefiniteOr_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> Windows.Forms.DialogResult.OK Then BackupRipristina()
     End Sub
 End Class
