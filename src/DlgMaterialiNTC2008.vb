@@ -2,7 +2,7 @@ Imports OmniaIS
 
 ''' <summary>
 ''' Dialog editing the NTC 2008 concrete, bar and profile catalogues held in g_db. Changes apply
-''' live; Cancel restores the snapshot taken in MatLeggi.
+''' live; Cancel, or any other close but OK, restores the snapshot taken in MatLeggi.
 ''' </summary>
 Public Class DlgMaterialiNTC2008
     ''' <summary>
@@ -17,7 +17,7 @@ Public Class DlgMaterialiNTC2008
 
     ''' <summary>
     ''' Snapshot of the three catalogues as they were when the dialog opened. Every edit goes
-    ''' straight to g_db, and these lists are read back only on Cancel.
+    ''' straight to g_db, and these lists are read back on any close other than OK.
     ''' </summary>
     Private m_cls As List(Of NorNTC14gen08.DatiCls)
     Private m_bar As List(Of NorNTC14gen08.DatiBar)
@@ -447,5 +447,9 @@ Public Class DlgMaterialiNTC2008
         Me.MatScrivi()
         Me.DialogResult = DialogResult.Cancel
         Me.Close()
+    End Sub
+
+    Private Sub DlgMaterialiNTC2008_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> DialogResult.OK Then Me.MatScrivi()
     End Sub
 End Class
