@@ -212,8 +212,8 @@ Partial Public Class DlgOpzioniCalcolo
     End Sub
 
     ''' <summary>
-    ''' Reimposta acts on g_dp.ParGlo(2) itself, not on a copy. Nothing is saved until OK, but the
-    ''' reset values stay in memory even if the dialog is closed another way. ParLeggi then runs
+    ''' Reimposta acts on g_dp.ParGlo(2) itself, not on a copy. Nothing is saved until OK, and any
+    ''' close other than OK puts the saved parameters back. ParLeggi then runs
     ''' with m_DisattivaEvento already False, unlike the load in the constructor.
     ''' </summary>
     Private Sub c_bt_re_Click(ByVal sender As Object, ByVal e As EventArgs) Handles c_bt_re.Click

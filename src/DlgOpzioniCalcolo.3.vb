@@ -10,4 +10,9 @@ Partial Public Class DlgOpzioniCalcolo
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
+
+    Private Sub DlgOpzioniCalcolo_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' The close box too: any close other than OK copies the saved parameters back.
+        If Me.DialogResult <> Windows.Forms.DialogResult.OK Then g_dp.ParGlo(2).Copia(m_p1)
+    End Sub
 End Class
