@@ -247,6 +247,7 @@ Public Class DlgCatalogoPuntazze
         CtrAggiorna()
         ' The new type is appended, so the last row is selected.
         c_pun.GriAttivaRiga(m_cp.TriNumero - 1)
+        CtrAggiornaDescrizione()
         m_DisattivaEvento = False
     End Sub
 
@@ -269,6 +270,7 @@ Public Class DlgCatalogoPuntazze
             ' The copy carries name, notes, dimensions and colour, but not the usage count or last
             ' date, and is appended at the end.
             c_pun.GriAttivaRiga(m_cp.TriNumero - 1)
+            CtrAggiornaDescrizione()
             m_DisattivaEvento = False
         Else
             MessageBox.Show("Selezionare una riga.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Information)
