@@ -325,6 +325,7 @@ Public Class DlgCatalogoTubiElica
         m_ct.TceSvuota()
         m_DisattivaEvento = True
         CtrAggiorna()
+        CtrAggiornaDescrizione()
         m_DisattivaEvento = False
     End Sub
 
