@@ -549,6 +549,12 @@ Public Class DatiTerreniTests
                                                               Scegli(d.c_ass, 1, 1, d.c_ass.GriTitoloColonne(1).TipoDatoElenco(1))
                                                               d.c_bt_ok.PerformClick()
                                                           End Sub)
+                          ' Closed with the window's close box: the choice made meanwhile is undone.
+                          ConDialogo(Of DlgAssegnaPalStr)(Sub() p.m_dati_ass_pes.PerformClick(),
+                                                          Sub(d)
+                                                              Scegli(d.c_ass, 1, 1, d.c_ass.GriTitoloColonne(1).TipoDatoElenco(0))
+                                                              d.Close()
+                                                          End Sub)
                       End Sub)
         Assert.Equal(1, g_db.pm2_ist(1))
         Assert.Equal(0, g_db.pm2_ist(0))
