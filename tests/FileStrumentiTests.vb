@@ -344,6 +344,15 @@ Public Class FileStrumentiTests
                                                                         d.c_bt_canc.PerformClick()
                                                                     End Sub)
                                                                 Assert.Equal(0, g_dp.ParGlo(1).ParInteger(0))
+                                                                ' A preset mode confirmed with OK keeps the custom values: its own value of c_b3 is b0.
+                                                                ConDialogo(Of DlgOpzioniRelazione)(Sub() p.m_stru_opzrel.PerformClick(),
+                                                                    Sub(d)
+                                                                        Dim modo As RadioButton = If(b0, d.c_i0_1, d.c_i0_2)
+                                                                        modo.Checked = True
+                                                                        d.c_bt_ok.PerformClick()
+                                                                    End Sub)
+                                                                Assert.Equal(If(b0, 1, 2), g_dp.ParGlo(1).ParInteger(0))
+                                                                Assert.Equal(Not b0, g_dp.ParGlo(1).ParBoolean(0))
                                                                 g_dp.ParGlo(0).ParBoolean(5) = True
                                                                 ConDialogo(Of OmniaIS.FrmParametri)(Sub() p.m_stru_opzrel.PerformClick(), Sub(d) Assert.Equal("Opzioni IS Palificate - Relazione", d.Text))
                                                             End Sub)
