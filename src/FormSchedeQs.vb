@@ -562,11 +562,11 @@ Public Class FormSchedeQs
     End Sub
     Private Sub c_lstsqs_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles c_lstsqs.MouseMove
         ' A drag starts only with the left button held, a sheet selected, and the point outside
-        ' c_lstsqs.Bounds. The selected PrxLstSchedaCalcolo is stored under its own type and
+        ' c_lstsqs.ClientRectangle. The selected PrxLstSchedaCalcolo is stored under its own type and
         ' offered as Copy only.
         If e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
         If c_lstsqs.SelectedIndex < 0 Then Exit Sub
-        If c_lstsqs.Bounds.Contains(e.X, e.Y) = True Then
+        If c_lstsqs.ClientRectangle.Contains(e.X, e.Y) = True Then
             'Non comincia il drag-and-drop
             Exit Sub
         End If
