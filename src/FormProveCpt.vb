@@ -825,7 +825,7 @@ Public Class FormProveCpt
     Private Sub m_cpt_asssel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_cpt_asssel.Click
         If m_ipr < 0 Then Exit Sub
         ' The pile dialog is shown without layer options.
-        Dim dlg As New DlgSelezionaPali
+        Using dlg As New DlgSelezionaPali
         dlg.DlgMostraStrati = False
         If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             ' se i pali sono stati selezionati, aggiunge i cpt
@@ -845,6 +845,7 @@ Public Class FormProveCpt
             '
             m_prc.OFAggiorna(Me)
         End If
+        End Using
     End Sub
     '
     Private Sub m_cpt_dbimp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_cpt_dbimp.Click
