@@ -876,6 +876,7 @@ Public Class FormProveSpt
         If m_ipr < 0 Then Return
 
         dlg = New DlgSelezionaPali()
+        Using dlg
         dlg.DlgMostraStrati = False     'non mostra strati ma solo punti di calcolo
 
         'risponde a dialogo
@@ -899,6 +900,7 @@ Public Class FormProveSpt
             'propaga cambiamento
             Me.m_prc.OFAggiorna(Me)
         End If
+        End Using
     End Sub
 
     Private Sub m_spt_dbimp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_spt_dbimp.Click
