@@ -832,6 +832,7 @@ Partial Public Class FormSchedeKs
         Dim dlg As DlgSelezionaPali
 
         dlg = New DlgSelezionaPali()
+        Using dlg
         dlg.DlgMostraStrati = True
         '
         If (dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then
@@ -863,6 +864,7 @@ Partial Public Class FormSchedeKs
             m_prc.OFAggiorna(Me)
 
         End If
+        End Using
         '
 
     End Sub
