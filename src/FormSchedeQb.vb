@@ -524,7 +524,7 @@ Public Class FormSchedeQb
 
     Private Sub m_sch_asssel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_sch_asssel.Click
         If m_iqb < 0 Then Exit Sub
-        Dim frm As New DlgSelezionaPali
+        Using frm As New DlgSelezionaPali
         frm.DlgMostraStrati = True
         If frm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
         Dim list() As Integer = frm.ListaPuntiMagliaSelezionati
@@ -541,6 +541,7 @@ Public Class FormSchedeQb
                 End If
             Next h
         Next i
+        End Using
         m_DisattivaEvento = True
         c_lstsqb.Invalidate()
         m_DisattivaEvento = False
