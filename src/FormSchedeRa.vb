@@ -677,7 +677,7 @@ Public Class FormSchedeRa
         If m_ira < 0 Then Exit Sub
 
         Dim i, j, ist As Integer
-        Dim form As New DlgSelezionaPali
+        Using form As New DlgSelezionaPali
         form.DlgMostraStrati = True
         If form.ShowDialog(Me) = DialogResult.OK Then
             Dim ipm As Integer() = form.ListaPuntiMagliaSelezionati()
@@ -702,6 +702,7 @@ Public Class FormSchedeRa
             ' The parent is refreshed because assignments changed.
             m_prc.OFAggiorna(Me)
         End If
+        End Using
     End Sub
 #End Region
 
