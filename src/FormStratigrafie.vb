@@ -881,7 +881,7 @@ Public Class FormStratigrafie
 
     Private Sub m_ter_asssel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_ter_asssel.Click
         If m_ist < 0 Then Exit Sub
-        Dim dlg As New DlgSelezionaPali
+        Using dlg As New DlgSelezionaPali
         ' The pile selection dialog is opened without its strata display.
         dlg.DlgMostraStrati = False
         If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
@@ -895,6 +895,7 @@ Public Class FormStratigrafie
             m_DisattivaEvento = False
             m_prc.OFAggiorna(Me)
         End If
+        End Using
     End Sub
 
 End Class
