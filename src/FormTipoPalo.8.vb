@@ -450,7 +450,7 @@ Partial Public Class FormTipoPalo
 
         If m_tpa = TipoPalo.Nessuno Then Exit Sub                                       'esce se tipo non valido
         If m_ipa < 0 Then Exit Sub                                                      'controllo sull'indice
-        Dim dia As New DlgSelezionaPali                                                 'finestra di dialogo
+        Using dia As New DlgSelezionaPali                                               'finestra di dialogo
         ' Only points are chosen here, so the dialog hides its layer options.
         dia.DlgMostraStrati = False
         If dia.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
@@ -460,6 +460,7 @@ Partial Public Class FormTipoPalo
         For i = 0 To lis.Length - 1
             g_db.db3_assegna_tipopalo(m_tpa, m_ipa, lis(i))
         Next
+        End Using
 
         m_DisattivaEvento = True
         c_lsttpa.Invalidate()
