@@ -628,6 +628,8 @@ Partial Public Class FormTipoPalo
 
         Me.m_DisattivaEvento = True
         CtrAggiorna()
+        c_vite_con.SelectedIndex = ir
+        CtrAggiorna()
         CtrDisegnaCad(True)
         c_lsttpa.Invalidate()
         Me.m_DisattivaEvento = False
