@@ -223,6 +223,21 @@ Public Class DatiTerreniTests
     End Sub
 
     <Fact>
+    Public Sub Prove_SPT_eliminare_una_prova_usata_da_un_palo_chiede_conferma()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                                     Dim s As FormProveSpt = Apri(Of FormProveSpt)(p, p.m_dati_pro_spt)
+                                     s.c_bt_agg.PerformClick()
+                                     g_db.pm3_aggiungi_spt(2, g_db.ps2_nro - 1)
+                                     ' The warning is answered No: the test stays.
+                                     MessaggiChiusi.Clear()
+                                     s.c_bt_eli.PerformClick()
+                                     Assert.Equal(1, g_db.ps2_nro)
+                                     Assert.Contains(MessaggiChiusi, Function(m) m.Contains("utilizzata"))
+                                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Prove_CPT_tengono_qc_e_rifiutano_una_quota_fuori_ordine()
         g_db.db3_db_reset()
         ConPrincipale(Sub(p)
@@ -355,6 +370,19 @@ Public Class DatiTerreniTests
                           Imposta(Dentro(Of PropertyGrid)(s), "MetInf2AlfaClsPre", 0.9)
                           Assert.Equal(0.9, g_db.qs2_malfa_mi2acp(0), 9)
                           Assert.InRange(qs() / qs1, 1.999, 2.001)
+                      End Sub)
+    End Sub
+
+    ''' <summary>Dati > Schede Qs: a pile whose stratigraphy lost its only layer is chosen in the bar; no layer is shown.</summary>
+    <Fact>
+    Public Sub Scheda_Qs_un_palo_su_una_stratigrafia_senza_strati_si_sceglie_nella_barra()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                          Apri(Of FormStratigrafie)(p, p.m_dati_str).c_str_eli.PerformClick()
+                          Assert.Equal(0, g_db.st2_strnro(0))
+                          Dim fo As FormSchedeQs = Apri(Of FormSchedeQs)(p, p.m_dati_cpo_qs)
+                          fo.c_tool_ipm.SelectedIndex = 1
+                          Assert.Equal(-1, fo.c_tool_istr.SelectedIndex)
                       End Sub)
     End Sub
 
