@@ -101,6 +101,24 @@ Public Class DatiPaliTests
     End Sub
 
     <Fact>
+    Public Sub TipologiePali_generico_mostra_il_materiale_del_concio_scelto_e_dopo_l_eliminazione_l_ultimo()
+        g_db.db3_db_reset()
+        Esegui(New Principale(), Sub(f)
+                                     CType(f, Principale).m_dati_tpa.PerformClick()
+                                     Dim t As FormTipoPalo = f.OwnedForms.OfType(Of FormTipoPalo)().Single()
+                                     t.c_cb_tipo.SelectedIndex = 3                ' general pile
+                                     t.c_gene_con_agg.PerformClick()
+                                     g_db.tg2_conms(0, 1) = MaterialeStrutturale.Acciaio   ' a steel segment, as a file may hold
+                                     t.c_gene_con.SelectedIndex = 0
+                                     t.c_gene_con.SelectedIndex = 1
+                                     Assert.Equal(-1, t.c_gene_conms.SelectedIndex)   ' only C.A. is offered: not shown as C.A.
+                                     t.c_gene_con_eli.PerformClick()              ' the last segment, selected, goes: the new last is shown
+                                     Assert.Equal({0, 0}, {t.c_gene_con.SelectedIndex, t.c_gene_conms.SelectedIndex})
+                                     Assert.Equal("Proprietà del concio selezionato (Concio 1):", t.GroupBox6.Text)
+                                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Cataloghi_puntazze_e_tubi_elica_riempiono_il_palo_a_vite_solo_con_OK()
         g_db.db3_db_reset()
         Esegui(New Principale(), Sub(f)
@@ -168,6 +186,16 @@ Public Class DatiPaliTests
                                      Incolla(s.c_poli_ver, 0, 0, "0" & vbTab & "0" & vbLf & "40" & vbTab & "0" & vbLf & "40" & vbTab & "25")
                                      Assert.Equal("25", s.c_poli_ver.GriValoreStringa(0, 1))       ' the contour turned the other way
                                      Assert.Equal(25.0, g_db.se2_yver(g_db.se2_nro - 1, 0, 0))
+                                     ' 150 rows are more vertices than a contour holds (100): the paste is refused.
+                                     Incolla(s.c_poli_ver, 0, 0, String.Join(vbLf, Enumerable.Range(1, 150).Select(Function(i) i & vbTab & "0")))
+                                     Assert.Equal(3, g_db.se2_nver(g_db.se2_nro - 1, 0))
+                                     ' Emptied while the second section is chosen: the diameter typed goes to the one section left.
+                                     Risposta = "Yes"
+                                     s.c_bt_svu.PerformClick()
+                                     Risposta = "No"
+                                     Dim d As Double = g_db.se3_qs_circ_d_(0)
+                                     s.c_circ_d.Text = "55"
+                                     Assert.NotEqual(d, g_db.se3_qs_circ_d_(0))
                                  End Sub)
     End Sub
 
