@@ -120,7 +120,7 @@ Partial Module Disegni
             Dim icase As Integer = ri.pm3_ver_ind_(icas, ipm, TipoVerificaPalo.GeoCedimentoVerticale)
             ' The verification index is per case and pile, so it is looked up once before looping
             ' over sections.
-            If icase < 0 Then Continue For
+            If icase >= 0 Then
             '
             For ises2 As Integer = isesi To isesf
               Dim dv3 As Double = ri.pm3_ver_dv3_(icas, ises2, ipm, icase)
@@ -151,6 +151,7 @@ Partial Module Disegni
                 End If
               End If
             Next ises2
+            End If
           End If
           '
           pt0 += vs_loc * (2.4 * g_dp.ParGlo(0).ParDouble(96) * lrd_lrif * cst / vs_loc.Modulo)
@@ -158,7 +159,7 @@ Partial Module Disegni
           datigrf.AsseX = vs_loc : datigrf.AsseY = vz_loc
           datigrf.NumeroDecimaliX = 2 : datigrf.ValoriIntermediX = True
           datigrf.NumeroDecimaliY = 1 : datigrf.ValoriIntermediY = True
-          datigrf.Titolo = String.Format("Curva di mobilitazione (caso {0} {1})", icas + 1, g_db.cc3_testo_ristretto_tipo_(g_db.cc2_tipo(icas)))
+          datigrf.Titolo = String.Format("Curva di mobilitazione (caso {0} {1})", icas + 1, db.cc3_testo_ristretto_tipo_(db.cc2_tipo(icas)))
           datigrf.TitoloX = "s[cm]"
           datigrf.TitoloY = "Qt[daN]"
           datigrf.PuntiNotevoli = False
@@ -202,8 +203,11 @@ Partial Module Disegni
     Dim immb As Drawing.Bitmap = img_prop_diag_cumo_pm_(db, ri, ipm, icas, ises, dispt, cst, csld, dimpix, colsf)
     ' The file is written as JPEG whatever extension nf has. The bitmap is disposed here because
     ' this method is its only user.
-    immb.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
-    immb.Dispose()
+    Try
+      immb.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
+    Finally
+      immb.Dispose()
+    End Try
     '
   End Sub
 
@@ -491,7 +495,7 @@ Partial Module Disegni
           datigrf.AsseX = vs_loc : datigrf.AsseY = vz_loc
           datigrf.NumeroDecimaliX = 1 : datigrf.ValoriIntermediX = True
           datigrf.NumeroDecimaliY = 1 : datigrf.ValoriIntermediY = True
-          datigrf.Titolo = String.Format("Interazione cedimenti (caso {0} {1})", icas + 1, g_db.cc3_testo_ristretto_tipo_(g_db.cc2_tipo(icas)))
+          datigrf.Titolo = String.Format("Interazione cedimenti (caso {0} {1})", icas + 1, db.cc3_testo_ristretto_tipo_(db.cc2_tipo(icas)))
           datigrf.TitoloX = "d[cm]"
           datigrf.TitoloY = "s[mm]"
           datigrf.PuntiNotevoli = False
@@ -579,8 +583,11 @@ Partial Module Disegni
       ByVal dimpix As Integer, ByVal colsf As Drawing.Color)
     '
     Dim immb As Drawing.Bitmap = img_prop_diag_incv_pm_(db, ri, ipm, icas, ises, dispt, cst, csld, dimpix, colsf)
-    immb.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
-    immb.Dispose()
+    Try
+      immb.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
+    Finally
+      immb.Dispose()
+    End Try
     '
   End Sub
 

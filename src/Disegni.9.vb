@@ -401,10 +401,8 @@ Partial Module Disegni
             Dim dats() As Ios.CadDisegniStandard.DatiSerie
             ReDim dats(lzz.Count - 1)
             For i As Integer = 0 To lzz.Count - 1
-                ' The torsion series use ParColor(50), the same colour as the fill of the
-                ' Sollecitazioni_Sfondo line style.
                 dats(i) = New Ios.CadDisegniStandard.DatiSerie(prgz, lzz.Item(i),
-                                                               g_dp.ParGlo(0).ParColor(50),
+                                                               g_dp.ParGlo(0).ParColor(83),
                                                                g_dp.ParGlo(0).ParColor(49),
                                                                String.Format("ses.{0}", ilzz.Item(i) + 1), 1)
             Next
@@ -524,10 +522,13 @@ Partial Module Disegni
         '
         Dim bmp As Drawing.Bitmap = img_prop_diag_soll_pm_(db, ri, ipm, icas, ises, disnx, disny, disnz,
                                                            dismx, dismy, dismz, cst, csld, dimpix, colsf)
-        ' Saving with ImageFormat.Jpeg writes JPEG data whatever extension nf has.
-        bmp.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
-        ' The bitmap does not leave this method, so it is released here.
-        bmp.Dispose()
+        Try
+            ' Saving with ImageFormat.Jpeg writes JPEG data whatever extension nf has.
+            bmp.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            ' The bitmap does not leave this method, so it is released here.
+            bmp.Dispose()
+        End Try
         '
     End Sub
 

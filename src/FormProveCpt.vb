@@ -467,7 +467,7 @@ Public Class FormProveCpt
         If e.Button <> MouseButtons.Left Then Exit Sub
         If c_lstcpt.SelectedIndex < 0 Then Exit Sub
         ' se la posizione del mouse è nella stessa casella non fare nulla
-        If c_lstcpt.Bounds.Contains(e.X, e.Y) Then Exit Sub
+        If c_lstcpt.ClientRectangle.Contains(e.X, e.Y) Then Exit Sub
         ' inizia il trascinamento
         Dim ddt As New DataObject
         ' The payload is keyed by the type PrxLstProvaCpt, so drop targets must query that type.
@@ -825,7 +825,7 @@ Public Class FormProveCpt
     Private Sub m_cpt_asssel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_cpt_asssel.Click
         If m_ipr < 0 Then Exit Sub
         ' The pile dialog is shown without layer options.
-        Dim dlg As New DlgSelezionaPali
+        Using dlg As New DlgSelezionaPali
         dlg.DlgMostraStrati = False
         If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             ' se i pali sono stati selezionati, aggiunge i cpt
@@ -845,6 +845,7 @@ Public Class FormProveCpt
             '
             m_prc.OFAggiorna(Me)
         End If
+        End Using
     End Sub
     '
     Private Sub m_cpt_dbimp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_cpt_dbimp.Click

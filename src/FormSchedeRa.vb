@@ -459,8 +459,8 @@ Public Class FormSchedeRa
         If e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
         If c_lstsra.SelectedIndex < 0 Then Exit Sub
         ' Dragging starts only while the left button is held with an item selected, and not while
-        ' (e.X, e.Y) lies inside c_lstsra.Bounds.
-        If c_lstsra.Bounds.Contains(e.X, e.Y) Then Exit Sub
+        ' (e.X, e.Y) lies inside c_lstsra.ClientRectangle.
+        If c_lstsra.ClientRectangle.Contains(e.X, e.Y) Then Exit Sub
 
         ' Crea data object
         Dim d As New DataObject()
@@ -677,7 +677,7 @@ Public Class FormSchedeRa
         If m_ira < 0 Then Exit Sub
 
         Dim i, j, ist As Integer
-        Dim form As New DlgSelezionaPali
+        Using form As New DlgSelezionaPali
         form.DlgMostraStrati = True
         If form.ShowDialog(Me) = DialogResult.OK Then
             Dim ipm As Integer() = form.ListaPuntiMagliaSelezionati()
@@ -702,6 +702,7 @@ Public Class FormSchedeRa
             ' The parent is refreshed because assignments changed.
             m_prc.OFAggiorna(Me)
         End If
+        End Using
     End Sub
 #End Region
 

@@ -305,7 +305,7 @@ Public Class FormStratigrafie
         If c_lststr.SelectedIndex < 0 Then Exit Sub
         ' The dragged data is keyed by the PrxLstStratigrafia type, so a drop target must ask for
         ' that same type. Only Copy is offered.
-        If c_lststr.Bounds.Contains(e.X, e.Y) Then Exit Sub
+        If c_lststr.ClientRectangle.Contains(e.X, e.Y) Then Exit Sub
         Dim udata As New DataObject
         udata.SetData(GetType(PrxLstStratigrafia), c_lststr.SelectedItem)
         Dim ud_effects As DragDropEffects
@@ -881,7 +881,7 @@ Public Class FormStratigrafie
 
     Private Sub m_ter_asssel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_ter_asssel.Click
         If m_ist < 0 Then Exit Sub
-        Dim dlg As New DlgSelezionaPali
+        Using dlg As New DlgSelezionaPali
         ' The pile selection dialog is opened without its strata display.
         dlg.DlgMostraStrati = False
         If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
@@ -895,6 +895,7 @@ Public Class FormStratigrafie
             m_DisattivaEvento = False
             m_prc.OFAggiorna(Me)
         End If
+        End Using
     End Sub
 
 End Class

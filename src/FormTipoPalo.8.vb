@@ -191,7 +191,7 @@ Partial Public Class FormTipoPalo
         If c_lsttpa.SelectedIndex < 0 Then Exit Sub                                     'controllo sull'esistenza di un elemento selezionato
         ' The drag starts only when the pointer is outside the rectangle being tested, so clicks
         ' and small moves inside the list do not start it.
-        If c_lsttpa.Bounds.Contains(e.X, e.Y) Then Exit Sub
+        If c_lsttpa.ClientRectangle.Contains(e.X, e.Y) Then Exit Sub
         Dim dati_drag As New DataObject                                                 'dati x eseguire il drag
         ' The selected entry is stored under the PrxLstPalo type, so a drop target must ask for
         ' that type to read it.
@@ -450,7 +450,7 @@ Partial Public Class FormTipoPalo
 
         If m_tpa = TipoPalo.Nessuno Then Exit Sub                                       'esce se tipo non valido
         If m_ipa < 0 Then Exit Sub                                                      'controllo sull'indice
-        Dim dia As New DlgSelezionaPali                                                 'finestra di dialogo
+        Using dia As New DlgSelezionaPali                                               'finestra di dialogo
         ' Only points are chosen here, so the dialog hides its layer options.
         dia.DlgMostraStrati = False
         If dia.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
@@ -460,6 +460,7 @@ Partial Public Class FormTipoPalo
         For i = 0 To lis.Length - 1
             g_db.db3_assegna_tipopalo(m_tpa, m_ipa, lis(i))
         Next
+        End Using
 
         m_DisattivaEvento = True
         c_lsttpa.Invalidate()

@@ -41,6 +41,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         ' The background follows the selection state. SystemBrushes are shared system objects and
         ' must not be disposed.
@@ -172,6 +173,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)
@@ -323,6 +325,7 @@ Module WinCtr
         rc.Y += 2
         rc.Height -= 4
 
+        fl.Dispose()
         'colore di background
         fl = New SolidBrush(Disegni.ColoreTerreno(db, i))
         ' The solid soil colour goes first. The texture or hatch painted next covers the same
@@ -436,6 +439,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)
@@ -568,6 +572,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)
@@ -701,6 +706,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)
@@ -836,6 +842,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)
@@ -973,6 +980,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)
@@ -1109,6 +1117,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)
@@ -1245,6 +1254,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)
@@ -1384,6 +1394,7 @@ Module WinCtr
 
         'brush per background
         fl = New SolidBrush(Color.LightGray)
+        fl.Dispose()
 
         If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
             gr.FillRectangle(SystemBrushes.Highlight, rc)

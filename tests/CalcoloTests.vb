@@ -171,6 +171,40 @@ Public Class CalcoloTests
         ' Vs, kept in m/s, under its [m/s] header.
         Assert.Contains("fs16 275\cell", testo)
         Assert.Contains("Verifiche strutturali.", testo)
+        ' An unnamed case is headed by its number.
+        Assert.Contains("Caso: Caso 1 - ", testo)
+    End Sub
+
+    <Fact>
+    Public Sub Relazione_completa_riporta_ogni_verifica_nei_suoi_casi_un_sestetto_per_riga()
+        ProgettoDuePali()
+        ' The rare case gets a second sestetto.
+        g_db.cc3_aggiungi_sestetti(1, 1)
+        For ipm As Integer = 0 To g_db.pm2_nro - 1
+            g_db.cc3_soll_pm_Nz(1, 1, ipm, -30000.0)
+        Next
+        Dim tipo As Integer = g_dp.ParGlo(1).ParInteger(0)
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "obtero_calcolo_" & Guid.NewGuid().ToString("N") & ".rtf")
+        ' Tipologia di relazione 1: the summary of each check case by case.
+        g_dp.ParGlo(1).ParInteger(0) = 1
+        Try
+            Esegui(New Principale(),
+                Sub(f)
+                    Assert.Empty(Errori(Calcola(CType(f, Principale).m_calc_calcola)))
+                    Assert.True(g_dp.SalvaRelazione(file, AddressOf Relazione.rel_crea, False, g_dp.DemoAttiva))
+                End Sub)
+        Finally
+            g_dp.ParGlo(1).ParInteger(0) = tipo
+        End Try
+        Dim testo As String = IO.File.ReadAllText(file)
+        IO.File.Delete(file)
+        ' The horizontal displacement check suits the rare case (not the SLU one, by default), so its table is that case's.
+        Dim i0 As Integer = testo.IndexOf("Verifica: Spostamento orizzontale} - Caso: " & g_db.cc3_nome_caso_(1, True, True))
+        Assert.True(i0 >= 0)
+        ' Each row has at most the five columns of the header: one row per sestetto.
+        Dim righe = testo.Substring(i0, testo.IndexOf("\pard\plain\par", i0) - i0).Split({"\row"}, StringSplitOptions.None).Where(Function(r) r.Contains("\cell "))
+        Assert.Equal(2 + 2 * g_db.pm2_nro, righe.Count())
+        Assert.All(righe, Sub(r) Assert.InRange(r.Split({"\cell "}, StringSplitOptions.None).Length - 1, 1, 5))
     End Sub
 
     <Fact>
@@ -259,7 +293,7 @@ Public Class CalcoloTests
                 Dim scelte As New Dictionary(Of Button, String()) From {
                     {p.c_od_alb_geo, {"Pressioni verticali"}},
                     {p.c_od_alb_sol, {"Sforzo Normale (asse Z)"}},
-                    {p.c_od_alb_mob, {"Curva di mobilitazione (caso 2 Rara)", "Interazione cedimenti (caso 2 Rara)"}},
+                    {p.c_od_alb_mob, {"Curva di mobilitazione (caso 1 SLU)", "Curva di mobilitazione (caso 2 Rara)", "Interazione cedimenti (caso 2 Rara)"}},
                     {p.c_od_alb_ver, {"C.A.: pressoflessione - Fattore di sicurezza", "C.A.: pressoflessione - Valore agente e resistente"}},
                     {p.c_od_alb_ver_fs, {"C.A.: pressoflessione - Fattore di sicurezza"}}}
                 Dim titoli As String() = scelte.Values.SelectMany(Function(v) v).Distinct().ToArray()
@@ -290,6 +324,33 @@ Public Class CalcoloTests
                 p.c_cad_det.CadStili.StileQuota("ArmaturePalo_QuotePalo").RiempimentoTesto.Colore = System.Drawing.Color.Yellow
                 g1 = gialli(500) : g2 = gialli(1000)
                 Assert.InRange(g2 / g1, 3.0, 6.0)
+            End Sub)
+    End Sub
+
+    ''' <summary>The vertical lines through the pile's axis (x = 0) on the pile's layer of Armature, read through the DXF export.</summary>
+    Private Class AssiDisegnati
+        Inherits TestiDisegnati
+        Implements OmniaIS.ICadDxfDisegno
+        Friend ReadOnly Estremi As New List(Of Double())
+        Public Shadows Sub Linea(x0 As Double, y0 As Double, x1 As Double, y1 As Double, col As System.Drawing.Color) Implements OmniaIS.ICadDxfDisegno.Linea
+            If Livello = "ArmaturePalo_Palo" AndAlso x0 = 0 AndAlso x1 = 0 Then Estremi.Add({Math.Min(y0, y1), Math.Max(y0, y1)})
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub Armature_senza_struttura_in_testa_l_asse_va_oltre_la_punta_e_la_testa_del_palo()
+        ProgettoDuePali()
+        g_db.eo2_hstr = 0
+        Esegui(New Principale(),
+            Sub(f)
+                Dim p As Principale = CType(f, Principale)
+                p.c_tab1.SelectedTab = p.c_tab1_cad
+                p.c_pma.GriAttivaRiga(0)
+                p.c_od_alb_arm.PerformClick()
+                Dim a As New AssiDisegnati
+                p.c_cad_det.CadDisegno.Esporta(a, New OmniaIS.Cad.OpzEsportaDxf)
+                ' The 800 long pile, 60 wide at both ends: the axis overruns tip and head by 0.75 * 60.
+                Assert.Equal({-845.0, 45.0}, Assert.Single(a.Estremi))
             End Sub)
     End Sub
 

@@ -134,6 +134,21 @@ Public Class DatiTerreniTests
     End Sub
 
     <Fact>
+    Public Sub Stratigrafie_senza_strati_il_calcolo_finisce_senza_errore()
+        g_db.db3_db_reset()
+        g_db.db3_aggiungi_caso(1)
+        ConPrincipale(Sub(p)
+                                     Dim s As FormStratigrafie = Apri(Of FormStratigrafie)(p, p.m_dati_str)
+                                     ' Elimina takes away the only layer.
+                                     s.c_str_eli.PerformClick()
+                                     Assert.Equal(0, g_db.st2_strnro(0))
+                                     Dim righe As List(Of String) = CalcoloTests.Calcola(p.m_calc_calcola)
+                                     Assert.DoesNotContain(righe, Function(r) r.StartsWith("Errore"))
+                                     Assert.Equal("*** ANALISI TERMINATA ***", righe.Last())
+                                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Correlazioni_del_tipo_di_terreno_mostrano_lo_strato_che_lo_usa()
         g_db.db3_db_reset()
         Dim testo As String = Nothing, conEsc As Boolean
@@ -205,6 +220,21 @@ Public Class DatiTerreniTests
         Finally
             Directory.Delete(cartella, True)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub Prove_SPT_eliminare_una_prova_usata_da_un_palo_chiede_conferma()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                                     Dim s As FormProveSpt = Apri(Of FormProveSpt)(p, p.m_dati_pro_spt)
+                                     s.c_bt_agg.PerformClick()
+                                     g_db.pm3_aggiungi_spt(2, g_db.ps2_nro - 1)
+                                     ' The warning is answered No: the test stays.
+                                     MessaggiChiusi.Clear()
+                                     s.c_bt_eli.PerformClick()
+                                     Assert.Equal(1, g_db.ps2_nro)
+                                     Assert.Contains(MessaggiChiusi, Function(m) m.Contains("utilizzata"))
+                                 End Sub)
     End Sub
 
     <Fact>
@@ -340,6 +370,19 @@ Public Class DatiTerreniTests
                           Imposta(Dentro(Of PropertyGrid)(s), "MetInf2AlfaClsPre", 0.9)
                           Assert.Equal(0.9, g_db.qs2_malfa_mi2acp(0), 9)
                           Assert.InRange(qs() / qs1, 1.999, 2.001)
+                      End Sub)
+    End Sub
+
+    ''' <summary>Dati > Schede Qs: a pile whose stratigraphy lost its only layer is chosen in the bar; no layer is shown.</summary>
+    <Fact>
+    Public Sub Scheda_Qs_un_palo_su_una_stratigrafia_senza_strati_si_sceglie_nella_barra()
+        g_db.db3_db_reset()
+        ConPrincipale(Sub(p)
+                          Apri(Of FormStratigrafie)(p, p.m_dati_str).c_str_eli.PerformClick()
+                          Assert.Equal(0, g_db.st2_strnro(0))
+                          Dim fo As FormSchedeQs = Apri(Of FormSchedeQs)(p, p.m_dati_cpo_qs)
+                          fo.c_tool_ipm.SelectedIndex = 1
+                          Assert.Equal(-1, fo.c_tool_istr.SelectedIndex)
                       End Sub)
     End Sub
 
@@ -533,6 +576,12 @@ Public Class DatiTerreniTests
                                                           Sub(d)
                                                               Scegli(d.c_ass, 1, 1, d.c_ass.GriTitoloColonne(1).TipoDatoElenco(1))
                                                               d.c_bt_ok.PerformClick()
+                                                          End Sub)
+                          ' Closed with the window's close box: the choice made meanwhile is undone.
+                          ConDialogo(Of DlgAssegnaPalStr)(Sub() p.m_dati_ass_pes.PerformClick(),
+                                                          Sub(d)
+                                                              Scegli(d.c_ass, 1, 1, d.c_ass.GriTitoloColonne(1).TipoDatoElenco(0))
+                                                              d.Close()
                                                           End Sub)
                       End Sub)
         Assert.Equal(1, g_db.pm2_ist(1))
