@@ -97,16 +97,6 @@ Public Class DatiPaliTests
                                      t.c_gene_con.SelectedIndex = 0
                                      t.c_gene_al_cf.Text = "0.07"
                                      Assert.Equal(7.0, g_db.tg2_al_cf(0, 0), 6)
-                                 End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub TipologiePali_generico_mostra_il_materiale_del_concio_scelto_e_dopo_l_eliminazione_l_ultimo()
-        g_db.db3_db_reset()
-        Esegui(New Principale(), Sub(f)
-                                     CType(f, Principale).m_dati_tpa.PerformClick()
-                                     Dim t As FormTipoPalo = f.OwnedForms.OfType(Of FormTipoPalo)().Single()
-                                     t.c_cb_tipo.SelectedIndex = 3                ' general pile
                                      t.c_gene_con_agg.PerformClick()
                                      g_db.tg2_conms(0, 1) = MaterialeStrutturale.Acciaio   ' a steel segment, as a file may hold
                                      t.c_gene_con.SelectedIndex = 0
