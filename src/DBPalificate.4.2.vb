@@ -184,9 +184,6 @@ Partial Class DBPalificate
         tg2_acc(ptpa, ind) = 0
         tg2_conh(ptpa, ind) = 0
         tg2_conms(ptpa, ind) = MaterialeStrutturale.Nessuno
-        tg2_cls(ptpa, ind) = 0
-        tg2_bar(ptpa, ind) = 0
-        tg2_acc(ptpa, ind) = 0
         tg2_cons0(ptpa, ind) = 0
         tg2_cons1(ptpa, ind) = 0
         tg2_al_frt(ptpa, ind) = TipoFerriRipresa.Nessuno
