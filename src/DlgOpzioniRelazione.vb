@@ -121,46 +121,46 @@ Public Class DlgOpzioniRelazione
             g_dp.ParGlo(1).ParInteger(0) = 0
         End If
         If g_dp.ParGlo(1).ParInteger(0) = 0 Then
-        ' The Decimal values become Integer here. The controls with no decimal places keep these
-        ' values whole.
-        g_dp.ParGlo(1).ParInteger(4) = c_i4.Value
-        g_dp.ParGlo(1).ParDouble(0) = c_d0.Value
-        g_dp.ParGlo(1).ParDouble(1) = c_d1.Value
-        g_dp.ParGlo(1).ParInteger(1) = c_i1.Value
-        g_dp.ParGlo(1).ParInteger(2) = c_i2.Value
-        g_dp.ParGlo(1).ParInteger(3) = c_i3.Value
-        If Not c_s0.SelectedItem Is Nothing Then
-            g_dp.ParGlo(1).ParString(0) = c_s0.SelectedItem.ToString
-        End If
+            ' The Decimal values become Integer here. The controls with no decimal places keep these
+            ' values whole.
+            g_dp.ParGlo(1).ParInteger(4) = c_i4.Value
+            g_dp.ParGlo(1).ParDouble(0) = c_d0.Value
+            g_dp.ParGlo(1).ParDouble(1) = c_d1.Value
+            g_dp.ParGlo(1).ParInteger(1) = c_i1.Value
+            g_dp.ParGlo(1).ParInteger(2) = c_i2.Value
+            g_dp.ParGlo(1).ParInteger(3) = c_i3.Value
+            If Not c_s0.SelectedItem Is Nothing Then
+                g_dp.ParGlo(1).ParString(0) = c_s0.SelectedItem.ToString
+            End If
 
-        g_dp.ParGlo(1).ParBoolean(0) = c_b3.Checked
-        g_dp.ParGlo(1).ParBoolean(1) = c_b4.Checked
-        g_dp.ParGlo(1).ParBoolean(2) = c_b5.Checked
-        g_dp.ParGlo(1).ParBoolean(3) = c_b6.Checked
-        g_dp.ParGlo(1).ParBoolean(4) = c_b7.Checked
-        g_dp.ParGlo(1).ParBoolean(5) = c_b8.Checked
+            g_dp.ParGlo(1).ParBoolean(0) = c_b3.Checked
+            g_dp.ParGlo(1).ParBoolean(1) = c_b4.Checked
+            g_dp.ParGlo(1).ParBoolean(2) = c_b5.Checked
+            g_dp.ParGlo(1).ParBoolean(3) = c_b6.Checked
+            g_dp.ParGlo(1).ParBoolean(4) = c_b7.Checked
+            g_dp.ParGlo(1).ParBoolean(5) = c_b8.Checked
 
-        g_dp.ParGlo(1).ParBoolean(6) = c_b9.Checked
-        g_dp.ParGlo(1).ParBoolean(7) = c_b10.Checked
-        g_dp.ParGlo(1).ParBoolean(8) = c_b11.Checked
+            g_dp.ParGlo(1).ParBoolean(6) = c_b9.Checked
+            g_dp.ParGlo(1).ParBoolean(7) = c_b10.Checked
+            g_dp.ParGlo(1).ParBoolean(8) = c_b11.Checked
 
-        g_dp.ParGlo(1).ParBoolean(9) = c_b12.Checked
-        g_dp.ParGlo(1).ParBoolean(10) = c_b13.Checked
+            g_dp.ParGlo(1).ParBoolean(9) = c_b12.Checked
+            g_dp.ParGlo(1).ParBoolean(10) = c_b13.Checked
 
-        g_dp.ParGlo(1).ParBoolean(11) = c_b14.Checked
-        g_dp.ParGlo(1).ParBoolean(12) = c_b15.Checked
-        g_dp.ParGlo(1).ParBoolean(13) = c_b16.Checked
-        g_dp.ParGlo(1).ParBoolean(14) = c_b17.Checked
-        g_dp.ParGlo(1).ParDouble(2) = c_d2.Value
-        g_dp.ParGlo(1).ParDouble(3) = c_d3.Value
+            g_dp.ParGlo(1).ParBoolean(11) = c_b14.Checked
+            g_dp.ParGlo(1).ParBoolean(12) = c_b15.Checked
+            g_dp.ParGlo(1).ParBoolean(13) = c_b16.Checked
+            g_dp.ParGlo(1).ParBoolean(14) = c_b17.Checked
+            g_dp.ParGlo(1).ParDouble(2) = c_d2.Value
+            g_dp.ParGlo(1).ParDouble(3) = c_d3.Value
 
-        g_dp.ParGlo(1).ParBoolean(15) = c_b18.Checked
-        g_dp.ParGlo(1).ParBoolean(16) = c_b19.Checked
-        g_dp.ParGlo(1).ParBoolean(17) = c_b20.Checked
-        g_dp.ParGlo(1).ParBoolean(18) = c_b21.Checked
-        g_dp.ParGlo(1).ParBoolean(19) = c_b22.Checked
-        g_dp.ParGlo(1).ParBoolean(20) = c_b23.Checked
-        g_dp.ParGlo(1).ParBoolean(21) = c_b24.Checked
+            g_dp.ParGlo(1).ParBoolean(15) = c_b18.Checked
+            g_dp.ParGlo(1).ParBoolean(16) = c_b19.Checked
+            g_dp.ParGlo(1).ParBoolean(17) = c_b20.Checked
+            g_dp.ParGlo(1).ParBoolean(18) = c_b21.Checked
+            g_dp.ParGlo(1).ParBoolean(19) = c_b22.Checked
+            g_dp.ParGlo(1).ParBoolean(20) = c_b23.Checked
+            g_dp.ParGlo(1).ParBoolean(21) = c_b24.Checked
         End If
         ' A failed save is only reported. The new values stay in ParGlo(1) and OK still closes the
         ' dialog.
