@@ -815,24 +815,20 @@ Partial Friend Class DBPalificate
         ' With ord 1 or 2 the list is sorted. Any other value keeps diameters in order of first
         ' appearance.
         If ord = 1 Then
-            Dim foo As Comparison(Of Tuple(Of Double, Integer))
-            foo = AddressOf FuncComp03
-            elenco.Sort(foo)
+            elenco.Sort(AddressOf ConfrontaDiametroCrescente)
         ElseIf ord = 2 Then
-            Dim foo As Comparison(Of Tuple(Of Double, Integer))
-            foo = AddressOf FuncComp04
-            elenco.Sort(foo)
+            elenco.Sort(AddressOf ConfrontaDiametroDecrescente)
         End If
 
         Return elenco.ToArray()
 
     End Function
 
-    ' Orders of se3_fer_elenco_fi_: 03 by increasing diameter, 04 by decreasing diameter.
-    Private Shared Function FuncComp03(ByVal a As Tuple(Of Double, Integer), ByVal b As Tuple(Of Double, Integer)) As Integer
+    ' Orders of se3_fer_elenco_fi_: by increasing and by decreasing diameter.
+    Private Shared Function ConfrontaDiametroCrescente(ByVal a As Tuple(Of Double, Integer), ByVal b As Tuple(Of Double, Integer)) As Integer
         Return a.Item1.CompareTo(b.Item1)
     End Function
-    Private Shared Function FuncComp04(ByVal a As Tuple(Of Double, Integer), ByVal b As Tuple(Of Double, Integer)) As Integer
+    Private Shared Function ConfrontaDiametroDecrescente(ByVal a As Tuple(Of Double, Integer), ByVal b As Tuple(Of Double, Integer)) As Integer
         Return b.Item1.CompareTo(a.Item1)
     End Function
 
