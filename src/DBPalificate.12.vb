@@ -1,2 +1,0 @@
-Partial Class DBPalificate
-End Class
