@@ -302,7 +302,7 @@ Partial Friend Class DBPalificate
             Case TipoPalo.Micropalo
                 For i As Integer = 0 To tm2_nro - 1
                     If soloatt AndAlso Not pm3_tipopalo_utilizzato_(tpa, i) Then Continue For
-                    If tm2_cls(i) = pmat Then Return True
+                    If tm2_acc(i) = pmat Then Return True
                 Next i
             Case TipoPalo.PaloViteAcciaio
                 For i As Integer = 0 To tv2_nro - 1
