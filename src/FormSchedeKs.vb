@@ -764,7 +764,7 @@ Partial Public Class FormSchedeKs
             Exit Sub
         End If
         '
-        g_db.db3_elimina_schedeks_inutilizzate()
+        g_db.db3_elimina_schedeks_duplicate()
         '
         If (m_iks >= g_db.ks2_nro) Then
             m_iks = g_db.ks2_nro - 1
@@ -786,7 +786,26 @@ Partial Public Class FormSchedeKs
     End Sub
 
     Private Sub c_tool_elinut_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_tool_elinut.Click
-
+        '
+        If (m_DisattivaEvento) Then
+            Exit Sub
+        End If
+        '
+        g_db.db3_elimina_schedeks_inutilizzate()
+        '
+        If (m_iks >= g_db.ks2_nro) Then
+            m_iks = g_db.ks2_nro - 1
+        End If
+        '
+        If (m_iks < 0) Then
+            m_iks = 0
+        End If
+        '
+        m_DisattivaEvento = True
+        CtrAggiornaLista()
+        CtrAggiorna()
+        m_DisattivaEvento = False
+        '
     End Sub
 
     Private Sub m_sch_asstut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_sch_asstut.Click

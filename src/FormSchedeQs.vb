@@ -818,7 +818,7 @@ Public Class FormSchedeQs
         If m_DisattivaEvento = True Then Exit Sub
         ' Keeps m_iqs within 0 to qs2_nro - 1. With 3 sheets left and m_iqs at 4 it becomes 2;
         ' with none left it ends at 0.
-        g_db.db3_elimina_schedeqs_inutilizzate()
+        g_db.db3_elimina_schedeqs_duplicate()
 
         'Aggiorna indice tabella corrente
         If m_iqs >= g_db.qs2_nro Then m_iqs = g_db.qs2_nro - 1

@@ -629,7 +629,7 @@ Public Class FormSchedeRa
     Private Sub c_tool_elidop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_tool_elidop.Click
         If m_DisattivaEvento Then Exit Sub
 
-        g_db.db3_elimina_schedera_inutilizzate()
+        g_db.db3_elimina_schedera_duplicate()
 
         ' Clamps m_ira into 0..ra2_nro-1 after sheets are removed. If no sheets remain it ends at
         ' 0.
@@ -648,6 +648,21 @@ Public Class FormSchedeRa
         c_tool_elinut_Click(sender, e)
     End Sub
     Private Sub c_tool_elinut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_tool_elinut.Click
+        If m_DisattivaEvento Then Exit Sub
+
+        g_db.db3_elimina_schedera_inutilizzate()
+
+        ' Clamps m_ira into 0..ra2_nro-1 after sheets are removed. If no sheets remain it ends at
+        ' 0.
+        If m_ira >= g_db.ra2_nro Then m_ira = g_db.ra2_nro - 1
+        If m_ira < 0 Then m_ira = 0
+
+        m_DisattivaEvento = True
+
+        CtrAggiornaLista()
+        CtrAggiorna()
+
+        m_DisattivaEvento = False
     End Sub
 
     Private Sub m_sch_asstut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_sch_asstut.Click

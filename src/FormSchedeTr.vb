@@ -787,8 +787,8 @@ Public Class FormSchedeTr
     Private Sub c_tool_elidop_Click(sender As Object, e As EventArgs) Handles c_tool_elidop.Click
         If m_DisattivaEvento Then Exit Sub
 
-        'Elimina schede non utilizzate
-        g_db.db3_elimina_schedetr_inutilizzate()
+        'Elimina schede doppie
+        g_db.db3_elimina_schedetr_duplicate()
 
         'Riaggiorna interfaccia
         If m_itr >= g_db.tr2_nro Then m_itr = g_db.tr2_nro - 1
@@ -804,6 +804,18 @@ Public Class FormSchedeTr
         c_tool_elinut_Click(sender, e)
     End Sub
     Private Sub c_tool_elinut_Click(sender As Object, e As EventArgs) Handles c_tool_elinut.Click
+        If m_DisattivaEvento Then Exit Sub
+
+        'Elimina schede non utilizzate
+        g_db.db3_elimina_schedetr_inutilizzate()
+
+        'Riaggiorna interfaccia
+        If m_itr >= g_db.tr2_nro Then m_itr = g_db.tr2_nro - 1
+        If m_itr < 0 Then m_itr = 0
+        m_DisattivaEvento = True
+        CtrAggiornaLista()
+        CtrAggiorna()
+        m_DisattivaEvento = False
 
     End Sub
 
