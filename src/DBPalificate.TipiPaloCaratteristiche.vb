@@ -57,12 +57,13 @@ Partial Friend Class DBPalificate
             Case TipoPalo.Micropalo : Return OmniaIS.Geo.ModEsecPalo.Micropalo
             Case TipoPalo.PaloViteAcciaio : Return OmniaIS.Geo.ModEsecPalo.Avvitato
             Case TipoPalo.PaloGenerico
-                ' Unlike tp3_categoria_, code 4 has no case here, so it falls through to Infisso.
+                ' The same codes as tp3_categoria_, 4 being the screwed pile.
                 Select Case tg2_tip(ppal)
                     Case 0 : Return OmniaIS.Geo.ModEsecPalo.Infisso
                     Case 1 : Return OmniaIS.Geo.ModEsecPalo.Trivellato
                     Case 2 : Return OmniaIS.Geo.ModEsecPalo.ElicaContinua
                     Case 3 : Return OmniaIS.Geo.ModEsecPalo.Micropalo
+                    Case 4 : Return OmniaIS.Geo.ModEsecPalo.Avvitato
                 End Select
         End Select
 

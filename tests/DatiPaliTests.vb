@@ -105,6 +105,8 @@ Public Class DatiPaliTests
                                      t.c_gene_con_eli.PerformClick()              ' the last segment, selected, goes: the new last is shown
                                      Assert.Equal({0, 0}, {t.c_gene_con.SelectedIndex, t.c_gene_conms.SelectedIndex})
                                      Assert.Equal("Proprietà del concio selezionato (Concio 1):", t.GroupBox6.Text)
+                                     g_db.tg2_tip(0) = 4                          ' screwed, the code tp3_categoria_ reads as Avvitato
+                                     Assert.Equal(Geo.ModEsecPalo.Avvitato, g_db.tp3_modes_(TipoPalo.PaloGenerico, 0))
                                  End Sub)
     End Sub
 
