@@ -709,6 +709,7 @@ Partial Friend Class DBPalificate
 
         tc3_svuota_pali()
         tm3_svuota_pali()
+        tv3_svuota_pali()
         tg3_svuota_pali()
 
     End Sub

@@ -321,7 +321,7 @@ Partial Public Class FormTipoPalo
 
         ' This clears every pile type at once, so the user must confirm.
         If MessageBox.Show("Eliminare tutte le tipologie di palo?", g_dp.TitoloProg, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = DialogResult.No Then Exit Sub
-        g_db.db3_svuota_tipiterreno()
+        g_db.db3_svuota_tipipalo()
 
         m_DisattivaEvento = True
         CtrAggiornaLista()
