@@ -428,9 +428,9 @@ Partial Module Calcoli
                         m3d.EleTraveWinkler(m3d.NumeroEleTraveWinkler - 1).Nodo(1).Coordinate, _
                         m3d.EleTraveWinkler(i).Nodo(1).Coordinate)
             Dim pls1 As Double = db.tp3_peso_lin_(db.pm2_tpa(ipm), db.pm2_ipa(ipm), _
-                        New MatCoordLim(d1, MatCoordLim.TipoPosizione.StrettoADestra))
+                        New MatCoordLim(d1, MatCoordLim.TipoPosizione.StrettoASinistra))
             Dim pls2 As Double = db.tp3_peso_lin_(db.pm2_tpa(ipm), db.pm2_ipa(ipm), _
-                        New MatCoordLim(d2, MatCoordLim.TipoPosizione.StrettoASinistra))
+                        New MatCoordLim(d2, MatCoordLim.TipoPosizione.StrettoADestra))
             soll_da_glob_a_palo_nz(-pls1, db.pm2_teta(ipm), pzn1, pxn1)
             soll_da_glob_a_palo_nz(-pls2, db.pm2_teta(ipm), pzn2, pxn2)
             ' Loads below 0.0001 are skipped.

@@ -147,6 +147,18 @@ Public Class CalcoloTests
                 Assert.Equal(fs(kmin), g_ri.pm3_ver_fs_(0, 0, 0, iv), 6)
                 ' Pile 2 pulled by 500 kN: its 8 bars of 14 mm carry As fyk / 1.15 = 482 kN, so its check fails.
                 Assert.Equal(0.0, g_ri.pm3_ver_fs_(0, 0, 1, g_ri.pm3_ver_ind_(0, 1, TipoVerificaPalo.CaSluMom)))
+                ' Screw piles with no shaft resistance: the tip takes the head load and the whole weight,
+                ' the end elements included (each end read its weight outside the element).
+                For ipm As Integer = 0 To g_db.pm2_nro - 1
+                    g_db.pm2_tpa(ipm) = TipoPalo.PaloViteAcciaio
+                    g_db.pm2_ipa(ipm) = 0
+                    For j As Integer = 0 To g_db.st2_strnro(g_db.pm2_ist(ipm)) - 1
+                        g_db.pm2_isqs(ipm, j) = 0
+                    Next
+                Next
+                Assert.Empty(Errori(Calcola(p.c_tool_calcola)))
+                Dim w As Double = g_db.tp3_peso_(TipoPalo.PaloViteAcciaio, 0, True)
+                Assert.InRange(nz(g_ri.tp2_prn(0) - 1) - nz(0), -1.05 * w, -0.95 * w)
             End Sub)
     End Sub
 
